@@ -29,10 +29,10 @@ Public Class k_group1
 
         c1 = 0
         Do Until rs.EOF = True
-            ListView1.Items.Add(rs("グループ番号").Value)
+            ListView1.Items.Add(rs.Fields("グループ番号").Value)
             ' Items(c1) finds the row just added only because the list starts empty and unsorted;
             ' sorting on insert would break this pairing.
-            ListView1.Items(c1).SubItems.Add(rs("グループ名").Value)
+            ListView1.Items(c1).SubItems.Add(rs.Fields("グループ名").Value)
             c1 = c1 + 1
             rs.MoveNext()
         Loop

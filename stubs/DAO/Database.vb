@@ -99,7 +99,7 @@ Namespace DAO
             Return names
         End Function
 
-        ''' <summary>Finds a table or query by name, ignoring case and full/half width (ｔ_元売M is t_元売M).</summary>
+        ''' <summary>Finds a table or query by name, ignoring case as Jet does.</summary>
         Private Function Resolve(name As String) As String
             Dim key = Fold(name)
             Dim hit = ObjectNames(True).Find(Function(n) Fold(n) = key)
@@ -108,7 +108,7 @@ Namespace DAO
         End Function
 
         Private Shared Function Fold(s As String) As String
-            Return s.Normalize(Text.NormalizationForm.FormKC).ToLowerInvariant()
+            Return s.ToLowerInvariant()
         End Function
 
         ''' <summary>Columns of a table: name, declared type, pk position.</summary>

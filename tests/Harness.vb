@@ -1,0 +1,166 @@
+Imports System.Reflection
+Imports System.Threading
+Imports KokuA3System
+
+''' <summary>
+''' Runs test bodies on one long-lived UI thread (the program's forms and their default instances
+''' live across tests) and starts each test at MainMenu on a fresh database.
+''' </summary>
+Friend Module UI
+
+    Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private uiThread As Thread
+
+    Public Sub Run(ByVal body As Action)
+        If uiThread Is Nothing Then
+            uiThread = New Thread(Sub()
+                                      For Each a In work.GetConsumingEnumerable()
+                                          a()
+                                      Next
+                                  End Sub)
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.IsBackground = True
+            uiThread.Start()
+        End If
+        Dim failure As Exception = Nothing
+        Dim finished As New ManualResetEventSlim()
+        work.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ex
+                     Finally
+                         CloseAll()
+                         finished.Set()
+                     End Try
+                 End Sub)
+        If Not finished.Wait(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("UI thread did not finish")
+        If failure IsNot Nothing Then Throw New Exception("test failed on the UI thread", failure)
+    End Sub
+
+    ''' <summary>The program's folder, where KOKU-A-DB3.mdb lives.</summary>
+    Public ReadOnly Property AppFolder As String
+        Get
+            Return Microsoft.VisualBasic.Compatibility.VB6.Support.GetPath()
+        End Get
+    End Property
+
+    ''' <summary>Starts as the user does: MainMenu on a database made from the shipped schema.</summary>
+    Public Function Start() As MainMenu
+        IO.File.Delete(IO.Path.Combine(AppFolder, "KOKU-A-DB3.mdb"))
+        MainMenu.DefInstance.Show()
+        Application.DoEvents()
+        Return MainMenu.DefInstance
+    End Function
+
+    ''' <summary>Runs SQL on the program's database (test data and checks).</summary>
+    Public Sub Exec(ByVal sql As String)
+        DB.Execute(sql)
+    End Sub
+
+    ''' <summary>The first column of every row the query returns, as strings.</summary>
+    Public Function Query(ByVal sql As String) As List(Of String)
+        Dim result As New List(Of String)
+        Dim rs = DB.OpenRecordset(sql)
+        Do Until rs.EOF
+            result.Add(If(IsDBNull(rs.Fields(0).Value), "", CStr(rs.Fields(0).Value)))
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        Return result
+    End Function
+
+    Public Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().LastOrDefault()
+    End Function
+
+    Public Sub Click(ByVal button As Button)
+        button.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Private Sub CloseAll()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToArray()
+            f.Dispose()
+        Next
+        Application.DoEvents()
+    End Sub
+
+End Module
+
+''' <summary>
+''' Answers the modal dialogs that come up while it lives, in order: a message box gets the next
+''' string answer ("Yes", "No", "OK", "Cancel"; with no answer left, its first button), a file or
+''' folder dialog gets the next string as its path ("Cancel" cancels), and a modal form of the
+''' program gets the next action. Messages records every message box text.
+''' </summary>
+Public Class Dialogs
+    Implements IDisposable
+
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly steps As New Queue(Of Object)
+    Private ReadOnly timer As New System.Windows.Forms.Timer With {.Interval = 50}
+    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    Public Sub New(ParamArray answers() As String)
+        For Each a In answers
+            steps.Enqueue(a)
+        Next
+        AddHandler timer.Tick, AddressOf Tick
+        timer.Start()
+    End Sub
+
+    Public Function Answer(ParamArray answers() As String) As Dialogs
+        For Each a In answers
+            steps.Enqueue(a)
+        Next
+        Return Me
+    End Function
+
+    Public Function OnForm(Of T As Form)(ByVal act As Action(Of T)) As Dialogs
+        steps.Enqueue(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) act(CType(f, T))))
+        Return Me
+    End Function
+
+    Public ReadOnly Property Pending As Integer
+        Get
+            Return steps.Count
+        End Get
+    End Property
+
+    Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim top = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
+        If top Is Nothing Then Exit Sub
+        Dim kind = top.GetType()
+        If kind.Name = "MessageBoxForm" Then
+            Messages.Add(CStr(kind.GetField("msgbox_text", Hidden).GetValue(top)))
+            Dim buttons = top.Controls.OfType(Of Button)().ToList()
+            Dim text = If(steps.Count > 0 AndAlso TypeOf steps.Peek() Is String, CStr(steps.Dequeue()), buttons(0).Text)
+            buttons.First(Function(b) b.Text = text).PerformClick()
+        ElseIf kind.Name = "DialogForm" Then
+            Dim owner = kind.GetFields(Hidden).First(Function(x) GetType(CommonDialog).IsAssignableFrom(x.FieldType)).GetValue(top)
+            Dim path = CStr(steps.Dequeue())
+            If path = "Cancel" Then
+                top.DialogResult = DialogResult.Cancel
+            ElseIf TypeOf owner Is FolderBrowserDialog Then
+                CType(owner, FolderBrowserDialog).SelectedPath = path
+                top.DialogResult = DialogResult.OK
+            Else
+                CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(owner), ComboBox).Text = path
+                CType(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(owner), Button).PerformClick()
+            End If
+        ElseIf steps.Count > 0 AndAlso TypeOf steps.Peek() Is KeyValuePair(Of Type, Action(Of Form)) Then
+            Dim stepFor = CType(steps.Peek(), KeyValuePair(Of Type, Action(Of Form)))
+            If stepFor.Key Is kind Then
+                steps.Dequeue()
+                stepFor.Value.Invoke(top)
+            End If
+        End If
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        timer.Dispose()
+    End Sub
+
+End Class
