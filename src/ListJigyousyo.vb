@@ -1,0 +1,25 @@
+Imports Microsoft.VisualBasic.Compatibility
+
+' 事業所一覧リスト (J_view): one line per row of p_登録番号一覧, in print order.
+Partial Public Class ListJigyousyo
+    Inherits DataDynamics.ActiveReports.ActiveReport3
+
+    Public Sub New()
+        MyBase.New()
+
+        'この呼び出しは、Designer で必要です。
+        InitializeComponent()
+
+    End Sub
+
+    Private Sub ListJigyousyo_ReportStart(ByVal sender As Object, ByVal eArgs As System.EventArgs) Handles Me.ReportStart
+        Dim conString As String
+        Dim oleDB As New DataDynamics.ActiveReports.DataSources.OleDBDataSource
+        conString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+        conString = conString & VB6.GetPath & "\KOKU-A-DB3.mdb"
+        conString = conString + ";Persist Security Info=False"
+        oleDB.ConnectionString = conString
+        oleDB.SQL = "SELECT * FROM p_登録番号一覧 ORDER BY [No]"
+        Me.DataSource = oleDB
+    End Sub
+End Class
