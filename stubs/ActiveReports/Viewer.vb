@@ -120,7 +120,7 @@ Namespace DataDynamics.ActiveReports.Viewer
             Dim page = docValue.Pages(ReportViewer.pageValue)
             Dim z = ReportViewer.Zoom
             Dim w = Math.Max(1, area.ClientSize.Width - 20), h = Math.Max(1, area.ClientSize.Height - 20)
-            pxPerInch = If(z = -1, w / page.Width, If(z = -2, Math.Min(w / page.Width, h / page.Height), 96 * If(z > 0, z, 1)))
+            pxPerInch = If(z = -1, (w - SystemInformation.VerticalScrollBarWidth) / page.Width, If(z = -2, Math.Min(w / page.Width, h / page.Height), 96 * If(z > 0, z, 1)))
             area.AutoScrollPosition = New Point(0, 0)
             canvas.SetBounds(10, 10, CInt(page.Width * pxPerInch), CInt(page.Height * pxPerInch))
             canvas.Visible = True
