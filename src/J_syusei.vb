@@ -318,12 +318,12 @@ Friend Class J_syusei
                 If intStart = 7 Then
                     TxtDetail.Item(4).Text = Mid(rdoT_Tourokubangou.Fields(4).Value, 1, intStart - 1)
                     TxtDetail.Item(9).Text = vbNullString
-                    TxtDetail.Item(10).Text = Right(rdoT_Tourokubangou.Fields(4).Value, 4)
+                    TxtDetail.Item(10).Text = Strings.Right(rdoT_Tourokubangou.Fields(4).Value, 4)
                 Else
                     TxtDetail.Item(4).Text = Mid(rdoT_Tourokubangou.Fields(4).Value, 1, intStart - 1)
                     intLast = InStr(intStart + 1, rdoT_Tourokubangou.Fields(4).Value, "-", CompareMethod.Text)
                     TxtDetail.Item(9).Text = Mid(rdoT_Tourokubangou.Fields(4).Value, intStart + 1, intLast - intStart - 1)
-                    TxtDetail.Item(10).Text = Right(rdoT_Tourokubangou.Fields(4).Value, 4)
+                    TxtDetail.Item(10).Text = Strings.Right(rdoT_Tourokubangou.Fields(4).Value, 4)
                 End If
             Else
                 TxtDetail.Item(i).Text = rdoT_Tourokubangou.Fields(i).Value

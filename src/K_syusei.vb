@@ -280,12 +280,12 @@ Friend Class K_syusei
                     If pos1 = 7 Then
                         TxtDetail(3).Text = Mid(T_Kounyu.Fields(3).Value, 1, pos1 - 1)
                         TxtDetail(5).Text = vbNullString
-                        TxtDetail(6).Text = Right(T_Kounyu.Fields(3).Value, 4)
+                        TxtDetail(6).Text = Strings.Right(T_Kounyu.Fields(3).Value, 4)
                     Else
                         TxtDetail(3).Text = Mid(T_Kounyu.Fields(3).Value, 1, pos1 - 1)
                         pos2 = InStr(pos1 + 1, T_Kounyu.Fields(3).Value, "-")
                         TxtDetail(5).Text = Mid(T_Kounyu.Fields(3).Value, pos1 + 1, pos2 - pos1 - 1)
-                        TxtDetail(6).Text = Right(T_Kounyu.Fields(3).Value, 4)
+                        TxtDetail(6).Text = Strings.Right(T_Kounyu.Fields(3).Value, 4)
                     End If
                 Case 0, 1, 2, 4
                     TxtDetail(i).Text = T_Kounyu.Fields(i).Value

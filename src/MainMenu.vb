@@ -49,6 +49,21 @@ Partial Friend Class MainMenu
         DB = DAODBEngine_definst.OpenDatabase(Microsoft.VisualBasic.Compatibility.VB6.Support.GetPath & "\KOKU-A-DB3.mdb")
     End Sub
 
+    Private Sub CmdJigyousyo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdJigyousyo.Click
+        J_List.DefInstance.Show()
+        Me.Hide()
+    End Sub
+
+    Private Sub CmdKounyusya_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdKounyusya.Click
+        K_List.DefInstance.Show()
+        Me.Hide()
+    End Sub
+
+    Private Sub CmdSoukatsu_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdSoukatsu.Click
+        S_Menu.DefInstance.Show()
+        Me.Hide()
+    End Sub
+
     Private Sub CmdData_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdData.Click
         Dim newForm As New F_Main
         newForm.Show()
