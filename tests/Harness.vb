@@ -79,6 +79,51 @@ Friend Module UI
         Application.DoEvents()
     End Sub
 
+    ' A user's grid actions, through the grid's own editor and mouse handling.
+    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    ''' <summary>Types text into cell (r, c) and presses Enter.</summary>
+    Public Sub Edit(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal r As Integer, ByVal c As Integer, ByVal text As String)
+        grid.Select(r, c)
+        grid.StartEditing()
+        Dim box = grid.Controls.OfType(Of TextBox)().First()
+        box.Text = text
+        GetType(Control).GetMethod("OnKeyDown", Hidden).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Picks an item of cell (r, c)'s drop-down list.</summary>
+    Public Sub Pick(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal r As Integer, ByVal c As Integer, ByVal item As String)
+        grid.Select(r, c)
+        grid.StartEditing()
+        Dim box = grid.Controls.OfType(Of ComboBox)().First()
+        box.SelectedIndex = box.FindStringExact(item)
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Hidden).Invoke(box, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Clicks the heading of column c (the grid must not be scrolled).</summary>
+    Public Sub ClickHeader(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal c As Integer)
+        Dim x = 5 + Enumerable.Range(0, c).Where(Function(i) grid.Cols(i).Visible).Sum(Function(i) grid.Cols(i).Width)
+        MouseDown(grid, x, 5)
+    End Sub
+
+    ''' <summary>Clicks the "..." button of cell (r, c) (the grid must not be scrolled).</summary>
+    Public Sub ClickCellButton(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal r As Integer, ByVal c As Integer)
+        Dim x = Enumerable.Range(0, c + 1).Where(Function(i) grid.Cols(i).Visible).Sum(Function(i) grid.Cols(i).Width) - 3
+        MouseDown(grid, x, r * grid.Rows.DefaultSize + 5)
+    End Sub
+
+    Private Sub MouseDown(ByVal grid As Control, ByVal x As Integer, ByVal y As Integer)
+        GetType(Control).GetMethod("OnMouseDown", Hidden).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>The boxes named name that page p of a report document shows.</summary>
+    Public Function Texts(ByVal doc As DataDynamics.ActiveReports.Document.Document, ByVal p As Integer, ByVal name As String) As List(Of DataDynamics.ActiveReports.Document.PageText)
+        Return doc.Pages(p).Texts.Where(Function(t) t.Name = name).ToList()
+    End Function
+
     Private Sub CloseAll()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToArray()
             f.Dispose()
