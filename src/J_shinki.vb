@@ -272,7 +272,7 @@ Friend Class J_shinki
 
         '元売コードマスタ読込でコンボボックスに値をセット
         Dim RecOto As DAO.Recordset
-        RecOto = DB.OpenRecordset("ｔ_元売M")
+        RecOto = DB.OpenRecordset("t_元売M")
         Do Until RecOto.EOF
             CmbMotouri.Items.Add(RecOto.Fields(0).Value)
             RecOto.MoveNext()
