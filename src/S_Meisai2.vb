@@ -387,8 +387,8 @@ Friend Class S_Meisai2
         '列番号がぶれない様にする
         If IsNothing(grdList.Item(eventArgs.Row, 0)) Then
             grdList.Item(eventArgs.Row, 0) = eventArgs.Row
-        ElseIf Not CDbl(DefInstance.grdList.Item(eventArgs.Row, 0)) = eventArgs.Row Then
-            DefInstance.grdList.Item(eventArgs.Row, 0) = eventArgs.Row
+        ElseIf Not CDbl(grdList.Item(eventArgs.Row, 0)) = eventArgs.Row Then
+            grdList.Item(eventArgs.Row, 0) = eventArgs.Row
         End If
         Dim a As Short
 
