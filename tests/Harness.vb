@@ -144,6 +144,8 @@ Public Class Dialogs
 
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly steps As New Queue(Of Object)
+    ' Only the innermost live Dialogs answers, so a test may open its own inside an action.
+    Private Shared ReadOnly live As New List(Of Dialogs)
     Private ReadOnly timer As New System.Windows.Forms.Timer With {.Interval = 50}
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
@@ -153,6 +155,7 @@ Public Class Dialogs
         Next
         AddHandler timer.Tick, AddressOf Tick
         timer.Start()
+        live.Add(Me)
     End Sub
 
     Public Function Answer(ParamArray answers() As String) As Dialogs
@@ -174,6 +177,7 @@ Public Class Dialogs
     End Property
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        If live.LastOrDefault() IsNot Me Then Exit Sub
         Dim top = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
         If top Is Nothing Then Exit Sub
         Dim kind = top.GetType()
@@ -198,12 +202,19 @@ Public Class Dialogs
             Dim stepFor = CType(steps.Peek(), KeyValuePair(Of Type, Action(Of Form)))
             If stepFor.Key Is kind Then
                 steps.Dequeue()
-                stepFor.Value.Invoke(top)
+                ' Mono does not raise a timer's Tick again while it runs, so another timer answers
+                ' the dialogs that the action opens.
+                Using inner As New System.Windows.Forms.Timer With {.Interval = 50}
+                    AddHandler inner.Tick, AddressOf Tick
+                    inner.Start()
+                    stepFor.Value.Invoke(top)
+                End Using
             End If
         End If
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        live.Remove(Me)
         timer.Stop()
         timer.Dispose()
     End Sub
