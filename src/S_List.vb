@@ -23,7 +23,7 @@ Friend Class S_List
 		' The first column holds wide text such as "０５年０３月", so characters 1-2 and 4-5 are the
 		' year and month. Year 5, month 3 and registration number 123 give "ts_0503_123". This
 		' must stay in step with the format built at load.
-		myTable = "ts_" & Format(CShort(Mid(Me.ListView1.SelectedItems(0).Text, 1, 2)), "00") & Format(CShort(Mid(Me.ListView1.SelectedItems(0).Text, 4, 2)), "00") & "_" & Me.ListView1.SelectedItems(0).SubItems(1).Text
+		myTable = "ts_" & Format(CShort(StrConv(Mid(Me.ListView1.SelectedItems(0).Text, 1, 2), VbStrConv.Narrow)), "00") & Format(CShort(StrConv(Mid(Me.ListView1.SelectedItems(0).Text, 4, 2), VbStrConv.Narrow)), "00") & "_" & Me.ListView1.SelectedItems(0).SubItems(1).Text
 
 		'明細テーブル削除
 		rd = DB.OpenRecordset("SELECT 作成年, 作成月, 登録番号, 入力担当者, テーブル名, 明細, 新旧フラグ FROM(t_総括表一覧) WHERE (((テーブル名)='" & Replace(myTable, "'", "''") & "'));")
@@ -68,7 +68,7 @@ Friend Class S_List
 			Exit Sub
 		End If
 
-		myTable = "ts_" & Format(CShort(Mid(Me.ListView1.SelectedItems(0).Text, 1, 2)), "00") & Format(CShort(Mid(Me.ListView1.SelectedItems(0).Text, 4, 2)), "00") & "_" & Me.ListView1.SelectedItems(0).SubItems(1).Text
+		myTable = "ts_" & Format(CShort(StrConv(Mid(Me.ListView1.SelectedItems(0).Text, 1, 2), VbStrConv.Narrow)), "00") & Format(CShort(StrConv(Mid(Me.ListView1.SelectedItems(0).Text, 4, 2), VbStrConv.Narrow)), "00") & "_" & Me.ListView1.SelectedItems(0).SubItems(1).Text
 
 		rd = DB.OpenRecordset("SELECT 作成年, 作成月, 登録番号, 入力担当者, テーブル名, 明細, 新旧フラグ FROM(t_総括表一覧) WHERE (((テーブル名)='" & Replace(myTable, "'", "''") & "'));")
 		' These shared values are what S_hyou reads, so they are set before it is shown.

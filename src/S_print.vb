@@ -55,8 +55,8 @@ Friend Class S_print
         End If
         ' Positions 1-2 and 4-5 depend on the "00年00月" text built in S_print_Load. A year or month
         ' over 99 would widen the text and shift these positions.
-        myYear = CInt(Mid(ListView1.SelectedItems(0).Text, 1, 2))
-        myMonth = CInt(Mid(ListView1.SelectedItems(0).Text, 4, 2))
+        myYear = CInt(StrConv(Mid(ListView1.SelectedItems(0).Text, 1, 2), VbStrConv.Narrow))
+        myMonth = CInt(StrConv(Mid(ListView1.SelectedItems(0).Text, 4, 2), VbStrConv.Narrow))
         myTouroku = ListView1.SelectedItems(0).SubItems(1).Text
         myJigyousyo = ListView1.SelectedItems(0).SubItems(2).Text
         ' SubItems 5, 6 and 7 depend on the add order in S_print_Load. Column widths of 0 hide 5
@@ -368,8 +368,8 @@ Friend Class S_print
         Dim i, j, k As Short
         Dim frm As S_view2
         '印刷する総括表を決定する
-        myYear = CInt(Mid(ListView1.SelectedItems(0).Text, 1, 2))
-        myMonth = CInt(Mid(ListView1.SelectedItems(0).Text, 4, 2))
+        myYear = CInt(StrConv(Mid(ListView1.SelectedItems(0).Text, 1, 2), VbStrConv.Narrow))
+        myMonth = CInt(StrConv(Mid(ListView1.SelectedItems(0).Text, 4, 2), VbStrConv.Narrow))
         myTouroku = ListView1.SelectedItems(0).SubItems(1).Text
         myJigyousyo = ListView1.SelectedItems(0).SubItems(2).Text
         myTable = ListView1.SelectedItems(0).SubItems(5).Text

@@ -215,6 +215,7 @@ Friend Class S_shinki
                     myInputer = TxtInputer.Text
                     myTable = "ts_" & VB6.Format(TxtYear.Text, "00") & VB6.Format(CmbMonth.Text, "00") & "_" & myTouroku
                     myMeisai = 0
+                    myMeisai2 = 0
 
                     ' The editor is shown before this form closes, so the application still has an
                     ' open form when this one goes away.
