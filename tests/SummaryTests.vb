@@ -342,6 +342,9 @@ Public Class SummaryTests
             Assert.Empty(Rows("SELECT * FROM [" & Table & "]"))
             Assert.Equal({"保存はされましたか？"}, Answer(Sub() UI.Click(h.CmdReturn), "No"))
             Assert.True(h.Visible)
+            Answer(Sub() UI.Click(h.CmdReturn), "Yes")        ' leaves without the unsaved row
+            Assert.True(h.IsDisposed)
+            Assert.Empty(Rows("SELECT * FROM [" & Table & "]"))
         End Sub)
     End Sub
 
@@ -365,6 +368,9 @@ Public Class SummaryTests
             Assert.Equal({"4|1|10"}, Rows("SELECT 日付, SEQ_購入者, 購入数量 FROM [" & Table & "]"))
             Assert.Equal({"1"}, Rows("SELECT 明細 FROM t_総括表一覧"))       ' the last detail table's serial stays
             Answer(Sub() UI.Click(h.CmdReturn), "Yes")
+            Assert.True(h.IsDisposed)
+            h = NewSheet("5", "05")          ' a new sheet has no details to save
+            Assert.Equal({"保存はされましたか？"}, Answer(Sub() UI.Click(h.CmdReturn), "Yes"))
             Assert.True(h.IsDisposed)
         End Sub)
     End Sub
