@@ -31,10 +31,12 @@ Namespace DAO
         ''' <summary>Opens a table, a saved query (view) or a SELECT; rows are read into memory now.</summary>
         Public Function OpenRecordset(Name As String) As Recordset
             If JetSql.IsSql(Name) Then Return OpenSql(New JetSql(Name), Nothing)
-            Dim real = Resolve(Name)
-            Dim isTable = ObjectType(real) = "table"
-            Dim rs As New Recordset(Me, If(isTable, real, Nothing), "*")
-            rs.Load("SELECT *" & If(isTable, ", rowid", "") & " FROM " & JetSql.Quote(real), Nothing)
+            ' Like Jet's, SQLite's names of tables and queries ignore case.
+            Dim kind = ObjectType(Name)
+            If kind Is Nothing Then Fail(3078, "The Microsoft Jet database engine cannot find the input table or query '" & Name & "'.")
+            Dim isTable = kind = "table"
+            Dim rs As New Recordset(Me, If(isTable, Name, Nothing), "*")
+            rs.Load("SELECT *" & If(isTable, ", rowid", "") & " FROM " & JetSql.Quote(Name), Nothing)
             Return rs
         End Function
 
@@ -87,28 +89,15 @@ Namespace DAO
             Return If(TypeOf v Is String, CStr(v), Nothing)
         End Function
 
-        ''' <summary>Names of tables (not views, not sqlite_ tables), or of tables and views.</summary>
-        Friend Function ObjectNames(withViews As Boolean) As List(Of String)
+        ''' <summary>Names of the tables (not views, not sqlite_ tables).</summary>
+        Friend Function TableNames() As List(Of String)
             Dim names As New List(Of String)
-            Using cmd = Command("SELECT name FROM sqlite_master WHERE (type = 'table'" & If(withViews, " OR type = 'view'", "") &
-                                ") AND name NOT LIKE 'sqlite\_%' ESCAPE '\' ORDER BY name"), r = cmd.ExecuteReader()
+            Using cmd = Command("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite\_%' ESCAPE '\' ORDER BY name"), r = cmd.ExecuteReader()
                 While r.Read()
                     names.Add(r.GetString(0))
                 End While
             End Using
             Return names
-        End Function
-
-        ''' <summary>Finds a table or query by name, ignoring case as Jet does.</summary>
-        Private Function Resolve(name As String) As String
-            Dim key = Fold(name)
-            Dim hit = ObjectNames(True).Find(Function(n) Fold(n) = key)
-            If hit Is Nothing Then Fail(3078, "The Microsoft Jet database engine cannot find the input table or query '" & name & "'.")
-            Return hit
-        End Function
-
-        Private Shared Function Fold(s As String) As String
-            Return s.ToLowerInvariant()
         End Function
 
         ''' <summary>Columns of a table: name, declared type, pk position.</summary>
@@ -133,7 +122,7 @@ Namespace DAO
 
         ''' <summary>Walks a copy, so tables may be deleted during For Each.</summary>
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _db.ObjectNames(False).ConvertAll(Function(n) New TableDef(n)).GetEnumerator()
+            Return _db.TableNames().ConvertAll(Function(n) New TableDef(n)).GetEnumerator()
         End Function
 
         Public Sub Refresh()
