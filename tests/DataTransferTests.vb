@@ -33,22 +33,6 @@ Public Class DataTransferTests
         Return mdb
     End Function
 
-    ''' <summary>Every row of a query, its fields joined by "|" (NULL as empty).</summary>
-    Private Shared Function Rows(sql As String) As String()
-        Dim result As New List(Of String)
-        Dim rs = DB.OpenRecordset(sql)
-        Do Until rs.EOF
-            Dim f As New List(Of String)
-            For i = 0 To rs.Fields.Count - 1
-                f.Add(If(IsDBNull(rs.Fields(i).Value), "", CStr(rs.Fields(i).Value)))
-            Next
-            result.Add(String.Join("|", f))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        Return result.ToArray()
-    End Function
-
     ''' <summary>Clicks a button of F_Main (opened from MainMenu as the user does) with its dialogs answered.</summary>
     Private Shared Sub Run(button As Func(Of F_Main, Button), dialogs As Dialogs)
         If UI.OpenForm(Of F_Main)() Is Nothing Then UI.Click(MainMenu.DefInstance.CmdData)
@@ -107,13 +91,13 @@ INSERT INTO ""ts_2104_13-1111-01"" VALUES (3, 9, '乙', 'B町', '0002', NULL, 10
                    Assert.Equal({Done}, msg.Messages)
                    Assert.Equal({"13-1234-02-A|ＪＸ日鉱日石エネルギー（株）|False", "13-1234-06-A|ジャパンエナジー（株）|True",
                                  "13-1111-01-A|出光興産（株）|False"},
-                                Rows("SELECT 登録番号, 系列名, 新旧フラグ FROM t_登録番号一覧 ORDER BY SEQ_登録番号"))
+                                UI.Rows("SELECT 登録番号, 系列名, 新旧フラグ FROM t_登録番号一覧 ORDER BY SEQ_登録番号"))
                    Assert.Equal({"1|甲|漁協|ｺｳ", "2|乙||ｵﾂ", "3|丙|組合|★削除データのため一時復活"},
-                                Rows("SELECT SEQ_購入者, 氏名, 所属農林漁協等組合名, フリガナ FROM t_購入者一覧 ORDER BY SEQ_購入者"))
+                                UI.Rows("SELECT SEQ_購入者, 氏名, 所属農林漁協等組合名, フリガナ FROM t_購入者一覧 ORDER BY SEQ_購入者"))
                    Assert.Equal({"21|4|13-1111-01-A|ts_2104_13-1111-01-A|0|False"},
-                                Rows("SELECT 作成年, 作成月, 登録番号, テーブル名, 明細, 新旧フラグ FROM t_総括表一覧"))
+                                UI.Rows("SELECT 作成年, 作成月, 登録番号, テーブル名, 明細, 新旧フラグ FROM t_総括表一覧"))
                    Assert.Equal({"3|2|乙|B町|0002||100||||", "5|3|丙|C町|0003|組合|50||||"},
-                                Rows("SELECT * FROM [ts_2104_13-1111-01-A] ORDER BY 日付"))
+                                UI.Rows("SELECT * FROM [ts_2104_13-1111-01-A] ORDER BY 日付"))
                End Sub)
     End Sub
 
@@ -143,15 +127,15 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Run(Function(f) f.btnUpload3, msg)
                    Assert.Equal({Done}, msg.Messages)
                    Assert.Equal({"13-1234-02-B|ＪＸ日鉱日石エネルギー（株）|False", "13-1234-06-B|ジャパンエナジー（株）|True"},
-                                Rows("SELECT 登録番号, 系列名, 新旧フラグ FROM t_登録番号一覧 ORDER BY SEQ_登録番号"))
-                   Assert.Equal({"1|甲", "2|乙"}, Rows("SELECT SEQ_購入者, 氏名 FROM t_購入者一覧 ORDER BY SEQ_購入者"))
-                   Assert.Equal({"1|漁協班|5"}, Rows("SELECT * FROM t_グループ一覧"))
-                   Assert.Equal({"1|1", "2|1"}, Rows("SELECT * FROM t_グループ登録リスト ORDER BY SEQ_購入者"))
+                                UI.Rows("SELECT 登録番号, 系列名, 新旧フラグ FROM t_登録番号一覧 ORDER BY SEQ_登録番号"))
+                   Assert.Equal({"1|甲", "2|乙"}, UI.Rows("SELECT SEQ_購入者, 氏名 FROM t_購入者一覧 ORDER BY SEQ_購入者"))
+                   Assert.Equal({"1|漁協班|5"}, UI.Rows("SELECT * FROM t_グループ一覧"))
+                   Assert.Equal({"1|1", "2|1"}, UI.Rows("SELECT * FROM t_グループ登録リスト ORDER BY SEQ_購入者"))
                    Assert.Equal({"13-1234-06-B|ts_2105_13-1234-06-B|1|True|ジャパンエナジー（株）"},
-                                Rows("SELECT 登録番号, テーブル名, 明細, 新旧フラグ, 系列名 FROM t_総括表一覧"))
+                                UI.Rows("SELECT 登録番号, テーブル名, 明細, 新旧フラグ, 系列名 FROM t_総括表一覧"))
                    Assert.Equal({"2|2|乙|B町|0002||30|あり|ts_2105_13-1234-06-B_001|乙|B町", "9|1|甲|A町|0001|漁協|40||||"},
-                                Rows("SELECT * FROM [ts_2105_13-1234-06-B] ORDER BY 日付"))
-                   Assert.Equal({"05/02|2|乙|B町|0002|30"}, Rows("SELECT * FROM [ts_2105_13-1234-06-B_001]"))
+                                UI.Rows("SELECT * FROM [ts_2105_13-1234-06-B] ORDER BY 日付"))
+                   Assert.Equal({"05/02|2|乙|B町|0002|30"}, UI.Rows("SELECT * FROM [ts_2105_13-1234-06-B_001]"))
                End Sub)
     End Sub
 
@@ -166,7 +150,7 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Assert.Equal({Done}, msg.Messages)
                    Assert.Equal({"13-1234-01-A-A|コウ商店|大阪市１－２|06-11|出光興産（株）|供給所|三者|False",
                                  "13-1234-02-B-A|乙石油|京都市|075-22|ＪＸ日鉱日石エネルギー（株）||二者|False"},
-                                Rows("SELECT 登録番号, 名称, 所在地, 電話番号, 系列名, 直近供給先, 二者三者の別, 新旧フラグ FROM t_登録番号一覧 ORDER BY SEQ_登録番号"))
+                                UI.Rows("SELECT 登録番号, 名称, 所在地, 電話番号, 系列名, 直近供給先, 二者三者の別, 新旧フラグ FROM t_登録番号一覧 ORDER BY SEQ_登録番号"))
                End Sub)
     End Sub
 
@@ -179,7 +163,7 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Run(Function(f) f.btnUpload2, msg)
                    Assert.Equal({Done}, msg.Messages)
                    Assert.Equal({"1|山田　太郎|港区１－２|03-1|ＡＢＣ漁協|ﾔﾏﾀﾞ ﾀﾛｳ", "2|鈴木|北区|03-2||ｽｽﾞｷ"},
-                                Rows("SELECT * FROM t_購入者一覧 ORDER BY SEQ_購入者"))
+                                UI.Rows("SELECT * FROM t_購入者一覧 ORDER BY SEQ_購入者"))
                End Sub)
     End Sub
 
@@ -194,7 +178,7 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Run(Function(f) f.btnUpload1, msg)
                    Assert.Equal("このデータは事業所情報ですか？" & vbCr & "登録番号（県コード）の数値が違います。" & vbCr & "ご確認ください。" & vbCr & vbCr &
                                 "エラー行：2行目" & vbCr & vbCr & "作業を中止します。", msg.Messages.Single())
-                   Assert.Empty(Rows("SELECT * FROM t_登録番号一覧"))
+                   Assert.Empty(UI.Rows("SELECT * FROM t_登録番号一覧"))
                End Sub)
     End Sub
 
@@ -207,7 +191,7 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Run(Function(f) f.btnUpload2, msg)
                    Assert.Contains("購入者の氏名が４２文字を越えています。", msg.Messages.Single())
                    Assert.Contains("エラー行：2行目", msg.Messages.Single())
-                   Assert.Empty(Rows("SELECT * FROM t_購入者一覧"))
+                   Assert.Empty(UI.Rows("SELECT * FROM t_購入者一覧"))
                End Sub)
     End Sub
 
@@ -221,7 +205,7 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Run(Function(f) f.btnUpload1, msg)
                    Assert.Equal("新規データ内でダブりがあります。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラーとなった登録番号：" & vbCr &
                                 "　13-1234-01-A" & vbCr & "　13-1234-02-A" & vbCr & vbCr & "作業を中止します。", msg.Messages.Single())
-                   Assert.Empty(Rows("SELECT * FROM t_登録番号一覧"))
+                   Assert.Empty(UI.Rows("SELECT * FROM t_登録番号一覧"))
 
                    Dim good = Csv("Jigyousya-Jouhou.csv", "13-1234-01-A,甲,大阪市,06-1,供給所,三者", "13-1234-02-A,乙,京都市,075-2,供給所,三者")
                    Run(Function(f) f.btnUpload1, New Dialogs(good))
@@ -229,7 +213,7 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Run(Function(f) f.btnUpload1, msg)
                    Assert.Equal("新規と既存のデータとの間に登録番号のダブりがあります。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラーとなった登録番号：" & vbCr &
                                 "　13-1234-01-A" & vbCr & "　13-1234-02-A" & vbCr & vbCr & "作業を中止します。", msg.Messages.Single())
-                   Assert.Equal({"13-1234-01-A-A", "13-1234-02-A-A"}, Rows("SELECT 登録番号 FROM t_登録番号一覧"))
+                   Assert.Equal({"13-1234-01-A-A", "13-1234-02-A-A"}, UI.Rows("SELECT 登録番号 FROM t_登録番号一覧"))
                End Sub)
     End Sub
 
@@ -242,14 +226,14 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Run(Function(f) f.btnUpload2, msg)
                    Assert.Equal("新規データ内でダブりがあります。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラーとなった購入者：" & vbCr &
                                 "　山田" & vbCr & vbCr & "作業を中止します。", msg.Messages.Single())
-                   Assert.Empty(Rows("SELECT * FROM t_購入者一覧"))
+                   Assert.Empty(UI.Rows("SELECT * FROM t_購入者一覧"))
 
                    Dim good = Csv("Kounyusya-Jouhou.csv", "山田,ﾔﾏﾀﾞ,港区,03-1,", "山田,ﾔﾏﾀﾞ,北区,03-1,")
                    Run(Function(f) f.btnUpload2, New Dialogs(good))
                    msg = New Dialogs(good)
                    Run(Function(f) f.btnUpload2, msg)
                    Assert.StartsWith("新規と既存のデータとの間にダブりがあります。", msg.Messages.Single())
-                   Assert.Equal({"港区", "北区"}, Rows("SELECT 所在地 FROM t_購入者一覧 ORDER BY SEQ_購入者"))
+                   Assert.Equal({"港区", "北区"}, UI.Rows("SELECT 所在地 FROM t_購入者一覧 ORDER BY SEQ_購入者"))
                End Sub)
     End Sub
 
@@ -261,9 +245,9 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Dim msg As New Dialogs(OldDb("KOKU-A-DB", Ver1), "No")
                    Run(Function(f) f.btnUpload0, msg)
                    Assert.Equal({"登録番号【13-1111-01】は重複しています。" & vbCr & "このまま続けますか？", "処理を中止します。"}, msg.Messages)
-                   Assert.Equal({"13-1111-01-A"}, Rows("SELECT 登録番号 FROM t_登録番号一覧"))
-                   Assert.Empty(Rows("SELECT * FROM t_購入者一覧"))
-                   Assert.Empty(Rows("SELECT * FROM t_総括表一覧"))
+                   Assert.Equal({"13-1111-01-A"}, UI.Rows("SELECT 登録番号 FROM t_登録番号一覧"))
+                   Assert.Empty(UI.Rows("SELECT * FROM t_購入者一覧"))
+                   Assert.Empty(UI.Rows("SELECT * FROM t_総括表一覧"))
                    Assert.DoesNotContain(DB.TableDefs.Cast(Of DAO.TableDef)(), Function(t) t.Name.StartsWith("ts_"))
                End Sub)
     End Sub
@@ -277,10 +261,10 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Run(Function(f) f.btnUpload3, msg)
                    Assert.Equal({"購入者【甲】は重複しています。" & vbCr & "このまま続けますか？",
                                  "処理を続行します。" & vbCr & "ただし購入者【甲】は追加されません。", Done}, msg.Messages)
-                   Assert.Equal({"1|丁", "2|甲", "3|乙"}, Rows("SELECT SEQ_購入者, 氏名 FROM t_購入者一覧 ORDER BY SEQ_購入者"))
-                   Assert.Equal({"2|3", "9|2"}, Rows("SELECT 日付, SEQ_購入者 FROM [ts_2105_13-1234-06-B] ORDER BY 日付"))
-                   Assert.Equal({"3"}, Rows("SELECT SEQ_購入者 FROM [ts_2105_13-1234-06-B_001]"))
-                   Assert.Equal({"2|1", "3|1"}, Rows("SELECT * FROM t_グループ登録リスト ORDER BY SEQ_購入者"))
+                   Assert.Equal({"1|丁", "2|甲", "3|乙"}, UI.Rows("SELECT SEQ_購入者, 氏名 FROM t_購入者一覧 ORDER BY SEQ_購入者"))
+                   Assert.Equal({"2|3", "9|2"}, UI.Rows("SELECT 日付, SEQ_購入者 FROM [ts_2105_13-1234-06-B] ORDER BY 日付"))
+                   Assert.Equal({"3"}, UI.Rows("SELECT SEQ_購入者 FROM [ts_2105_13-1234-06-B_001]"))
+                   Assert.Equal({"2|1", "3|1"}, UI.Rows("SELECT * FROM t_グループ登録リスト ORDER BY SEQ_購入者"))
                End Sub)
     End Sub
 

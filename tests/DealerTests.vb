@@ -51,16 +51,8 @@ Public Class DealerTests
         combo.SelectedIndex = combo.FindStringExact(item)
     End Sub
 
-    ''' <summary>Clicks the button with the dialogs answered; returns the messages shown.</summary>
-    Private Shared Function Answer(ByVal button As Button, ParamArray answers() As String) As List(Of String)
-        Using d As New Dialogs(answers)
-            UI.Click(button)
-            Return d.Messages
-        End Using
-    End Function
-
     Private Shared Function Row(ByVal number As String) As String
-        Return UI.Query("SELECT 名称 || '|' || 所在地 || '|' || 電話番号 || '|' || 系列名 || '|' || 二者三者の別 || '|' || ifnull(直近供給先, '') || '|' || 新旧フラグ FROM t_登録番号一覧 WHERE 登録番号 = '" & number & "'").Single()
+        Return UI.Rows("SELECT 名称 || '|' || 所在地 || '|' || 電話番号 || '|' || 系列名 || '|' || 二者三者の別 || '|' || ifnull(直近供給先, '') || '|' || 新旧フラグ FROM t_登録番号一覧 WHERE 登録番号 = '" & number & "'").Single()
     End Function
 
     <Fact>
@@ -103,7 +95,7 @@ Public Class DealerTests
                    f.RadioButton2.Checked = True
                    Type(f._TxtDetail_6, "甲商事")
 
-                   Assert.Equal({Added}, Answer(f.CmdNew))
+                   Assert.Equal({Added}, UI.Answer(Sub() UI.Click(f.CmdNew)))
                    Assert.True(f.IsDisposed)
                    Assert.Equal("青木商店|東京都港区|03-1234-5678|コスモ石油（株）|三者|甲商事|0", Row("13-5678-05-A"))
                    Assert.Equal("13-5678-05-A", UI.OpenForm(Of J_List)().grdList(1, 1))
@@ -148,10 +140,10 @@ Public Class DealerTests
                            Type(f._TxtDetail_4, "011")
                            Type(f._TxtDetail_7, "1234")
                        End Sub}
-                   shown.AddRange(Answer(f.CmdNew))
+                   shown.AddRange(UI.Answer(Sub() UI.Click(f.CmdNew)))
                    For Each s In steps
                        s()
-                       shown.AddRange(Answer(f.CmdNew))
+                       shown.AddRange(UI.Answer(Sub() UI.Click(f.CmdNew)))
                    Next
                    Assert.Equal({"登録番号（県コード）" & Fill, "名称" & Fill, "所在地" & Fill, "電話番号" & Fill,
                                  "登録番号（元売コード）" & Fill,
@@ -163,7 +155,7 @@ Public Class DealerTests
                                  "登録番号（業者番号）に番号以外の数値が含まれています。" & vbLf & "ご確認ください",
                                  OneDigit, Digits, Digits & vbLf & "ex) xxxxxxx-ﾌﾞﾗﾝｸ-xxxx",
                                  "登録番号『13-1234-01-A』は既に登録がされています。"}, shown)
-                   Assert.Equal({"13-1234-01-A"}, UI.Query("SELECT 登録番号 FROM t_登録番号一覧"))
+                   Assert.Equal({"13-1234-01-A"}, UI.Rows("SELECT 登録番号 FROM t_登録番号一覧"))
 
                    ' Leaving a box over its limit: 30, 44 and 24 full-width characters.
                    Using d As New Dialogs()
@@ -195,8 +187,8 @@ Public Class DealerTests
                    Assert.Equal("B", f.cmbNisya.Text)
                    f.RadioButton1.Checked = True
                    Assert.Equal({Added, "名称、所在地、電話番号について登録済みのものと異なります。" & vbCr & "登録済みのデータについても更新しますか？",
-                                 "その他の登録番号のデータの更新が完了いたしました。"}, Answer(f.CmdNew, "OK", "Yes"))
-                   Assert.Equal({"山田石油店", "山田石油店", "山田石油店"}, UI.Query("SELECT 名称 FROM t_登録番号一覧"))
+                                 "その他の登録番号のデータの更新が完了いたしました。"}, UI.Answer(Sub() UI.Click(f.CmdNew), "OK", "Yes"))
+                   Assert.Equal({"山田石油店", "山田石油店", "山田石油店"}, UI.Rows("SELECT 名称 FROM t_登録番号一覧"))
                    Assert.Equal("山田石油店|東京都|03-1234-5678|出光興産（株）|二者||0", Row("13-1234-01-B"))
 
                    f = OpenNew()
@@ -206,8 +198,8 @@ Public Class DealerTests
                    Type(f._TxtDetail_3, "東京都港区")
                    Assert.Equal("D", f.cmbNisya.Text)
                    f.RadioButton1.Checked = True
-                   Assert.Equal(2, Answer(f.CmdNew, "OK", "No").Count)
-                   Assert.Equal({"東京都", "東京都", "東京都", "東京都港区"}, UI.Query("SELECT 所在地 FROM t_登録番号一覧 ORDER BY 登録番号"))
+                   Assert.Equal(2, UI.Answer(Sub() UI.Click(f.CmdNew), "OK", "No").Count)
+                   Assert.Equal({"東京都", "東京都", "東京都", "東京都港区"}, UI.Rows("SELECT 所在地 FROM t_登録番号一覧 ORDER BY 登録番号"))
                End Sub)
     End Sub
 
@@ -225,7 +217,7 @@ Public Class DealerTests
                    f.RadioButton3.Checked = True
                    Type(f._TxtDetail_6, "乙商事")
 
-                   Assert.Equal({Confirm, Edited}, Answer(f.CmdUpdate, "Yes"))
+                   Assert.Equal({Confirm, Edited}, UI.Answer(Sub() UI.Click(f.CmdUpdate), "Yes"))
                    Assert.True(f.IsDisposed)
                    Assert.Equal("山田石油店|東京都|0312-34-5678|出光興産（株）|四者|乙商事|0", Row("13-1234-01-A"))
                    Assert.Equal("山田石油店", UI.OpenForm(Of J_List)().grdList(1, 2))
@@ -238,16 +230,16 @@ Public Class DealerTests
                    OpenList(Yamada, Yamada.Replace("-A'", "-B'"))
                    Dim f = OpenEdit("13-1234-01-A")
                    Dim shown As New List(Of String)
-                   shown.AddRange(Answer(f.CmdUpdate, "No"))
+                   shown.AddRange(UI.Answer(Sub() UI.Click(f.CmdUpdate), "No"))
                    Type(f._TxtDetail_2, "")
-                   shown.AddRange(Answer(f.CmdUpdate, "Yes"))
+                   shown.AddRange(UI.Answer(Sub() UI.Click(f.CmdUpdate), "Yes"))
                    Type(f._TxtDetail_2, "山田石油")
                    f.RadioButton2.Checked = True
-                   shown.AddRange(Answer(f.CmdUpdate, "Yes"))
+                   shown.AddRange(UI.Answer(Sub() UI.Click(f.CmdUpdate), "Yes"))
                    f.RadioButton1.Checked = True
                    For Each area In {"0", "031", "012345"}
                        Type(f._TxtDetail_4, area)
-                       shown.AddRange(Answer(f.CmdUpdate, "Yes"))
+                       shown.AddRange(UI.Answer(Sub() UI.Click(f.CmdUpdate), "Yes"))
                    Next
                    Assert.Equal({Confirm, Confirm, "名称" & Fill, Confirm, "直近供給先会社名" & Fill,
                                  Confirm, OneDigit, Confirm, Digits, Confirm, Digits & vbLf & "ex) xxxxxxx-ﾌﾞﾗﾝｸ-xxxx"}, shown)
@@ -256,14 +248,14 @@ Public Class DealerTests
                    Type(f._TxtDetail_4, "012345")
                    Type(f._TxtDetail_9, "")
                    Assert.Equal({Confirm, Edited, "名称、所在地、電話番号についてその他に登録されているデータと異なります。" & vbCr & "その他の登録済みのデータについても更新しますか？"},
-                                Answer(f.CmdUpdate, "Yes", "OK", "Yes"))
-                   Assert.Equal({"012345-5678", "012345-5678"}, UI.Query("SELECT 電話番号 FROM t_登録番号一覧"))
+                                UI.Answer(Sub() UI.Click(f.CmdUpdate), "Yes", "OK", "Yes"))
+                   Assert.Equal({"012345-5678", "012345-5678"}, UI.Rows("SELECT 電話番号 FROM t_登録番号一覧"))
 
                    f = OpenEdit("13-1234-01-B")
                    Assert.Equal({"012345", "", "5678"}, {f._TxtDetail_4.Text, f._TxtDetail_9.Text, f._TxtDetail_10.Text})
                    Type(f._TxtDetail_3, "東京都港区")
-                   Assert.Equal("その他の登録済みデータは更新されませんでした。" & vbLf & "登録番号一覧表へ戻ります", Answer(f.CmdUpdate, "Yes", "OK", "No", "OK").Last())
-                   Assert.Equal({"東京都", "東京都港区"}, UI.Query("SELECT 所在地 FROM t_登録番号一覧 ORDER BY 登録番号"))
+                   Assert.Equal("その他の登録済みデータは更新されませんでした。" & vbLf & "登録番号一覧表へ戻ります", UI.Answer(Sub() UI.Click(f.CmdUpdate), "Yes", "OK", "No", "OK").Last())
+                   Assert.Equal({"東京都", "東京都港区"}, UI.Rows("SELECT 所在地 FROM t_登録番号一覧 ORDER BY 登録番号"))
                End Sub)
     End Sub
 
@@ -278,17 +270,17 @@ Public Class DealerTests
                        UI.Exec("CREATE TABLE [" & t & "_001] (日付 TEXT, 購入数量 INTEGER)")
                        UI.Exec("INSERT INTO [" & t & "] VALUES (1, 10, '" & t & "_001'), (2, 5, NULL)")
                    Next
-                   Dim tables = Function() UI.Query("SELECT name FROM sqlite_master WHERE name LIKE 'ts_%' ORDER BY name")
+                   Dim tables = Function() UI.Rows("SELECT name FROM sqlite_master WHERE name LIKE 'ts_%' ORDER BY name")
                    Dim f = OpenEdit("13-1234-01-A", doubleClick:=True)
                    Dim question = "表示されている登録番号を削除すると" & vbLf & "総括表も一緒に削除されます。" & vbLf & "登録番号を削除してもよろしいですか？"
-                   Assert.Equal({question}, Answer(f.CmdDelete, "No"))
-                   Assert.Equal(6, tables().Count)
-                   Assert.Equal(2, UI.Query("SELECT 登録番号 FROM t_登録番号一覧").Count)
+                   Assert.Equal({question}, UI.Answer(Sub() UI.Click(f.CmdDelete), "No"))
+                   Assert.Equal(6, tables().Length)
+                   Assert.Equal(2, UI.Rows("SELECT 登録番号 FROM t_登録番号一覧").Length)
 
-                   Assert.Equal({question}, Answer(f.CmdDelete, "Yes"))
+                   Assert.Equal({question}, UI.Answer(Sub() UI.Click(f.CmdDelete), "Yes"))
                    Assert.True(f.IsDisposed)
-                   Assert.Equal({"01-0002-05-B"}, UI.Query("SELECT 登録番号 FROM t_登録番号一覧"))
-                   Assert.Equal({"01-0002-05-B"}, UI.Query("SELECT 登録番号 FROM t_総括表一覧"))
+                   Assert.Equal({"01-0002-05-B"}, UI.Rows("SELECT 登録番号 FROM t_登録番号一覧"))
+                   Assert.Equal({"01-0002-05-B"}, UI.Rows("SELECT 登録番号 FROM t_総括表一覧"))
                    Assert.Equal({"ts_2104_01-0002-05-B", "ts_2104_01-0002-05-B_001"}, tables())
                    Assert.Equal(2, UI.OpenForm(Of J_List)().grdList.Rows.Count)
                End Sub)
@@ -305,26 +297,22 @@ Public Class DealerTests
                    Dim before = If(IO.Directory.Exists(pdfs), IO.Directory.GetFiles(pdfs).Length, 0)
                    Dim pages As New List(Of String)
                    Dim numbers As New List(Of String)
-                   Using d As New Dialogs()
-                       d.OnForm(Of J_view)(Sub(v)
-                                               Dim doc = v.Viewer1.Document
-                                               For p = 0 To doc.Pages.Count - 1
-                                                   pages.Add(UI.Texts(doc, p, "tboxPage")(0).Text & "/" & UI.Texts(doc, p, "tboxSouPage")(0).Text)
-                                                   numbers.AddRange(UI.Texts(doc, p, "tboxTouroku").Select(Function(t) t.Text))
-                                               Next
-                                               numbers.Add(UI.Texts(doc, 1, "tboxMeisyou")(0).Text)
-                                               Dim items = v.Viewer1.Toolbar.Items.Cast(Of ToolStripItem)()
-                                               items.First(Function(i) i.Text = "印刷").PerformClick()
-                                               items.Last(Function(i) i.Text = "一覧表に戻る").PerformClick()
-                                           End Sub)
-                       UI.Click(list.CmdPrint)
-                       Assert.Equal(0, d.Pending)
-                   End Using
+                   UI.Modal(Of J_view)(Sub() UI.Click(list.CmdPrint),
+                                       Sub(v)
+                                           Dim doc = v.Viewer1.Document
+                                           For p = 0 To doc.Pages.Count - 1
+                                               pages.Add(UI.Txt(doc, p, "tboxPage")(0) & "/" & UI.Txt(doc, p, "tboxSouPage")(0))
+                                               numbers.AddRange(UI.Txt(doc, p, "tboxTouroku"))
+                                           Next
+                                           numbers.Add(UI.Txt(doc, 1, "tboxMeisyou")(0))
+                                           UI.Tool(v.Viewer1, "印刷")
+                                           UI.Tool(v.Viewer1, "一覧表に戻る")
+                                       End Sub)
                    Assert.Null(UI.OpenForm(Of J_view)())
                    Assert.True(list.Visible)
 
                    Dim sorted = Enumerable.Range(1, 21).Select(Function(i) $"13-{i:0000}-01-A").ToList()
-                   Assert.Equal(sorted, UI.Query("SELECT 登録番号 FROM p_登録番号一覧 ORDER BY [No]"))
+                   Assert.Equal(sorted, UI.Rows("SELECT 登録番号 FROM p_登録番号一覧 ORDER BY [No]"))
                    Assert.Equal({"1/2", "2/2"}, pages)
                    Assert.Equal(sorted.Concat({New String("長"c, 30)}), numbers)
                    ' The print tool sends the document to the default printer (a PDF printer here).

@@ -29,42 +29,21 @@ Public Class DetailTests
         Return hyou
     End Function
 
-    ''' <summary>Clicks a button with its message boxes answered; returns their texts. Inside a modal
-    ''' form's action the outer Dialogs' timer is busy (Mono fires no timer re-entrantly), so each
-    ''' click answers through its own.</summary>
+    ''' <summary>Clicks a button as a mouse does, with its message boxes answered; returns their texts.</summary>
     Private Shared Function Click(ByVal b As Button, ParamArray answers() As String) As List(Of String)
-        Using d As New Dialogs(answers)
-            b.Focus()   ' as a mouse click does: the control left first gets its Leave / LostFocus
-            UI.Click(b)
-            Return d.Messages
-        End Using
+        Return UI.Answer(Sub()
+                             b.Focus()   ' the control left first gets its Leave / LostFocus
+                             UI.Click(b)
+                         End Sub, answers)
     End Function
 
-    ''' <summary>Runs open (answering the message boxes before the form) and act on the modal form T it
-    ''' shows, closes T if act left it open; a failure inside is thrown after the dialog.</summary>
-    Private Shared Function Modal(Of T As Form)(ByVal answers() As String, ByVal open As Action, ByVal act As Action(Of T)) As List(Of String)
-        Dim failure As Exception = Nothing, shown As Form = Nothing
-        Using d As New Dialogs(answers)
-            d.OnForm(Of T)(Sub(f)
-                               shown = f
-                               Try
-                                   act(f)
-                               Catch ex As Exception
-                                   failure = ex
-                               End Try
-                               If Not f.IsDisposed Then f.Close()
-                           End Sub)
-            open()
-            If shown IsNot Nothing Then shown.Dispose()   ' the program leaves its dialogs undisposed; Mono's finalizer then fails
-            If failure IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, failure)
-            Assert.Equal(0, d.Pending)
-            Return d.Messages
-        End Using
-    End Function
-
-    ''' <summary>The "..." of summary row r (save question Yes, note OK) → S_Meisai, given to act.</summary>
+    ''' <summary>The "..." of summary row r (save question Yes, note OK) → S_Meisai, given to act, then closed.</summary>
     Private Shared Function Meisai(ByVal hyou As S_hyou, ByVal r As Integer, ByVal act As Action(Of S_Meisai)) As List(Of String)
-        Return Modal({"Yes", "OK"}, Sub() UI.ClickCellButton(hyou.grdList, r, 8), act)
+        Return UI.Modal(Of S_Meisai)(Sub() UI.ClickCellButton(hyou.grdList, r, 8),
+                                     Sub(m)
+                                         act(m)
+                                         m.Close()
+                                     End Sub, "Yes", "OK")
     End Function
 
     ''' <summary>Types detail rows "MM/dd,Ｎｏ,数量" from grid row 1 on.</summary>
@@ -77,63 +56,20 @@ Public Class DetailTests
         Next
     End Sub
 
-    ''' <summary>Every row of a query, its fields joined by "|" (NULL as empty).</summary>
-    Private Shared Function Rows(ByVal sql As String) As String()
-        Dim result As New List(Of String)
-        Dim rs = DB.OpenRecordset(sql)
-        Do Until rs.EOF
-            Dim f As New List(Of String)
-            For i = 0 To rs.Fields.Count - 1
-                f.Add(If(IsDBNull(rs.Fields(i).Value), "", CStr(rs.Fields(i).Value)))
-            Next
-            result.Add(String.Join("|", f))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        Return result.ToArray()
-    End Function
-
     Private Shared Function Tables() As String()
-        Return Rows("SELECT name FROM sqlite_master WHERE name LIKE 'ts%' ORDER BY name")
-    End Function
-
-    ''' <summary>Grid cells c0..c1 of row r as text (dates as the grid's own "MM/dd").</summary>
-    Private Shared Function Cells(ByVal g As C1.Win.C1FlexGrid.C1FlexGrid, ByVal r As Integer, ByVal c0 As Integer, ByVal c1 As Integer) As String()
-        Return Enumerable.Range(c0, c1 - c0 + 1).Select(Function(c) If(g(r, c) Is Nothing, "", If(TypeOf g(r, c) Is Date, CDate(g(r, c)).ToString("MM/dd"), CStr(g(r, c))))).ToArray()
-    End Function
-
-    Private Shared Function Txt(ByVal doc As Document.Document, ByVal p As Integer, ByVal name As String) As String()
-        Return UI.Texts(doc, p, name).Select(Function(t) t.Text).ToArray()
-    End Function
-
-    Private Shared Sub Tool(ByVal v As Viewer.Viewer, ByVal caption As String)
-        v.Toolbar.Items.OfType(Of ToolStripButton)().First(Function(b) b.Text = caption).PerformClick()
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>The ids of the printer jobs CUPS lists (all states).</summary>
-    Private Shared Function Jobs() As String()
-        Dim p = Process.Start(New ProcessStartInfo("lpstat", "-W all -o") With {.RedirectStandardOutput = True, .UseShellExecute = False})
-        Dim out = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return out.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Split(" "c)(0)).ToArray()
+        Return UI.Rows("SELECT name FROM sqlite_master WHERE name LIKE 'ts%' ORDER BY name")
     End Function
 
     ''' <summary>Clicks 印刷【４枚複写】 and checks what it does: one print job per copy, the completion
     ''' message, and the documents the viewer goes through, labelled on every page: the four copies,
     ''' then an unlabelled one.</summary>
-    Private Shared Sub FourCopies(ByVal v As Viewer.Viewer)
-        Dim docs As New List(Of Document.Document)
-        Dim canvas = v.Controls.OfType(Of Panel)().First().Controls(0)
-        AddHandler canvas.Invalidated, Sub() If docs.Count = 0 OrElse docs.Last() IsNot v.Document Then docs.Add(v.Document)
-        Dim before = Jobs()
-        Using d As New Dialogs()
-            Tool(v, "印刷【４枚複写】")
-            Assert.Equal({Printed}, d.Messages)
-        End Using
-        Assert.InRange(Jobs().Except(before).Count(), 4, 99)   ' others may print to the same CUPS meanwhile
+    Private Shared Sub CheckFourCopies(ByVal v As Viewer.Viewer)
+        Dim before = UI.Jobs()
+        Dim docs As List(Of Document.Document) = Nothing
+        Assert.Equal({Printed}, UI.Answer(Sub() docs = UI.FourCopies(v)))
+        Assert.Equal(4, UI.Jobs().Except(before).Count())
         Assert.Equal({"（全石協控）", "（県石協控）", "（元売会社控）", "（販売業者控）", ""},
-                     docs.Select(Function(x) Enumerable.Range(0, x.Pages.Count).Select(Function(p) Txt(x, p, "tboxType").Single()).Distinct().Single()))
+                     docs.Select(Function(x) Enumerable.Range(0, x.Pages.Count).Select(Function(p) UI.Txt(x, p, "tboxType").Single()).Distinct().Single()))
     End Sub
 
     ' ---- E1 ----
@@ -149,8 +85,8 @@ Public Class DetailTests
                                                   UI.Edit(m.grdList, 2, 1, "04/07")
                                                   UI.Pick(m.grdList, 2, 3, "乙川二郎")
                                                   UI.Edit(m.grdList, 2, 6, "100")
-                                                  Assert.Equal({"1", "04/05", "1", "甲野一郎", "Ａ町１", "0001", "200"}, Cells(m.grdList, 1, 0, 6))
-                                                  Assert.Equal({"2", "04/07", "2", "乙川二郎", "Ｂ町２", "0002", "100"}, Cells(m.grdList, 2, 0, 6))
+                                                  Assert.Equal({"1", "04/05", "1", "甲野一郎", "Ａ町１", "0001", "200"}, UI.Cells(m.grdList, 1, 0, 6))
+                                                  Assert.Equal({"2", "04/07", "2", "乙川二郎", "Ｂ町２", "0002", "100"}, UI.Cells(m.grdList, 2, 0, 6))
                                                   Assert.Equal({"300", "2"}, {m.LblKei.Text, m.lblTourokuKensuu.Text})
                                                   Assert.Equal({"明細を保存してもよろしいですか？", Saved}, Click(m.CmdSave, "Yes", "OK"))
                                                   Assert.Equal(Detail1, m.lblTable.Text)
@@ -160,10 +96,10 @@ Public Class DetailTests
                    Assert.Equal({"明細の作成を行なう前に現在の内容を保存します。" & vbCr & "よろしいですか",
                                  "販売業者氏名、及び住所は、明細用に修正が可能になっています。" & vbCr & "必要に応じて修正をしてご利用ください。"}, seen)
                    Dim y = Date.Today.Year & "/04/0"
-                   Assert.Equal({y & "5|1|甲野一郎|Ａ町１|0001|200", y & "7|2|乙川二郎|Ｂ町２|0002|100"}, Rows("SELECT * FROM [" & Detail1 & "]"))
-                   Assert.Equal({"300", "あり", Detail1, "甲野一郎", "Ａ町１"}, Cells(hyou.grdList, 1, 7, 11))
-                   Assert.Equal({"1"}, Rows("SELECT 明細 FROM t_総括表一覧"))
-                   Assert.Equal("5|1|甲野一郎|Ａ町１|0001|漁協|300||||", Rows("SELECT * FROM [ts_0304_13-1234-01-A]").Single())
+                   Assert.Equal({y & "5|1|甲野一郎|Ａ町１|0001|200", y & "7|2|乙川二郎|Ｂ町２|0002|100"}, UI.Rows("SELECT * FROM [" & Detail1 & "]"))
+                   Assert.Equal({"300", "あり", Detail1, "甲野一郎", "Ａ町１"}, UI.Cells(hyou.grdList, 1, 7, 11))
+                   Assert.Equal({"1"}, UI.Rows("SELECT 明細 FROM t_総括表一覧"))
+                   Assert.Equal("5|1|甲野一郎|Ａ町１|0001|漁協|300||||", UI.Rows("SELECT * FROM [ts_0304_13-1234-01-A]").Single())
                End Sub)
     End Sub
 
@@ -194,7 +130,7 @@ Public Class DetailTests
                                        Assert.Equal({Ask, Differ, Saved}, Click(m.CmdSave, "Yes", "Yes"))
                                        Assert.Equal({Detail1, "250"}, {m.lblTable.Text, m.lblSoukatukei.Text})
                                    End Sub)
-                   Assert.Equal({"250", "あり"}, Cells(hyou.grdList, 1, 7, 8))
+                   Assert.Equal({"250", "あり"}, UI.Cells(hyou.grdList, 1, 7, 8))
                    Assert.Equal("250", hyou.LblKei.Text)
                End Sub)
     End Sub
@@ -207,7 +143,7 @@ Public Class DetailTests
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
                                        Enter(m.grdList, "04/05,1,200")
-                                       Dim seen = Modal(Of S_Meisai2)({"Yes", "OK"}, Sub() UI.Click(m.CmdAll),
+                                       Dim seen = UI.Modal(Of S_Meisai2)(Sub() UI.Click(m.CmdAll),
                                            Sub(b)
                                                b.CmbKounyu.SelectedItem = "乙川二郎"
                                                Application.DoEvents()
@@ -221,16 +157,16 @@ Public Class DetailTests
                                                Assert.Equal({"データを保存しますか", Saved}, Click(b.CmdSave, "Yes", "OK"))
                                                Click(b.cmdReturn, "Yes")
                                                Assert.False(b.Visible)
-                                           End Sub)
+                                           End Sub, "Yes", "OK")
                                        Assert.Equal("データの保存が完了しました。" & vbLf & "一括入力画面へと移動します。", seen.Last())
                                        Assert.Equal(5, m.grdList.Rows.Count)
-                                       Assert.Equal({"2", "04/10", "2", "乙川二郎", "Ｂ町２", "0002", "30"}, Cells(m.grdList, 2, 0, 6))
+                                       Assert.Equal({"2", "04/10", "2", "乙川二郎", "Ｂ町２", "0002", "30"}, UI.Cells(m.grdList, 2, 0, 6))
                                        Assert.Equal({"300", "3", Detail1}, {m.LblKei.Text, m.lblTourokuKensuu.Text, m.lblTable.Text})
                                    End Sub)
                    Dim y = Date.Today.Year & "/04/"
                    Assert.Equal({y & "05|1|甲野一郎|200", y & "10|2|乙川二郎|30", y & "12|2|乙川二郎|70"},
-                                Rows("SELECT 日付, SEQ_購入者, 氏名, 購入数量 FROM [" & Detail1 & "]"))
-                   Assert.Equal({"あり", Detail1}, Cells(hyou.grdList, 1, 8, 9))
+                                UI.Rows("SELECT 日付, SEQ_購入者, 氏名, 購入数量 FROM [" & Detail1 & "]"))
+                   Assert.Equal({"あり", Detail1}, UI.Cells(hyou.grdList, 1, 8, 9))
                End Sub)
     End Sub
 
@@ -240,12 +176,12 @@ Public Class DetailTests
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
                                        Enter(m.grdList, "04/05,2,300")
-                                       Modal(Of S_Meisai2)({"Yes", "OK"}, Sub() UI.Click(m.CmdAll),
+                                       UI.Modal(Of S_Meisai2)(Sub() UI.Click(m.CmdAll),
                                            Sub(b)
                                                Dim g = b.grdList
                                                b.CmbKounyu.SelectedItem = "乙川二郎"
                                                Application.DoEvents()
-                                               Assert.Equal({"1", "04/05", "300"}, Cells(g, 1, 0, 2))
+                                               Assert.Equal({"1", "04/05", "300"}, UI.Cells(g, 1, 0, 2))
                                                UI.Edit(g, 2, 1, "04/09")
                                                Assert.Equal("購入数量が未入力です。" & vbLf & "必ず入力をしてください。", Click(b.CmdSave, "Yes").Last())
                                                Using d As New Dialogs()
@@ -259,12 +195,13 @@ Public Class DetailTests
                                                UI.ClickHeader(g, 1)
                                                Assert.Equal({"3", "1", "2"}, {g(1, 0), g(2, 0), g(3, 0)}.Select(Function(v) CStr(v)))
                                                UI.Edit(g, 1, 2, "25")
-                                               Assert.Equal({"1", "04/01", "25"}, Cells(g, 1, 0, 2))
+                                               Assert.Equal({"1", "04/01", "25"}, UI.Cells(g, 1, 0, 2))
                                                Assert.Equal("375", b.LblKei.Text)
                                                Click(b.CmdSave, "Yes", "OK")
-                                           End Sub)
+                                               b.Close()
+                                           End Sub, "Yes", "OK")
                                    End Sub)
-                   Assert.Equal({"04/01|25", "04/05|300", "04/09|50"}, Rows("SELECT substr(日付, 6), 購入数量 FROM [" & Detail1 & "] ORDER BY 日付"))
+                   Assert.Equal({"04/01|25", "04/05|300", "04/09|50"}, UI.Rows("SELECT substr(日付, 6), 購入数量 FROM [" & Detail1 & "] ORDER BY 日付"))
                End Sub)
     End Sub
 
@@ -279,7 +216,7 @@ Public Class DetailTests
                                        Click(m.CmdSave, "Yes", "OK")
                                    End Sub)
                    Meisai(hyou, 1, Sub(m)
-                                       Assert.Equal({Detail1, "1", "04/05", "300"}, {m.lblTable.Text}.Concat(Cells(m.grdList, 1, 0, 1)).Concat({CStr(m.grdList(1, 6))}))
+                                       Assert.Equal({Detail1, "1", "04/05", "300"}, {m.lblTable.Text}.Concat(UI.Cells(m.grdList, 1, 0, 1)).Concat({CStr(m.grdList(1, 6))}))
                                        Click(m.CmdMeisaiDelete, "No")
                                        Assert.True(m.Visible)
                                        Assert.Equal({"明細表を削除します。よろしいですか？", "削除を続けます。" & vbCr & "削除後、必ず保存をしてください。"},
@@ -287,7 +224,7 @@ Public Class DetailTests
                                        Assert.False(m.Visible)
                                    End Sub)
                    Assert.Equal({"ts_0304_13-1234-01-A"}, Tables())
-                   Assert.Equal({"300", "", "", "", ""}, Cells(hyou.grdList, 1, 7, 11))
+                   Assert.Equal({"300", "", "", "", ""}, UI.Cells(hyou.grdList, 1, 7, 11))
                End Sub)
     End Sub
 
@@ -302,7 +239,7 @@ Public Class DetailTests
                    hyou.grdList.Select(1, 1)
                    Const Ask = "削除される行のデータには明細が含まれています。" & vbCr & "このまま削除を続けますと元に戻すことはできません。" & vbCr & "処理を続けますか？"
                    Assert.Equal({"選択されたデータを削除してもよろしいですか？", Ask, "削除を中止します。"}, Click(hyou.CmdDelete, "Yes", "No"))
-                   Assert.Equal({"あり", Detail1}, Cells(hyou.grdList, 1, 8, 9))
+                   Assert.Equal({"あり", Detail1}, UI.Cells(hyou.grdList, 1, 8, 9))
                    Assert.Equal(2, Tables().Length)
                    Assert.Equal(Ask, Click(hyou.CmdDelete, "Yes", "Yes", "OK")(1))
                    Assert.Equal(2, hyou.grdList.Rows.Count)
@@ -320,27 +257,27 @@ Public Class DetailTests
                    Meisai(hyou, 1, Sub(m)
                                        Enter(m.grdList, Enumerable.Range(1, 12).Select(Function(i) String.Format("04/{0:00},{1},{2}", i, (i Mod 2) + 1, i * 10)).ToArray())
                                        Dim doc As Document.Document = Nothing
-                                       Modal(Of S_MeisaiView)({}, Sub() UI.Click(m.CmdPrint),
+                                       UI.Modal(Of S_MeisaiView)(Sub() UI.Click(m.CmdPrint),
                                            Sub(v)
                                                doc = v.Viewer1.Document
-                                               FourCopies(v.Viewer1)
-                                               Tool(v.Viewer1, "一覧表に戻る")
+                                               CheckFourCopies(v.Viewer1)
+                                               UI.Tool(v.Viewer1, "一覧表に戻る")
                                                Assert.False(v.Visible)
                                            End Sub)
                                        Assert.Equal(2, doc.Pages.Count)
-                                       Assert.Equal({"　平成０３年０４月０５日", "Ａ町１", "甲野一郎"}, {"tboxMonth", "tboxHAddress", "tboxHName"}.Select(Function(n) Txt(doc, 0, n).Single()))
-                                       Assert.Equal(Enumerable.Range(1, 11).Select(Function(i) "04/" & i.ToString("00")), Txt(doc, 0, "tboxDay"))
-                                       Assert.Equal({"乙川二郎", "甲野一郎"}, Txt(doc, 0, "tboxName").Take(2))
-                                       Assert.Equal({"120", ""}, Txt(doc, 1, "tboxSuu").Take(2))
-                                       Assert.Equal({"1", "2", "2", "2"}, {Txt(doc, 0, "tboxPage")(0), Txt(doc, 0, "tboxSouPage")(0), Txt(doc, 1, "tboxPage")(0), Txt(doc, 1, "tboxSouPage")(0)})
+                                       Assert.Equal({"　平成０３年０４月０５日", "Ａ町１", "甲野一郎"}, {"tboxMonth", "tboxHAddress", "tboxHName"}.Select(Function(n) UI.Txt(doc, 0, n).Single()))
+                                       Assert.Equal(Enumerable.Range(1, 11).Select(Function(i) "04/" & i.ToString("00")), UI.Txt(doc, 0, "tboxDay"))
+                                       Assert.Equal({"乙川二郎", "甲野一郎"}, UI.Txt(doc, 0, "tboxName").Take(2))
+                                       Assert.Equal({"120", ""}, UI.Txt(doc, 1, "tboxSuu").Take(2))
+                                       Assert.Equal({"1", "2", "2", "2"}, {UI.Txt(doc, 0, "tboxPage")(0), UI.Txt(doc, 0, "tboxSouPage")(0), UI.Txt(doc, 1, "tboxPage")(0), UI.Txt(doc, 1, "tboxSouPage")(0)})
                                        Assert.False(UI.Texts(doc, 0, "tboxSoukei").Single().Visible)
                                        Assert.True(UI.Texts(doc, 1, "tboxSoukei").Single().Visible)
-                                       Assert.Equal("780", Txt(doc, 1, "tboxSoukei").Single())
+                                       Assert.Equal("780", UI.Txt(doc, 1, "tboxSoukei").Single())
                                    End Sub)
-                   Dim p = Rows("SELECT * FROM p_明細 ORDER BY [Print SEQ]")
+                   Dim p = UI.Rows("SELECT * FROM p_明細 ORDER BY [Print SEQ]")
                    Assert.Equal(22, p.Length)
                    Assert.Equal({"1|04/01|乙川二郎|Ｂ町２|0002|10", "12|04/12|甲野一郎|Ａ町１|0001|120", "13|||||"}, {p(0), p(11), p(12)})
-                   Assert.Equal({"　平成０３年０４月０５日|Ａ町１|甲野一郎"}, Rows("SELECT * FROM p_明細ヘッダ"))
+                   Assert.Equal({"　平成０３年０４月０５日|Ａ町１|甲野一郎"}, UI.Rows("SELECT * FROM p_明細ヘッダ"))
                End Sub)
     End Sub
 
@@ -360,28 +297,29 @@ Public Class DetailTests
                    Dim list = UI.OpenForm(Of S_print)()
                    list.ListView1.Items(0).Selected = True
                    Dim doc As Document.Document = Nothing
-                   Modal(Of S_view2)({}, Sub() UI.Click(list.CmdPrint),
+                   UI.Modal(Of S_view2)(Sub() UI.Click(list.CmdPrint),
                        Sub(v2)
-                           Modal(Of S_print2)({}, Sub() Tool(v2.Viewer1, "明細を表示"),
+                           UI.Modal(Of S_print2)(Sub() UI.Tool(v2.Viewer1, "明細を表示"),
                                Sub(p2)
                                    Assert.Equal({"5", "甲野一郎", "300", Detail1, "Ａ町１", "甲野商店"},
                                                 p2.ListView1.Items.Cast(Of ListViewItem).Single().SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
                                    Assert.Equal({"印刷する明細を選択してください。"}, Click(p2.btnPreview))
                                    p2.ListView1.Items(0).Selected = True
-                                   Modal(Of S_view3)({}, Sub() UI.Click(p2.btnPreview),
+                                   UI.Modal(Of S_view3)(Sub() UI.Click(p2.btnPreview),
                                        Sub(v3)
                                            doc = v3.Viewer1.Document
-                                           FourCopies(v3.Viewer1)
-                                           Tool(v3.Viewer1, "閉じる")
+                                           CheckFourCopies(v3.Viewer1)
+                                           UI.Tool(v3.Viewer1, "閉じる")
                                        End Sub)
                                    UI.Click(p2.btnReturn)
                                End Sub)
+                           v2.Close()
                        End Sub)
                    Assert.Equal(1, doc.Pages.Count)
-                   Assert.Equal({"平成３年４月５日", "Ａ町１", "甲野商店"}, {"tboxMonth", "tboxHAddress", "tboxHName"}.Select(Function(n) Txt(doc, 0, n).Single()))
-                   Assert.Equal({"04/03", "04/05", ""}, Txt(doc, 0, "tboxDay").Take(3))
-                   Assert.Equal({"200", "100", ""}, Txt(doc, 0, "tboxSuu").Take(3))
-                   Assert.Equal("300", Txt(doc, 0, "tboxSoukei").Single())
+                   Assert.Equal({"平成３年４月５日", "Ａ町１", "甲野商店"}, {"tboxMonth", "tboxHAddress", "tboxHName"}.Select(Function(n) UI.Txt(doc, 0, n).Single()))
+                   Assert.Equal({"04/03", "04/05", ""}, UI.Txt(doc, 0, "tboxDay").Take(3))
+                   Assert.Equal({"200", "100", ""}, UI.Txt(doc, 0, "tboxSuu").Take(3))
+                   Assert.Equal("300", UI.Txt(doc, 0, "tboxSoukei").Single())
                    Assert.True(UI.Texts(doc, 0, "tboxSoukei").Single().Visible)
                End Sub)
     End Sub
@@ -394,19 +332,19 @@ Public Class DetailTests
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
                                        Enter(m.grdList, "04/05,2,100", "04/06,1,100", "04/07,2,100")
-                                       Dim seen = Modal(Of S_Group1)({"Yes"}, Sub() UI.Click(m.btnGroup),
+                                       Dim seen = UI.Modal(Of S_Group1)(Sub() UI.Click(m.btnGroup),
                                            Sub(g)
                                                Assert.Equal({"2:乙川二郎", "1:甲野一郎"}, g.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ":" & i.SubItems(1).Text))
                                                g.tboxGroup.Text = "春組"
                                                UI.Click(g.btnCheck)
                                                Assert.Equal({"新規グループの登録が完了しました。" & vbCr & "総括表に戻ります。"}, Click(g.btnOK))
                                                Assert.False(g.Visible)
-                                           End Sub)
+                                           End Sub, "Yes")
                                        Assert.Equal({"明細表に記載されている購入者を新規のグループとして登録しますか？"}, seen)
                                        Assert.Equal({"", "春組"}, m.CmbGroup.Items.Cast(Of String))
                                    End Sub)
-                   Assert.Equal({"1|春組|0"}, Rows("SELECT * FROM t_グループ一覧"))
-                   Assert.Equal({"2|1", "1|1"}, Rows("SELECT * FROM t_グループ登録リスト"))
+                   Assert.Equal({"1|春組|0"}, UI.Rows("SELECT * FROM t_グループ一覧"))
+                   Assert.Equal({"2|1", "1|1"}, UI.Rows("SELECT * FROM t_グループ登録リスト"))
                End Sub)
     End Sub
 
@@ -419,7 +357,7 @@ Public Class DetailTests
                                        Assert.Equal({"明細表に購入者が入力されていないため、グループ一括登録は使用できません"}, Click(m.btnGroup))
                                        Enter(m.grdList, "04/05,1,300")
                                        Click(m.btnGroup, "No")
-                                       Modal(Of S_Group1)({"Yes"}, Sub() UI.Click(m.btnGroup),
+                                       UI.Modal(Of S_Group1)(Sub() UI.Click(m.btnGroup),
                                            Sub(g)
                                                Assert.Equal({"新規グループ名が入力されていません。" & vbCr & "処理を終了します。"}, Click(g.btnOK))
                                                g.tboxGroup.Text = "秋組"
@@ -428,10 +366,10 @@ Public Class DetailTests
                                                g.ListView1.Items(0).Checked = True
                                                Assert.Equal({"このグループ名は、既に登録してあります。" & vbCr & "名前を変更してください。"}, Click(g.btnOK))
                                                UI.Click(g.btnCancel)
-                                           End Sub)
+                                           End Sub, "Yes")
                                    End Sub)
-                   Assert.Equal({"春組"}, Rows("SELECT グループ名 FROM t_グループ一覧"))
-                   Assert.Empty(Rows("SELECT * FROM t_グループ登録リスト"))
+                   Assert.Equal({"春組"}, UI.Rows("SELECT グループ名 FROM t_グループ一覧"))
+                   Assert.Empty(UI.Rows("SELECT * FROM t_グループ登録リスト"))
                End Sub)
     End Sub
 

@@ -58,16 +58,16 @@ Friend Module UI
         DB.Execute(sql)
     End Sub
 
-    ''' <summary>The first column of every row the query returns, as strings.</summary>
-    Public Function Query(ByVal sql As String) As List(Of String)
+    ''' <summary>Every row the query returns, its fields joined by "|" (NULL as empty).</summary>
+    Public Function Rows(ByVal sql As String) As String()
         Dim result As New List(Of String)
         Dim rs = DB.OpenRecordset(sql)
         Do Until rs.EOF
-            result.Add(If(IsDBNull(rs.Fields(0).Value), "", CStr(rs.Fields(0).Value)))
+            result.Add(String.Join("|", Enumerable.Range(0, rs.Fields.Count).Select(Function(i) If(IsDBNull(rs.Fields(i).Value), "", CStr(rs.Fields(i).Value)))))
             rs.MoveNext()
         Loop
         rs.Close()
-        Return result
+        Return result.ToArray()
     End Function
 
     Public Function OpenForm(Of T As Form)() As T
@@ -78,6 +78,36 @@ Friend Module UI
         button.PerformClick()
         Application.DoEvents()
     End Sub
+
+    ''' <summary>Runs a user action with its message boxes answered (see Dialogs); the messages shown.</summary>
+    Public Function Answer(ByVal action As Action, ParamArray answers() As String) As List(Of String)
+        Using d As New Dialogs(answers)
+            action()
+            Return d.Messages
+        End Using
+    End Function
+
+    ''' <summary>Runs open, which shows the modal form T, and act on T, which closes it; answers go to the
+    ''' message boxes before and during act. The messages shown; a failure in act is thrown after T.</summary>
+    Public Function Modal(Of T As Form)(ByVal open As Action, ByVal act As Action(Of T), ParamArray answers() As String) As List(Of String)
+        Dim failure As Exception = Nothing, shown As Form = Nothing
+        Using d As New Dialogs(answers)
+            d.OnForm(Of T)(Sub(f)
+                               shown = f
+                               Try
+                                   act(f)
+                               Catch ex As Exception
+                                   failure = ex
+                                   f.Close()
+                               End Try
+                           End Sub)
+            open()
+            If shown IsNot Nothing Then shown.Dispose()   ' the program leaves its dialogs undisposed; Mono's finalizer then fails
+            If failure IsNot Nothing Then Throw New Exception("in " & GetType(T).Name, failure)
+            Assert.Equal(0, d.Pending)
+            Return d.Messages
+        End Using
+    End Function
 
     ' A user's grid actions, through the grid's own editor and mouse handling.
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
@@ -119,9 +149,41 @@ Friend Module UI
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Cells c0 to c1 of grid row r as text (dates as the grid's own "MM/dd").</summary>
+    Public Function Cells(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal r As Integer, ByVal c0 As Integer, ByVal c1 As Integer) As String()
+        Return Enumerable.Range(c0, c1 - c0 + 1).Select(Function(c) If(grid(r, c) Is Nothing, "", If(TypeOf grid(r, c) Is Date, CDate(grid(r, c)).ToString("MM/dd"), CStr(grid(r, c))))).ToArray()
+    End Function
+
     ''' <summary>The boxes named name that page p of a report document shows.</summary>
     Public Function Texts(ByVal doc As DataDynamics.ActiveReports.Document.Document, ByVal p As Integer, ByVal name As String) As List(Of DataDynamics.ActiveReports.Document.PageText)
         Return doc.Pages(p).Texts.Where(Function(t) t.Name = name).ToList()
+    End Function
+
+    ''' <summary>The texts of those boxes.</summary>
+    Public Function Txt(ByVal doc As DataDynamics.ActiveReports.Document.Document, ByVal p As Integer, ByVal name As String) As String()
+        Return Texts(doc, p, name).Select(Function(t) t.Text).ToArray()
+    End Function
+
+    ''' <summary>Clicks the viewer's toolbar button of that caption.</summary>
+    Public Sub Tool(ByVal v As DataDynamics.ActiveReports.Viewer.Viewer, ByVal caption As String)
+        v.Toolbar.Items.OfType(Of ToolStripButton)().First(Function(b) b.Text = caption).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Clicks 印刷【４枚複写】; each document the viewer showed meanwhile.</summary>
+    Public Function FourCopies(ByVal v As DataDynamics.ActiveReports.Viewer.Viewer) As List(Of DataDynamics.ActiveReports.Document.Document)
+        Dim shown As New List(Of DataDynamics.ActiveReports.Document.Document) From {v.Document}
+        AddHandler v.Controls.OfType(Of Panel)().First().Controls(0).Invalidated, Sub() If shown.Last() IsNot v.Document Then shown.Add(v.Document)
+        Tool(v, "印刷【４枚複写】")
+        Return shown.Skip(1).ToList()
+    End Function
+
+    ''' <summary>The ids of the printer jobs CUPS lists (all states).</summary>
+    Public Function Jobs() As String()
+        Dim p = Process.Start(New ProcessStartInfo("lpstat", "-W all -o") With {.RedirectStandardOutput = True, .UseShellExecute = False})
+        Dim out = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return out.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Split(" "c)(0)).ToArray()
     End Function
 
     Private Sub CloseAll()

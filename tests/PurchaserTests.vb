@@ -8,22 +8,6 @@ Public Class PurchaserTests
     Private Const Wrong = "電話番号の桁数があっておりません。" & vbLf & "正しく入力してください。"
     Private Const Mobile = "電話番号の桁数があっておりません。" & vbLf & "携帯電話の場合は以下の例のように入力ください。" & vbLf & "例）XXX-YYYY-ZZZZ"
 
-    ''' <summary>Every row of a query, its fields joined by "|" (NULL as empty).</summary>
-    Private Shared Function Rows(sql As String) As String()
-        Dim result As New List(Of String)
-        Dim rs = DB.OpenRecordset(sql)
-        Do Until rs.EOF
-            Dim f As New List(Of String)
-            For i = 0 To rs.Fields.Count - 1
-                f.Add(If(IsDBNull(rs.Fields(i).Value), "", CStr(rs.Fields(i).Value)))
-            Next
-            result.Add(String.Join("|", f))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        Return result.ToArray()
-    End Function
-
     ''' <summary>Types texts into boxes 1 to 7: 氏名, 所在地, 市外局番, 組合名, 局番, 番号, フリガナ.</summary>
     Private Shared Sub Fill(boxes As TextBoxArray, ParamArray texts() As String)
         For i = 0 To texts.Length - 1
@@ -34,23 +18,6 @@ Public Class PurchaserTests
     ''' <summary>The items of a group list as "番号:名前", with "*" for a checked one.</summary>
     Private Shared Function Items(list As ListView) As String()
         Return list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & ":" & i.SubItems(1).Text & If(i.Checked, "*", "")).ToArray()
-    End Function
-
-    ''' <summary>Opens a modal form with open() and runs act on it (each modal level needs its own Dialogs).</summary>
-    Private Shared Sub Modal(Of T As Form)(open As Action, act As Action(Of T))
-        Using d As New Dialogs()
-            d.OnForm(Of T)(act)
-            open()
-            Assert.Equal(0, d.Pending)
-        End Using
-    End Sub
-
-    ''' <summary>Runs a user action with its message boxes answered; the messages shown.</summary>
-    Private Shared Function Answer(action As Action, ParamArray answers() As String) As List(Of String)
-        Using d As New Dialogs(answers)
-            action()
-            Return d.Messages
-        End Using
     End Function
 
     ''' <summary>MainMenu → K_List on a fresh database with two groups and, if asked, a purchaser in group 1.</summary>
@@ -111,15 +78,15 @@ Public Class PurchaserTests
                    Dim form = OpenShinki()
                    Assert.True(form.Visible)
                    Fill(form.TxtDetail, "山田太郎", "東京都港区", "090", "港漁協", "1234", "5678", Kana)
-                   Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
-                                      Sub(g)
-                                          g.ListView1.Items(1).Checked = True
-                                          UI.Click(g.btn_back)
-                                      End Sub)
+                   UI.Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
+                                         Sub(g)
+                                             g.ListView1.Items(1).Checked = True
+                                             UI.Click(g.btn_back)
+                                         End Sub)
                    Assert.Equal({"2:B地区"}, Items(form.ListView1))
-                   Assert.Equal({"新規登録が完了しました。登録番号一覧画面へ戻ります"}, Answer(Sub() UI.Click(form.CmdNew), "OK"))
-                   Assert.Equal({"1|山田太郎|東京都港区|090-1234-5678|港漁協|" & Kana}, Rows("SELECT * FROM t_購入者一覧"))
-                   Assert.Equal({"1|2"}, Rows("SELECT * FROM t_グループ登録リスト"))
+                   Assert.Equal({"新規登録が完了しました。登録番号一覧画面へ戻ります"}, UI.Answer(Sub() UI.Click(form.CmdNew), "OK"))
+                   Assert.Equal({"1|山田太郎|東京都港区|090-1234-5678|港漁協|" & Kana}, UI.Rows("SELECT * FROM t_購入者一覧"))
+                   Assert.Equal({"1|2"}, UI.Rows("SELECT * FROM t_グループ登録リスト"))
                    Assert.True(form.IsDisposed)
                    Dim list = UI.OpenForm(Of K_List)()
                    Assert.True(list.Visible)
@@ -135,16 +102,16 @@ Public Class PurchaserTests
                                 Enumerable.Range(0, 8).Select(Function(i) form.TxtDetail(CShort(i)).Text).ToArray())
                    Assert.Equal({"1:A地区"}, Items(form.ListView1))
                    Fill(form.TxtDetail, "山田花子", "東京都港区芝", "0460", "", "1", "2345")
-                   Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
-                                      Sub(g)
-                                          g.ListView1.Items(0).Checked = False
-                                          g.ListView1.Items(1).Checked = True
-                                          UI.Click(g.btn_back)
-                                      End Sub)
+                   UI.Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
+                                         Sub(g)
+                                             g.ListView1.Items(0).Checked = False
+                                             g.ListView1.Items(1).Checked = True
+                                             UI.Click(g.btn_back)
+                                         End Sub)
                    Assert.Equal({"表示されている購入者の内容を修正します。" & vbLf & "よろしいですか？",
-                                 "購入者情報の修正が終了しました。" & vbCr & "購入者一覧に戻ります。"}, Answer(Sub() UI.Click(form.CmdUpdate), "Yes", "OK"))
-                   Assert.Equal({"1|山田花子|東京都港区芝|0460-1-2345||" & Kana}, Rows("SELECT * FROM t_購入者一覧"))
-                   Assert.Equal({"1|2"}, Rows("SELECT * FROM t_グループ登録リスト"))
+                                 "購入者情報の修正が終了しました。" & vbCr & "購入者一覧に戻ります。"}, UI.Answer(Sub() UI.Click(form.CmdUpdate), "Yes", "OK"))
+                   Assert.Equal({"1|山田花子|東京都港区芝|0460-1-2345||" & Kana}, UI.Rows("SELECT * FROM t_購入者一覧"))
+                   Assert.Equal({"1|2"}, UI.Rows("SELECT * FROM t_グループ登録リスト"))
                    Assert.True(form.IsDisposed)
                    Assert.Equal("山田花子", UI.OpenForm(Of K_List)().grdList(1, 1))
                End Sub)
@@ -156,12 +123,12 @@ Public Class PurchaserTests
                    Dim form = OpenSyusei()
                    UI.Exec("INSERT INTO t_購入者一覧 (氏名, 所在地, 電話番号, フリガナ) VALUES ('青木花子', '札幌市', '011-234-5678', 'ｱｵｷ')")
                    UI.Exec("INSERT INTO t_グループ登録リスト VALUES (2, 1), (1, 2)")
-                   Assert.Equal({"表示されている購入者を削除してもよろしいですか？"}, Answer(Sub() UI.Click(form.CmdDelete), "No"))
+                   Assert.Equal({"表示されている購入者を削除してもよろしいですか？"}, UI.Answer(Sub() UI.Click(form.CmdDelete), "No"))
                    Assert.False(form.IsDisposed)
-                   Assert.Equal(2, UI.Query("SELECT 氏名 FROM t_購入者一覧").Count)
-                   Answer(Sub() UI.Click(form.CmdDelete), "Yes")
-                   Assert.Equal({"青木花子"}, UI.Query("SELECT 氏名 FROM t_購入者一覧"))
-                   Assert.Equal({"2|1"}, Rows("SELECT * FROM t_グループ登録リスト"))
+                   Assert.Equal(2, UI.Rows("SELECT 氏名 FROM t_購入者一覧").Length)
+                   UI.Answer(Sub() UI.Click(form.CmdDelete), "Yes")
+                   Assert.Equal({"青木花子"}, UI.Rows("SELECT 氏名 FROM t_購入者一覧"))
+                   Assert.Equal({"2|1"}, UI.Rows("SELECT * FROM t_グループ登録リスト"))
                    Assert.True(form.IsDisposed)
                    Dim grid = UI.OpenForm(Of K_List)().grdList
                    Assert.Equal(2, grid.Rows.Count)
@@ -181,24 +148,24 @@ Public Class PurchaserTests
                    Next
                    UI.Exec("INSERT INTO p_購入者一覧 (SEQ_購入者, 氏名) VALUES (99, '前回の行')")
                    Dim doc As DataDynamics.ActiveReports.Document.Document = Nothing, tools As String() = Nothing
-                   Modal(Of K_view)(Sub() UI.Click(list.CmdPrint),
-                                    Sub(v)
-                                        doc = v.Viewer1.Document
-                                        tools = v.Viewer1.Toolbar.Items.OfType(Of ToolStripButton)().Select(Function(b) b.Text).ToArray()
-                                        v.Viewer1.Toolbar.Items(v.Viewer1.Toolbar.Items.Count - 1).PerformClick()
-                                    End Sub)
+                   UI.Modal(Of K_view)(Sub() UI.Click(list.CmdPrint),
+                                       Sub(v)
+                                           doc = v.Viewer1.Document
+                                           tools = v.Viewer1.Toolbar.Items.OfType(Of ToolStripButton)().Select(Function(b) b.Text).ToArray()
+                                           UI.Tool(v.Viewer1, "一覧表に戻る")
+                                       End Sub)
                    Assert.Equal({"印刷", "一覧表に戻る"}, {tools.First(), tools.Last()})
-                   Dim printed = Rows("SELECT * FROM p_購入者一覧 ORDER BY [Print SEQ]")
+                   Dim printed = UI.Rows("SELECT * FROM p_購入者一覧 ORDER BY [Print SEQ]")
                    Assert.Equal(29, printed.Length)
                    Assert.Equal({"1|1|山田太郎|" & Kana & "|東京都港区|03-1234-5678|港漁協",
                                  "3|3|青木花子|ｱｵｷ|札幌市|011-234-5678|北海道東部地区農林漁業協同組合連合会"}, printed.Take(2))
                    Assert.Equal(2, doc.Pages.Count)
-                   Dim names = UI.Texts(doc, 0, "tboxName").Concat(UI.Texts(doc, 1, "tboxName")).Select(Function(t) t.Text)
+                   Dim names = UI.Txt(doc, 0, "tboxName").Concat(UI.Txt(doc, 1, "tboxName"))
                    Assert.Equal(printed.Select(Function(r) r.Split("|"c)(2)), names)
-                   Assert.Equal({"1", "3"}, UI.Texts(doc, 0, "tboxNo").Take(2).Select(Function(t) t.Text))
+                   Assert.Equal({"1", "3"}, UI.Txt(doc, 0, "tboxNo").Take(2))
                    For p = 0 To 1
-                       Assert.Equal({"購入者一覧", CStr(p + 1), "2"}, {UI.Texts(doc, p, "TextBox1").Single().Text,
-                                    UI.Texts(doc, p, "tboxPage").Single().Text, UI.Texts(doc, p, "tboxSouPage").Single().Text})
+                       Assert.Equal({"購入者一覧", CStr(p + 1), "2"}, {UI.Txt(doc, p, "TextBox1").Single(),
+                                    UI.Txt(doc, p, "tboxPage").Single(), UI.Txt(doc, p, "tboxSouPage").Single()})
                    Next
                    Assert.True(list.Visible)
                End Sub)
@@ -210,12 +177,12 @@ Public Class PurchaserTests
                    Dim form = OpenShinki()
                    Dim shown As String() = Nothing
                    For Each checkIt In {True, False}
-                       Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
-                                          Sub(g)
-                                              shown = Items(g.ListView1)
-                                              g.ListView1.Items(0).Checked = checkIt
-                                              UI.Click(g.btn_back)
-                                          End Sub)
+                       UI.Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
+                                             Sub(g)
+                                                 shown = Items(g.ListView1)
+                                                 g.ListView1.Items(0).Checked = checkIt
+                                                 UI.Click(g.btn_back)
+                                             End Sub)
                        Assert.Equal(If(checkIt, {"1:A地区"}, {}), Items(form.ListView1))
                    Next
                    Assert.Equal({"1:A地区*", "2:B地区"}, shown)
@@ -230,32 +197,32 @@ Public Class PurchaserTests
                    Dim shown As List(Of String) = Nothing, edited As String() = Nothing, back As String() = Nothing
                    Dim editNames As Action(Of K_group0) =
                        Sub(e)
-                           shown = Answer(Sub()
-                                              e.tbox_touroku.Text = "C地区"
-                                              UI.Click(e.btn_touroku)
-                                              e.ListView1.Items(0).Checked = True
-                                              e.tbox_rename.Text = "A地区東"
-                                              UI.Click(e.btn_rename)
-                                              e.ListView1.Items(1).Checked = True
-                                              UI.Click(e.btn_delete)
-                                          End Sub, "Yes", "OK", "Yes", "OK", "Yes", "OK")
+                           shown = UI.Answer(Sub()
+                                                 e.tbox_touroku.Text = "C地区"
+                                                 UI.Click(e.btn_touroku)
+                                                 e.ListView1.Items(0).Checked = True
+                                                 e.tbox_rename.Text = "A地区東"
+                                                 UI.Click(e.btn_rename)
+                                                 e.ListView1.Items(1).Checked = True
+                                                 UI.Click(e.btn_delete)
+                                             End Sub, "Yes", "OK", "Yes", "OK", "Yes", "OK")
                            edited = Items(e.ListView1)
                            UI.Click(e.btn_back)
                        End Sub
-                   Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
-                                      Sub(g)
-                                          g.ListView1.Items(0).Checked = True
-                                          Modal(Of K_group0)(Sub() UI.Click(g.btn_group), editNames)
-                                          back = Items(g.ListView1)
-                                          UI.Click(g.btn_back)
-                                      End Sub)
+                   UI.Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
+                                         Sub(g)
+                                             g.ListView1.Items(0).Checked = True
+                                             UI.Modal(Of K_group0)(Sub() UI.Click(g.btn_group), editNames)
+                                             back = Items(g.ListView1)
+                                             UI.Click(g.btn_back)
+                                         End Sub)
                    Assert.Equal({"グループの登録が完了しました。", "グループ名の変更が完了しました。", "グループの削除が完了しました。"},
                                 {shown(1), shown(3), shown(5)})
                    Assert.Equal({"1:A地区東", "3:C地区"}, edited)
                    Assert.Equal({"1:A地区東*", "3:C地区"}, back)
                    Assert.Equal({"1:A地区東"}, Items(form.ListView1))
-                   Assert.Equal({"1|A地区東|0", "3|C地区|0"}, Rows("SELECT * FROM t_グループ一覧"))
-                   Assert.Equal({"5|1"}, Rows("SELECT * FROM t_グループ登録リスト"))
+                   Assert.Equal({"1|A地区東|0", "3|C地区|0"}, UI.Rows("SELECT * FROM t_グループ一覧"))
+                   Assert.Equal({"5|1"}, UI.Rows("SELECT * FROM t_グループ登録リスト"))
                End Sub)
     End Sub
 
@@ -279,12 +246,12 @@ Public Class PurchaserTests
                                 ({"山田", "港区", "012345", "", "1", "2345"}, Wrong & vbLf & "市外局番６桁の場合は以下の例のように入力ください。" & vbLf & vbLf & "例) XXXXXX-ﾌﾞﾗﾝｸ-YYYY")}
                    For Each c In cases
                        Fill(form.TxtDetail, c.Item1)
-                       Assert.Equal({c.Item2}, Answer(Sub() UI.Click(form.CmdNew), "OK"))
+                       Assert.Equal({c.Item2}, UI.Answer(Sub() UI.Click(form.CmdNew), "OK"))
                    Next
-                   Assert.Empty(Rows("SELECT * FROM t_購入者一覧"))
+                   Assert.Empty(UI.Rows("SELECT * FROM t_購入者一覧"))
                    For Each reply In {"No", "Yes"}
                        Assert.Equal({"新規に入力されたデータもしくは修正されたデータがあった場合" & vbLf & "保存されませんがよろしいですか？" & vbLf & "保存する場合は作成ボタンをクリックしてください。"},
-                                    Answer(Sub() UI.Click(form.cmdReturn), reply))
+                                    UI.Answer(Sub() UI.Click(form.cmdReturn), reply))
                        Assert.Equal(reply = "Yes", form.IsDisposed)
                    Next
                    Assert.True(UI.OpenForm(Of K_List)().Visible)
@@ -305,13 +272,13 @@ Public Class PurchaserTests
                    sheet.TxtYear.Text = "5"
                    sheet.CmbMonth.Text = "04"
                    sheet.TxtInputer.Text = "佐藤"
-                   Answer(Sub()
-                              UI.Click(sheet.CmdOK)
-                              UI.Click(UI.OpenForm(Of S_hyou)().CmdKounyu)
-                          End Sub, "Yes", "No")
+                   UI.Answer(Sub()
+                                 UI.Click(sheet.CmdOK)
+                                 UI.Click(UI.OpenForm(Of S_hyou)().CmdKounyu)
+                             End Sub, "Yes", "No")
                    Dim form = UI.OpenForm(Of K_shinki)()
                    Fill(form.TxtDetail, "甲野", "港区", "03", "", "2345", "6789", "ｱ")
-                   Answer(Sub() UI.Click(form.CmdNew), "OK")
+                   UI.Answer(Sub() UI.Click(form.CmdNew), "OK")
                    Assert.True(form.IsDisposed)
                    Assert.Null(UI.OpenForm(Of K_List)())
                    Dim grid = UI.OpenForm(Of S_hyou)().grdList
@@ -323,9 +290,9 @@ Public Class PurchaserTests
     Public Sub B3_K_syuseiChecksFieldsAndPhoneRulesAndKeepsSixDigitAreaCodes()
         UI.Run(Sub()
                    Dim form = OpenSyusei()
-                   Dim before = Rows("SELECT * FROM t_購入者一覧")
+                   Dim before = UI.Rows("SELECT * FROM t_購入者一覧")
                    Fill(form.TxtDetail, "山田花子")
-                   Answer(Sub() UI.Click(form.CmdUpdate), "No")
+                   UI.Answer(Sub() UI.Click(form.CmdUpdate), "No")
                    Const Required = "が入力されていません。" & vbLf & "購入者情報については氏名、フリガナ、所在地、電話番号は必ず入力してください。"
                    Dim cases = {({"山田", "港区", "03", "", "1234", "5678", ""}, "フリガナ" & Required),
                                 ({"山田", "港区", "", "", "1234", "5678", "ﾔ"}, "電話番号" & Required),
@@ -333,13 +300,13 @@ Public Class PurchaserTests
                                 ({"山田", "港区", "080", "", "123", "5678", "ﾔ"}, Mobile)}
                    For Each c In cases
                        Fill(form.TxtDetail, c.Item1)
-                       Assert.Equal(c.Item2, Answer(Sub() UI.Click(form.CmdUpdate), "Yes", "OK")(1))
+                       Assert.Equal(c.Item2, UI.Answer(Sub() UI.Click(form.CmdUpdate), "Yes", "OK")(1))
                    Next
-                   Assert.Equal(before, Rows("SELECT * FROM t_購入者一覧"))
+                   Assert.Equal(before, UI.Rows("SELECT * FROM t_購入者一覧"))
                    Fill(form.TxtDetail, "山田", "港区", "012345", "", "", "6789", "ﾔ")
-                   Answer(Sub() UI.Click(form.CmdUpdate), "Yes", "OK")
-                   Assert.Equal({"1|山田|港区|012345-6789||ﾔ"}, Rows("SELECT * FROM t_購入者一覧"))
-                   Assert.Equal({"1|1"}, Rows("SELECT * FROM t_グループ登録リスト"))
+                   UI.Answer(Sub() UI.Click(form.CmdUpdate), "Yes", "OK")
+                   Assert.Equal({"1|山田|港区|012345-6789||ﾔ"}, UI.Rows("SELECT * FROM t_購入者一覧"))
+                   Assert.Equal({"1|1"}, UI.Rows("SELECT * FROM t_グループ登録リスト"))
                    form = OpenSyusei(UI.OpenForm(Of K_List)())
                    Assert.Equal({"012345", "", "6789"}, {form.TxtDetail(3).Text, form.TxtDetail(5).Text, form.TxtDetail(6).Text})
                End Sub)
@@ -352,30 +319,30 @@ Public Class PurchaserTests
                    Dim shown As List(Of String) = Nothing
                    Dim editNames As Action(Of K_group0) =
                        Sub(e)
-                           shown = Answer(Sub()
-                                              e.tbox_touroku.Text = "  "
-                                              UI.Click(e.btn_touroku)
-                                              e.tbox_touroku.Text = "A地区"
-                                              UI.Click(e.btn_touroku)
-                                              UI.Click(e.btn_touroku)
-                                              UI.Click(e.btn_rename)
-                                              e.tbox_rename.Text = "C地区"
-                                              UI.Click(e.btn_rename)
-                                              e.ListView1.Items(0).Checked = True
-                                              e.ListView1.Items(1).Checked = True
-                                              UI.Click(e.btn_rename)
-                                              e.ListView1.Items(1).Checked = False
-                                              e.tbox_rename.Text = "B地区"
-                                              UI.Click(e.btn_rename)
-                                              UI.Click(e.btn_delete)
-                                          End Sub, "OK", "No", "OK", "Yes", "OK", "OK", "Yes", "OK", "Yes", "OK", "Yes", "OK", "No", "OK")
+                           shown = UI.Answer(Sub()
+                                                 e.tbox_touroku.Text = "  "
+                                                 UI.Click(e.btn_touroku)
+                                                 e.tbox_touroku.Text = "A地区"
+                                                 UI.Click(e.btn_touroku)
+                                                 UI.Click(e.btn_touroku)
+                                                 UI.Click(e.btn_rename)
+                                                 e.tbox_rename.Text = "C地区"
+                                                 UI.Click(e.btn_rename)
+                                                 e.ListView1.Items(0).Checked = True
+                                                 e.ListView1.Items(1).Checked = True
+                                                 UI.Click(e.btn_rename)
+                                                 e.ListView1.Items(1).Checked = False
+                                                 e.tbox_rename.Text = "B地区"
+                                                 UI.Click(e.btn_rename)
+                                                 UI.Click(e.btn_delete)
+                                             End Sub, "OK", "No", "OK", "Yes", "OK", "OK", "Yes", "OK", "Yes", "OK", "Yes", "OK", "No", "OK")
                            UI.Click(e.btn_back)
                        End Sub
-                   Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
-                                      Sub(g)
-                                          Modal(Of K_group0)(Sub() UI.Click(g.btn_group), editNames)
-                                          UI.Click(g.btn_back)
-                                      End Sub)
+                   UI.Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
+                                         Sub(g)
+                                             UI.Modal(Of K_group0)(Sub() UI.Click(g.btn_group), editNames)
+                                             UI.Click(g.btn_back)
+                                         End Sub)
                    Const Halt = "処理を中止します"
                    Const Taken = "このグループ名は、既に登録されています。"
                    Const Add = "新規登録を開始します。" & vbCr & "よろしいですか？"
@@ -384,7 +351,7 @@ Public Class PurchaserTests
                                  Rename, "変更するグループがチェックされていません。" & vbCr & "処理を終了します。",
                                  Rename, "チェックが複数のグループにされています。" & vbCr & "名前の変更は、１つずつ行なってください。",
                                  Rename, Taken, "削除を開始します。" & vbCr & "よろしいですか？", Halt}, shown)
-                   Assert.Equal({"1|A地区|0", "2|B地区|0"}, Rows("SELECT * FROM t_グループ一覧"))
+                   Assert.Equal({"1|A地区|0", "2|B地区|0"}, UI.Rows("SELECT * FROM t_グループ一覧"))
                End Sub)
     End Sub
 

@@ -9,7 +9,7 @@ Public Class StartTests
                    Dim menu = UI.Start()
                    Assert.Equal("農林漁業用国産Ａ重油　総括表作成支援システム", menu.Text)
                    Assert.True(IO.File.Exists(IO.Path.Combine(UI.AppFolder, "KOKU-A-DB3.mdb")))
-                   Assert.Equal(11, UI.Query("SELECT 元売名 FROM t_元売M").Count)
+                   Assert.Equal(11, UI.Rows("SELECT 元売名 FROM t_元売M").Length)
 
                    UI.Click(menu.CmdData)
                    Dim data = UI.OpenForm(Of F_Main)()

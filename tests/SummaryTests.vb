@@ -1,6 +1,5 @@
 Imports System.Reflection
 Imports C1.Win.C1FlexGrid
-Imports DataDynamics.ActiveReports.Viewer
 Imports KokuA3System
 Imports Doc = DataDynamics.ActiveReports.Document.Document
 
@@ -55,7 +54,7 @@ Public Class SummaryTests
     ''' <summary>Creates a sheet through S_shinki; the S_hyou it opens.</summary>
     Private Shared Function NewSheet(Optional year As String = "5", Optional month As String = "04") As S_hyou
         Dim f = Shinki(year, month, "佐藤")
-        Answer(Sub() UI.Click(f.CmdOK), "Yes")
+        UI.Answer(Sub() UI.Click(f.CmdOK), "Yes")
         Return UI.OpenForm(Of S_hyou)()
     End Function
 
@@ -83,95 +82,8 @@ Public Class SummaryTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Runs a user action with its message boxes answered; each message's first line.</summary>
-    Private Shared Function Answer(action As Action, ParamArray answers() As String) As String()
-        Using d As New Dialogs(answers)
-            action()
-            Return FirstLines(d.Messages)
-        End Using
-    End Function
-
     Private Shared Function FirstLines(msgs As IEnumerable(Of String)) As String()
         Return msgs.Select(Function(m) m.Split(ControlChars.Lf, ControlChars.Cr)(0)).ToArray()
-    End Function
-
-    ''' <summary>Opens a modal form by a click (earlier message boxes get the answers) and runs act on it,
-    ''' which closes it (message boxes meanwhile get OK); the messages' first lines.</summary>
-    Private Shared Function Modal(Of T As Form)(click As Action, act As Action(Of T), ParamArray answers() As String) As String()
-        Dim err As Exception = Nothing
-        Dim inner As New List(Of String)
-        Using d As New Dialogs(answers)
-            d.OnForm(Of T)(Sub(f)
-                               Using during As New Dialogs()   ' d's timer is busy running this
-                                   Try
-                                       act(f)
-                                   Catch ex As Exception
-                                       err = ex
-                                       f.Close()
-                                   End Try
-                                   inner = during.Messages
-                               End Using
-                           End Sub)
-            click()
-            If err IsNot Nothing Then Throw New Exception("on " & GetType(T).Name, err)
-            Assert.Equal(0, d.Pending)
-            Return FirstLines(d.Messages.Concat(inner))
-        End Using
-    End Function
-
-    Private Shared Sub Tool(f As Form, caption As String)
-        Bar(f).First(Function(b) b.Text = caption).PerformClick()
-        Application.DoEvents()
-    End Sub
-
-    Private Shared Function Bar(f As Form) As IEnumerable(Of ToolStripButton)
-        Return ViewerOf(f).Toolbar.Items.OfType(Of ToolStripButton)()
-    End Function
-
-    Private Shared Function ViewerOf(f As Form) As Viewer
-        Return f.Controls.OfType(Of Viewer)().First()
-    End Function
-
-    ''' <summary>Clicks 印刷【４枚複写】; each document the viewer showed meanwhile.</summary>
-    Private Shared Function FourCopies(f As Form) As List(Of Doc)
-        Dim v = ViewerOf(f)
-        Dim shown As New List(Of Doc) From {v.Document}
-        AddHandler v.Controls.OfType(Of Panel)().First().Controls(0).Invalidated, Sub() If shown.Last() IsNot v.Document Then shown.Add(v.Document)
-        Tool(f, "印刷【４枚複写】")
-        Return shown.Skip(1).ToList()
-    End Function
-
-    ''' <summary>Ids of the jobs CUPS lists (all states).</summary>
-    Private Shared Function Jobs() As List(Of Integer)
-        Dim p = Process.Start(New ProcessStartInfo("lpstat", "-W all -o") With {.RedirectStandardOutput = True, .UseShellExecute = False})
-        Dim out = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return out.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) CInt(l.Split(" "c)(0).Split("-"c).Last())).ToList()
-    End Function
-
-    ''' <summary>Asserts that at least n jobs reached CUPS since before (other test runs may print too).</summary>
-    Private Shared Sub Printed(n As Integer, before As List(Of Integer))
-        Assert.InRange(Jobs().Except(before).Count(), n, Integer.MaxValue)
-    End Sub
-
-    Private Shared Function Txt(doc As Doc, p As Integer, name As String) As String()
-        Return UI.Texts(doc, p, name).Select(Function(t) t.Text).ToArray()
-    End Function
-
-    Private Shared Function Cells(g As C1FlexGrid, r As Integer, last As Integer) As String()
-        Return Enumerable.Range(0, last + 1).Select(Function(c) If(g(r, c) Is Nothing, "", CStr(g(r, c)))).ToArray()
-    End Function
-
-    ''' <summary>Every row of a query, fields joined by "|" (NULL as empty).</summary>
-    Private Shared Function Rows(sql As String) As String()
-        Dim result As New List(Of String)
-        Dim rs = DB.OpenRecordset(sql)
-        Do Until rs.EOF
-            result.Add(String.Join("|", Enumerable.Range(0, rs.Fields.Count).Select(Function(i) If(IsDBNull(rs.Fields(i).Value), "", CStr(rs.Fields(i).Value)))))
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        Return result.ToArray()
     End Function
 
     ' ---- D1 ----
@@ -183,10 +95,10 @@ Public Class SummaryTests
             UI.Exec("CREATE TABLE [" & Table & "] (日付 SMALLINT)")     ' left over, with no listing row
             UI.Exec("INSERT INTO [" & Table & "] VALUES (1)")
             Dim f = Shinki("5", "04", "佐藤")
-            Assert.Equal({"登録番号【" & Dealer & "】の"}, Answer(Sub() UI.Click(f.CmdOK), "Yes"))
+            Assert.Equal({"登録番号【" & Dealer & "】の"}, FirstLines(UI.Answer(Sub() UI.Click(f.CmdOK), "Yes")))
             Assert.True(f.IsDisposed)
-            Assert.Equal({"5|4|" & Dealer & "|佐藤|" & Table & "|0|False|出光興産（株）|3"}, Rows("SELECT * FROM t_総括表一覧"))
-            Assert.Empty(Rows("SELECT * FROM [" & Table & "]"))
+            Assert.Equal({"5|4|" & Dealer & "|佐藤|" & Table & "|0|False|出光興産（株）|3"}, UI.Rows("SELECT * FROM t_総括表一覧"))
+            Assert.Empty(UI.Rows("SELECT * FROM [" & Table & "]"))
             Assert.Equal(11, DB.OpenRecordset(Table).Fields.Count)
             Dim h = UI.OpenForm(Of S_hyou)()
             Assert.Equal({Dealer, "5", "4", "佐藤", "山田石油", "出光興産（株）", "港油槽所", "東京都港区"},
@@ -203,7 +115,7 @@ Public Class SummaryTests
             UI.Exec("INSERT INTO t_登録番号一覧 (登録番号, 名称, 系列名, 二者三者の別) VALUES ('13-1234-02-A', '二号店', 'ＪＸ', '二者')")
             UI.Exec("INSERT INTO t_総括表一覧 (作成年, 作成月, 登録番号, テーブル名) VALUES (5, 4, '13-1234-06-A', 'ts_0504_13-1234-06-A')")
             Dim f = Shinki("", "", "", "none")
-            Dim ok = Function(a As String) Answer(Sub() UI.Click(f.CmdOK), a).Single()
+            Dim ok = Function(a As String) FirstLines(UI.Answer(Sub() UI.Click(f.CmdOK), a)).Single()
             Assert.Equal("登録番号を選択してください。", ok("OK"))
             Choose(f.ListView1, Dealer)
             Assert.Equal("作成年が未入力です。", ok("OK"))
@@ -221,11 +133,11 @@ Public Class SummaryTests
             Choose(f.ListView1, Dealer)
             Assert.Equal("登録番号【" & Dealer & "】の", ok("No"))
             Assert.False(f.IsDisposed)
-            Assert.Single(Rows("SELECT * FROM t_総括表一覧"))
+            Assert.Single(UI.Rows("SELECT * FROM t_総括表一覧"))
             Assert.Equal("登録番号【" & Dealer & "】の", ok("Yes"))
             Dim again = Shinki("5", "04", "田中")
-            Assert.Equal({"登録番号、作成年月ともに同じデータが存在します。"}, Answer(Sub() UI.Click(again.CmdOK)))
-            Assert.Equal(2, Rows("SELECT * FROM t_総括表一覧").Length)
+            Assert.Equal({"登録番号、作成年月ともに同じデータが存在します。"}, FirstLines(UI.Answer(Sub() UI.Click(again.CmdOK))))
+            Assert.Equal(2, UI.Rows("SELECT * FROM t_総括表一覧").Length)
         End Sub)
     End Sub
 
@@ -239,15 +151,15 @@ Public Class SummaryTests
             UI.Click(Menu().btnChange)
             Dim l = UI.OpenForm(Of S_List)()
             Assert.Equal({"０５年０４月", Dealer, "山田石油", "二者", "港油槽所"}, l.ListView1.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))
-            Assert.Equal({"表示する総括表を選択してください。"}, Answer(Sub() UI.Click(l.CmdOpen)))
+            Assert.Equal({"表示する総括表を選択してください。"}, FirstLines(UI.Answer(Sub() UI.Click(l.CmdOpen))))
             l.ListView1.Items(0).Selected = True
             UI.Click(l.CmdOpen)
             Assert.True(l.IsDisposed)
             Dim h = UI.OpenForm(Of S_hyou)()
             Assert.Equal({"5", "4", "鈴木"}, {h.LblYear.Text, h.LblMonth.Text, h.LblInputer.Text})
             Assert.Equal(4, h.grdList.Rows.Count)
-            Assert.Equal({"1", "9", "1", "甲野", "A町", "0001", "漁協", "40", "", "", "", ""}, Cells(h.grdList, 1, 11))
-            Assert.Equal({"2", "2", "2", "乙山", "B町", "0002", "", "30", "あり", Table & "_001", "", ""}, Cells(h.grdList, 2, 11))
+            Assert.Equal({"1", "9", "1", "甲野", "A町", "0001", "漁協", "40", "", "", "", ""}, UI.Cells(h.grdList, 1, 0, 11))
+            Assert.Equal({"2", "2", "2", "乙山", "B町", "0002", "", "30", "あり", Table & "_001", "", ""}, UI.Cells(h.grdList, 2, 0, 11))
             Assert.Equal({"70", "2"}, {h.LblKei.Text, h.lblTourokuKensuu.Text})
         End Sub)
     End Sub
@@ -260,14 +172,14 @@ Public Class SummaryTests
             StoredSheet(5, 5, 0, "1,1,7")
             UI.Click(Menu().btnChange)
             Dim l = UI.OpenForm(Of S_List)()
-            Assert.Equal({"削除する総括表を選択してください。"}, Answer(Sub() UI.Click(l.CmdDelete)))
+            Assert.Equal({"削除する総括表を選択してください。"}, FirstLines(UI.Answer(Sub() UI.Click(l.CmdDelete))))
             l.ListView1.Items(0).Selected = True
-            Assert.Equal({"選択された総括表を削除してもよろしいですか？"}, Answer(Sub() UI.Click(l.CmdDelete), "No"))
+            Assert.Equal({"選択された総括表を削除してもよろしいですか？"}, FirstLines(UI.Answer(Sub() UI.Click(l.CmdDelete), "No")))
             Assert.Equal(2, l.ListView1.Items.Count)
-            Assert.Equal({"選択された総括表を削除してもよろしいですか？", "総括表の削除が完了しました。"}, Answer(Sub() UI.Click(l.CmdDelete), "Yes"))
+            Assert.Equal({"選択された総括表を削除してもよろしいですか？", "総括表の削除が完了しました。"}, FirstLines(UI.Answer(Sub() UI.Click(l.CmdDelete), "Yes")))
             Assert.Equal({"０５年０５月"}, l.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
-            Assert.Equal({"ts_0505_13-1234-01-A"}, Rows("SELECT テーブル名 FROM t_総括表一覧"))
-            Assert.Equal({"ts_0505_13-1234-01-A"}, Rows("SELECT name FROM sqlite_master WHERE type = 'table' AND name LIKE 'ts%'"))
+            Assert.Equal({"ts_0505_13-1234-01-A"}, UI.Rows("SELECT テーブル名 FROM t_総括表一覧"))
+            Assert.Equal({"ts_0505_13-1234-01-A"}, UI.Rows("SELECT name FROM sqlite_master WHERE type = 'table' AND name LIKE 'ts%'"))
         End Sub)
     End Sub
 
@@ -286,8 +198,8 @@ Public Class SummaryTests
             UI.Pick(g, 2, 3, "甲野")
             UI.Edit(g, 2, 7, "-20")
             Assert.Equal(4, g.Rows.Count)
-            Assert.Equal({"1", "3", "2", "乙山", "B町", "0002", "", "100"}, Cells(g, 1, 7))
-            Assert.Equal({"2", "5", "1", "甲野", "A町", "0001", "漁協", "-20"}, Cells(g, 2, 7))
+            Assert.Equal({"1", "3", "2", "乙山", "B町", "0002", "", "100"}, UI.Cells(g, 1, 0, 7))
+            Assert.Equal({"2", "5", "1", "甲野", "A町", "0001", "漁協", "-20"}, UI.Cells(g, 2, 0, 7))
             Assert.Equal({"80", "2"}, {h.LblKei.Text, h.lblTourokuKensuu.Text})
 
             g.Select(1, 1)
@@ -299,15 +211,15 @@ Public Class SummaryTests
             UI.Edit(g, 2, 7, "30")
             Assert.Equal({"110", "3"}, {h.LblKei.Text, h.lblTourokuKensuu.Text})
             g.Select(1, 1)
-            Assert.Equal({"選択されたデータを削除してもよろしいですか？"}, Answer(Sub() UI.Click(h.CmdDelete), "Yes"))
+            Assert.Equal({"選択されたデータを削除してもよろしいですか？"}, FirstLines(UI.Answer(Sub() UI.Click(h.CmdDelete), "Yes")))
             Assert.Equal({"10", "2"}, {h.LblKei.Text, h.lblTourokuKensuu.Text})
-            Assert.Equal({"1", "4", "3", "丙川"}, Cells(g, 1, 3))
+            Assert.Equal({"1", "4", "3", "丙川"}, UI.Cells(g, 1, 0, 3))
             g.Select(1, 1)
             UI.Click(h.CmdInsert)    ' left blank: not saved
 
-            Assert.Equal({"総括表を保存してもよろしいですか？", "データを保存しました。"}, Answer(Sub() UI.Click(h.CmdSave), "Yes"))
-            Assert.Equal({"4|3|丙川|C町|0003|農協|30||||", "5|1|甲野|A町|0001|漁協|-20||||"}, Rows("SELECT * FROM [" & Table & "]"))
-            Assert.Equal({"保存はされましたか？"}, Answer(Sub() UI.Click(h.CmdReturn), "Yes"))
+            Assert.Equal({"総括表を保存してもよろしいですか？", "データを保存しました。"}, FirstLines(UI.Answer(Sub() UI.Click(h.CmdSave), "Yes")))
+            Assert.Equal({"4|3|丙川|C町|0003|農協|30||||", "5|1|甲野|A町|0001|漁協|-20||||"}, UI.Rows("SELECT * FROM [" & Table & "]"))
+            Assert.Equal({"保存はされましたか？"}, FirstLines(UI.Answer(Sub() UI.Click(h.CmdReturn), "Yes")))
             Assert.True(h.IsDisposed)
             Assert.True(UI.OpenForm(Of S_List)().Visible)
         End Sub)
@@ -319,32 +231,32 @@ Public Class SummaryTests
             Seed()
             Dim h As S_hyou = Nothing
             For Each c In {({"21", "02", "29", "28"}), ({"20", "02", "30", "29"}), ({"5", "04", "31", "30"})}
-                If h IsNot Nothing Then Answer(Sub() UI.Click(h.CmdReturn), "Yes")
+                If h IsNot Nothing Then UI.Answer(Sub() UI.Click(h.CmdReturn), "Yes")
                 h = NewSheet(c(0), c(1))
-                Assert.Equal({"日付が間違っています。ご確認ください。"}, Answer(Sub() UI.Edit(h.grdList, 1, 1, c(2))))
+                Assert.Equal({"日付が間違っています。ご確認ください。"}, FirstLines(UI.Answer(Sub() UI.Edit(h.grdList, 1, 1, c(2)))))
                 Assert.Null(h.grdList(1, 1))
-                Assert.Empty(Answer(Sub() Retype(h.grdList, c(3))))
+                Assert.Empty(FirstLines(UI.Answer(Sub() Retype(h.grdList, c(3)))))
                 Assert.Equal(CInt(c(3)), h.grdList(1, 1))
             Next
             Dim g = h.grdList
-            Assert.Equal({"文字が混在しています。ご確認ください。"}, Answer(Sub() UI.Edit(g, 1, 1, "3日")))
+            Assert.Equal({"文字が混在しています。ご確認ください。"}, FirstLines(UI.Answer(Sub() UI.Edit(g, 1, 1, "3日"))))
             Retype(g, "30")
             UI.Pick(g, 1, 2, "1")
-            Assert.Equal({"０（ゼロ）のみが入力されています。ご確認ください。"}, Answer(Sub() UI.Edit(g, 1, 7, "0")))
+            Assert.Equal({"０（ゼロ）のみが入力されています。ご確認ください。"}, FirstLines(UI.Answer(Sub() UI.Edit(g, 1, 7, "0"))))
             Retype(g)
-            Dim save = Function() Answer(Sub() UI.Click(h.CmdSave), "Yes")
+            Dim save = Function() FirstLines(UI.Answer(Sub() UI.Click(h.CmdSave), "Yes"))
             Assert.Equal({"総括表を保存してもよろしいですか？", "０（ゼロ）と入力されています。ご確認ください。"}, save())
             Retype(g)
-            Assert.Equal({"購入数量（㍑）は整数で入力してください"}, Answer(Sub() UI.Edit(g, 1, 7, "2.5")))
+            Assert.Equal({"購入数量（㍑）は整数で入力してください"}, FirstLines(UI.Answer(Sub() UI.Edit(g, 1, 7, "2.5"))))
             Retype(g, "")
             Assert.Equal({"総括表を保存してもよろしいですか？", "未入力の個所があります。"}, save())
             Retype(g)
-            Assert.Empty(Rows("SELECT * FROM [" & Table & "]"))
-            Assert.Equal({"保存はされましたか？"}, Answer(Sub() UI.Click(h.CmdReturn), "No"))
+            Assert.Empty(UI.Rows("SELECT * FROM [" & Table & "]"))
+            Assert.Equal({"保存はされましたか？"}, FirstLines(UI.Answer(Sub() UI.Click(h.CmdReturn), "No")))
             Assert.True(h.Visible)
-            Answer(Sub() UI.Click(h.CmdReturn), "Yes")        ' leaves without the unsaved row
+            UI.Answer(Sub() UI.Click(h.CmdReturn), "Yes")        ' leaves without the unsaved row
             Assert.True(h.IsDisposed)
-            Assert.Empty(Rows("SELECT * FROM [" & Table & "]"))
+            Assert.Empty(UI.Rows("SELECT * FROM [" & Table & "]"))
         End Sub)
     End Sub
 
@@ -355,22 +267,22 @@ Public Class SummaryTests
             StoredSheet(5, 4, 1, "3,2,30," & Table & "_001", "4,1,10")
             Dim h = Open("０５年０４月")
             h.grdList.Select(1, 1)
-            Dim del = Function(a As String) Answer(Sub() UI.Click(h.CmdDelete), "Yes", a).Skip(1)
+            Dim del = Function(a As String) FirstLines(UI.Answer(Sub() UI.Click(h.CmdDelete), "Yes", a)).Skip(1)
             Assert.Equal({"削除される行のデータには明細が含まれています。", "削除を中止します。"}, del("No"))
             Assert.Equal(4, h.grdList.Rows.Count)
             Assert.Equal({"削除される行のデータには明細が含まれています。", "削除を続けます。"}, del("Yes"))
-            Assert.Equal({"1", "4", "1", "甲野"}, Cells(h.grdList, 1, 3))
-            Assert.Empty(Rows("SELECT name FROM sqlite_master WHERE name = '" & Table & "_001'"))
+            Assert.Equal({"1", "4", "1", "甲野"}, UI.Cells(h.grdList, 1, 0, 3))
+            Assert.Empty(UI.Rows("SELECT name FROM sqlite_master WHERE name = '" & Table & "_001'"))
             Assert.Equal({"保存はされましたか？", "明細が追加されているようですので、保存ボタンをクリックしてください。"},
-                         Answer(Sub() UI.Click(h.CmdReturn), "Yes"))
+                         FirstLines(UI.Answer(Sub() UI.Click(h.CmdReturn), "Yes")))
             Assert.True(h.Visible)
-            Answer(Sub() UI.Click(h.CmdSave), "Yes")
-            Assert.Equal({"4|1|10"}, Rows("SELECT 日付, SEQ_購入者, 購入数量 FROM [" & Table & "]"))
-            Assert.Equal({"1"}, Rows("SELECT 明細 FROM t_総括表一覧"))       ' the last detail table's serial stays
-            Answer(Sub() UI.Click(h.CmdReturn), "Yes")
+            UI.Answer(Sub() UI.Click(h.CmdSave), "Yes")
+            Assert.Equal({"4|1|10"}, UI.Rows("SELECT 日付, SEQ_購入者, 購入数量 FROM [" & Table & "]"))
+            Assert.Equal({"1"}, UI.Rows("SELECT 明細 FROM t_総括表一覧"))       ' the last detail table's serial stays
+            UI.Answer(Sub() UI.Click(h.CmdReturn), "Yes")
             Assert.True(h.IsDisposed)
             h = NewSheet("5", "05")          ' a new sheet has no details to save
-            Assert.Equal({"保存はされましたか？"}, Answer(Sub() UI.Click(h.CmdReturn), "Yes"))
+            Assert.Equal({"保存はされましたか？"}, FirstLines(UI.Answer(Sub() UI.Click(h.CmdReturn), "Yes")))
             Assert.True(h.IsDisposed)
         End Sub)
     End Sub
@@ -385,7 +297,7 @@ Public Class SummaryTests
             UI.Edit(h.grdList, 1, 1, "1")
             UI.Pick(h.grdList, 1, 2, "1")
             UI.Edit(h.grdList, 1, 7, "10")
-            Assert.Equal({"一括入力の画面へ移る前に現在の内容を保存します。", "データの保存が完了しました。"}, Answer(Sub() UI.Click(h.CmdAll), "Yes"))
+            Assert.Equal({"一括入力の画面へ移る前に現在の内容を保存します。", "データの保存が完了しました。"}, FirstLines(UI.Answer(Sub() UI.Click(h.CmdAll), "Yes")))
             Assert.True(h.IsDisposed)
             Dim s = UI.OpenForm(Of S_hyou2)()
             Assert.Equal({"5", "4"}, {s.LblYear.Text, s.LblMonth.Text})
@@ -396,15 +308,15 @@ Public Class SummaryTests
             UI.Edit(g, 1, 1, "7")
             UI.Edit(g, 1, 2, "50")
             UI.Edit(g, 2, 1, "8")
-            Dim save = Function() Answer(Sub() UI.Click(s.CmdSave), "Yes")
+            Dim save = Function() FirstLines(UI.Answer(Sub() UI.Click(s.CmdSave), "Yes"))
             Assert.Equal({"データを保存しますか", "未入力の個所があります。"}, save())
             UI.Edit(g, 2, 2, "-5")
             Assert.Equal("45 ", s.LblKei.Text)
             Assert.Equal({"データを保存しますか", "データを保存しました。"}, save())
-            Assert.Equal({"1|1|甲野|10", "7|2|乙山|50", "8|2|乙山|-5"}, Rows("SELECT 日付, SEQ_購入者, 氏名, 購入数量 FROM [" & Table & "] ORDER BY 日付"))
+            Assert.Equal({"1|1|甲野|10", "7|2|乙山|50", "8|2|乙山|-5"}, UI.Rows("SELECT 日付, SEQ_購入者, 氏名, 購入数量 FROM [" & Table & "] ORDER BY 日付"))
             s.CmbKounyu.SelectedItem = "甲野"
-            Assert.Equal({"1", "1", "10"}, Cells(g, 1, 2))
-            Assert.Equal({"作成ボタンを押して保存した後、"}, Answer(Sub() UI.Click(s.cmdReturn), "Yes"))
+            Assert.Equal({"1", "1", "10"}, UI.Cells(g, 1, 0, 2))
+            Assert.Equal({"作成ボタンを押して保存した後、"}, FirstLines(UI.Answer(Sub() UI.Click(s.cmdReturn), "Yes")))
             Assert.True(s.IsDisposed)
             h = UI.OpenForm(Of S_hyou)()
             Assert.Equal({5, "55"}, {h.grdList.Rows.Count, h.LblKei.Text})
@@ -420,27 +332,27 @@ Public Class SummaryTests
             StoredSheet(5, 4, 0, Enumerable.Range(1, 12).Select(Function(i) String.Format("{0},{1},{2}", i, (i Mod 3) + 1, i * 10)).ToArray())
             Dim h = Open("０５年０４月")
             Dim doc As Doc = Nothing, copies As List(Of Doc) = Nothing
-            Dim before = Jobs()
-            Dim msgs = Modal(Of S_view1)(Sub() UI.Click(h.CmdPrint),
+            Dim before = UI.Jobs()
+            Dim msgs = UI.Modal(Of S_view1)(Sub() UI.Click(h.CmdPrint),
                 Sub(f)
-                    doc = ViewerOf(f).Document
-                    copies = FourCopies(f)
-                    Tool(f, "印刷【確認用】")
-                    Tool(f, "一覧表に戻る")
+                    doc = f.Viewer1.Document
+                    copies = UI.FourCopies(f.Viewer1)
+                    UI.Tool(f.Viewer1, "印刷【確認用】")
+                    UI.Tool(f.Viewer1, "一覧表に戻る")
                 End Sub)
-            Assert.Equal({"印刷が完了しました。"}, msgs)
-            Printed(5, before)   ' four copies, then the check print
+            Assert.Equal({"印刷が完了しました。"}, FirstLines(msgs))
+            Assert.Equal(5, UI.Jobs().Except(before).Count())   ' four copies, then the check print
             Assert.Equal(2, doc.Pages.Count)
             Assert.Equal({"13", "1234", "01", "（ 平成５年４月分 ）", "出光興産（株）", "港油槽所", "東京都港区", "山田石油　　印"},
-                         {"tboxKenCode", "tboxGyouCode", "tboxMotoCode", "tboxMonth", "tboxMotouri", "tboxCOffice", "tboxHAddress", "tboxHName"}.Select(Function(n) Txt(doc, 0, n).Single()))
-            Assert.Equal(Enumerable.Range(1, 11).Select(Function(i) CStr(i)), Txt(doc, 0, "tboxDay"))
-            Assert.Equal({"12", "", "", "", "", "", "", "", "", "", ""}, Txt(doc, 1, "tboxDay"))
-            Assert.Equal({"乙山", "丙川"}, Txt(doc, 0, "tboxName").Take(2))
+                         {"tboxKenCode", "tboxGyouCode", "tboxMotoCode", "tboxMonth", "tboxMotouri", "tboxCOffice", "tboxHAddress", "tboxHName"}.Select(Function(n) UI.Txt(doc, 0, n).Single()))
+            Assert.Equal(Enumerable.Range(1, 11).Select(Function(i) CStr(i)), UI.Txt(doc, 0, "tboxDay"))
+            Assert.Equal({"12", "", "", "", "", "", "", "", "", "", ""}, UI.Txt(doc, 1, "tboxDay"))
+            Assert.Equal({"乙山", "丙川"}, UI.Txt(doc, 0, "tboxName").Take(2))
             Assert.False(UI.Texts(doc, 0, "tboxSoukei").Single().Visible)
             Assert.True(UI.Texts(doc, 1, "tboxSoukei").Single().Visible)
-            Assert.Equal({"780", "2", "2"}, {"tboxSoukei", "tboxPage", "tboxSouPage"}.Select(Function(n) Txt(doc, 1, n).Single()))
-            Assert.Equal({"（全石協控）", "（県石協控）", "（元売会社控）", "（販売業者控）", ""}, copies.Select(Function(x) Txt(x, 0, "tboxType").Single()))
-            Assert.Equal("（販売業者控）", Txt(copies(3), 1, "tboxType").Single())
+            Assert.Equal({"780", "2", "2"}, {"tboxSoukei", "tboxPage", "tboxSouPage"}.Select(Function(n) UI.Txt(doc, 1, n).Single()))
+            Assert.Equal({"（全石協控）", "（県石協控）", "（元売会社控）", "（販売業者控）", ""}, copies.Select(Function(x) UI.Txt(x, 0, "tboxType").Single()))
+            Assert.Equal("（販売業者控）", UI.Txt(copies(3), 1, "tboxType").Single())
             Assert.True(copies.All(Function(x) x.Pages.Count = 2))
         End Sub)
     End Sub
@@ -453,33 +365,33 @@ Public Class SummaryTests
             StoredSheet(5, 5, 1, "3,3,7,ts_0505_13-1234-01-A_001")
             UI.Click(Menu().BtnPrint)
             Dim p = UI.OpenForm(Of S_print)()
-            Assert.Equal({"印刷する総括表を選択してください。"}, Answer(Sub() UI.Click(p.CmdPrint)))
+            Assert.Equal({"印刷する総括表を選択してください。"}, FirstLines(UI.Answer(Sub() UI.Click(p.CmdPrint))))
             Dim captions As String() = Nothing
             Dim doc As Doc = Nothing, copies As List(Of Doc) = Nothing
-            Dim before = Jobs()
+            Dim before = UI.Jobs()
             Choose(p.ListView1, "０５年０４月")
-            Dim msgs = Modal(Of S_view2)(Sub() UI.Click(p.CmdPrint),
+            Dim msgs = UI.Modal(Of S_view2)(Sub() UI.Click(p.CmdPrint),
                 Sub(f)
-                    captions = Bar(f).Select(Function(b) b.Text).ToArray()
-                    doc = ViewerOf(f).Document
-                    copies = FourCopies(f)
-                    Tool(f, "一覧表に戻る")
+                    captions = f.Viewer1.Toolbar.Items.OfType(Of ToolStripButton)().Select(Function(b) b.Text).ToArray()
+                    doc = f.Viewer1.Document
+                    copies = UI.FourCopies(f.Viewer1)
+                    UI.Tool(f.Viewer1, "一覧表に戻る")
                 End Sub)
-            Assert.Equal({"印刷が完了しました。"}, msgs)
-            Printed(4, before)
+            Assert.Equal({"印刷が完了しました。"}, FirstLines(msgs))
+            Assert.Equal(4, UI.Jobs().Except(before).Count())
             Assert.DoesNotContain("明細を表示", captions)
             Assert.Equal({"印刷【４枚複写】", "印刷【確認用】", "一覧表に戻る"}, captions.Skip(captions.Length - 3))
             Assert.Equal(1, doc.Pages.Count)
-            Assert.Equal({"2", "2", "9", ""}, Txt(doc, 0, "tboxDay").Take(4))
-            Assert.Equal({"甲野", "乙山", "甲野"}, Txt(doc, 0, "tboxName").Take(3))
-            Assert.Equal({"（ 平成５年４月分 ）", "75"}, {Txt(doc, 0, "tboxMonth").Single(), Txt(doc, 0, "tboxSoukei").Single()})
-            Assert.Equal({"（全石協控）", "（県石協控）", "（元売会社控）", "（販売業者控）", ""}, copies.Select(Function(x) Txt(x, 0, "tboxType").Single()))
+            Assert.Equal({"2", "2", "9", ""}, UI.Txt(doc, 0, "tboxDay").Take(4))
+            Assert.Equal({"甲野", "乙山", "甲野"}, UI.Txt(doc, 0, "tboxName").Take(3))
+            Assert.Equal({"（ 平成５年４月分 ）", "75"}, {UI.Txt(doc, 0, "tboxMonth").Single(), UI.Txt(doc, 0, "tboxSoukei").Single()})
+            Assert.Equal({"（全石協控）", "（県石協控）", "（元売会社控）", "（販売業者控）", ""}, copies.Select(Function(x) UI.Txt(x, 0, "tboxType").Single()))
 
             Choose(p.ListView1, "０５年０５月")
-            Modal(Of S_view2)(Sub() UI.Click(p.CmdPrint),
+            UI.Modal(Of S_view2)(Sub() UI.Click(p.CmdPrint),
                 Sub(f)
-                    captions = Bar(f).Select(Function(b) b.Text).ToArray()
-                    Tool(f, "一覧表に戻る")
+                    captions = f.Viewer1.Toolbar.Items.OfType(Of ToolStripButton)().Select(Function(b) b.Text).ToArray()
+                    UI.Tool(f.Viewer1, "一覧表に戻る")
                 End Sub)
             Assert.Equal({"印刷【４枚複写】", "印刷【確認用】", "明細を表示", "一覧表に戻る"}, captions.Skip(captions.Length - 4))
         End Sub)
@@ -493,7 +405,7 @@ Public Class SummaryTests
             Seed()
             UI.Exec("INSERT INTO t_グループ一覧 (グループ名, 旧グループ番号) VALUES ('既存班', 0)")
             Dim h = NewSheet()
-            Assert.Equal({"総括表に購入者が入力されていないため、グループ一括登録は使用できません"}, Answer(Sub() UI.Click(h.btnGroup)))
+            Assert.Equal({"総括表に購入者が入力されていないため、グループ一括登録は使用できません"}, FirstLines(UI.Answer(Sub() UI.Click(h.btnGroup))))
             For Each r In {"1", "2", "1"}
                 Dim n = h.grdList.Rows.Count - 1
                 UI.Edit(h.grdList, n, 1, "1")
@@ -501,7 +413,7 @@ Public Class SummaryTests
                 UI.Edit(h.grdList, n, 7, "10")
             Next
             Dim listed As String() = Nothing
-            Dim msgs = Modal(Of S_Group)(Sub() UI.Click(h.btnGroup),
+            Dim msgs = UI.Modal(Of S_Group)(Sub() UI.Click(h.btnGroup),
                 Sub(f)
                     listed = f.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & "|" & i.SubItems(1).Text).ToArray()
                     UI.Click(f.btnOK)
@@ -513,10 +425,10 @@ Public Class SummaryTests
                     UI.Click(f.btnOK)
                 End Sub, "Yes")
             Assert.Equal({"総括表に記載されている購入者を新規のグループとして登録しますか？", "新規グループ名が入力されていません。",
-                          "このグループ名は、既に登録してあります。", "購入者が選択されていません。", "新規グループの登録が完了しました。"}, msgs)
+                          "このグループ名は、既に登録してあります。", "購入者が選択されていません。", "新規グループの登録が完了しました。"}, FirstLines(msgs))
             Assert.Equal({"1|甲野", "2|乙山"}, listed)
-            Assert.Equal({"1|2", "2|2"}, Rows("SELECT * FROM t_グループ登録リスト ORDER BY SEQ_購入者"))
-            Assert.Equal({"2|新班"}, Rows("SELECT グループ番号, グループ名 FROM t_グループ一覧 WHERE グループ番号 = 2"))
+            Assert.Equal({"1|2", "2|2"}, UI.Rows("SELECT * FROM t_グループ登録リスト ORDER BY SEQ_購入者"))
+            Assert.Equal({"2|新班"}, UI.Rows("SELECT グループ番号, グループ名 FROM t_グループ一覧 WHERE グループ番号 = 2"))
             Assert.Equal({"", "既存班", "新班"}, h.CmbGroup.Items.Cast(Of String)())
         End Sub)
     End Sub
@@ -540,7 +452,7 @@ Public Class SummaryTests
             h.CmbGroup.SelectedItem = ""
             Assert.Equal({"1|2|3|", "乙山|甲野|丙川|"}, lists())
 
-            Answer(Sub() UI.Click(h.CmdAll), "Yes")
+            UI.Answer(Sub() UI.Click(h.CmdAll), "Yes")
             Dim s = UI.OpenForm(Of S_hyou2)()
             Assert.Equal({"乙山", "甲野", "丙川"}, s.CmbKounyu.Items.Cast(Of String)())
             s.CmbGroup.SelectedItem = "A班"
