@@ -858,7 +858,7 @@ Exit_Sub:
                     ' column 6, so input resumes at the quantity.
                     If key = Asc(CStr(13)) Then
                         Dim i As Short
-                        For i = 1 To 6 - DefInstance.grdList.Col
+                        For i = 1 To 6 - grdList.Col
                             SendKeys.Send("{TAB}")
                             key = 0
                         Next
