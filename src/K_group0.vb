@@ -461,7 +461,7 @@ Public Class K_group0
         Loop
 
         '削除後処理
-        rs.MoveFirst()
+        If rs.RecordCount <> 0 Then rs.MoveFirst()
         Me.ListView1.Items.Clear()
         shtLCnt = 0
 

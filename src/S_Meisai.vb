@@ -368,7 +368,6 @@ Exit_Sub:
             GoTo Exit_Sub
         End If
 
-        S_List.DefInstance.Show()
         Me.Close()
 Exit_Sub:
     End Sub

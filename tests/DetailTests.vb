@@ -93,6 +93,8 @@ Public Class DetailTests
                                                   Click(m.CmdReturn, "Yes")
                                                   Assert.False(m.Visible)
                                               End Sub)
+                   Assert.True(hyou.Visible)      ' 戻　　る leaves the user in the summary, with no list opened
+                   Assert.Empty(Application.OpenForms.OfType(Of S_List)())
                    Assert.Equal({"明細の作成を行なう前に現在の内容を保存します。" & vbCr & "よろしいですか",
                                  "販売業者氏名、及び住所は、明細用に修正が可能になっています。" & vbCr & "必要に応じて修正をしてご利用ください。"}, seen)
                    Dim y = Date.Today.Year & "/04/0"
@@ -113,15 +115,12 @@ Public Class DetailTests
                                        Assert.Equal({Ask, "データが入力されていません。" & vbCr & "処理を中止します。"}, Click(m.CmdSave, "Yes"))
                                        UI.Pick(g, 1, 2, "1")
                                        UI.Edit(g, 1, 6, "250")
+                                       Assert.Empty(UI.Answer(Sub() UI.Edit(g, 1, 1, "12")))     ' not a date: the cell stays empty
+                                       Assert.Null(g(1, 1))
                                        Assert.Equal({Ask, "日付が未入力です。" & vbLf & "入力をしてください。"}, Click(m.CmdSave, "Yes"))
                                        UI.Edit(g, 1, 1, "04/05")
                                        UI.Edit(g, 1, 6, "0")
                                        Assert.Equal({Ask, "未入力の個所があります。" & vbLf & "入力をしてください。"}, Click(m.CmdSave, "Yes"))
-                                       Using d As New Dialogs()
-                                           UI.Edit(g, 1, 6, "1.5")
-                                           Assert.Equal({"購入数量（㍑）は整数で入力してください"}, d.Messages)
-                                       End Using
-                                       Assert.Null(g(1, 6))
                                        UI.Edit(g, 1, 6, "250")
                                        Const Differ = "総括表の購入数量と明細の購入数量が違います。" & vbCr & "総括表の購入数量を更新しますか？"
                                        Assert.Equal({Ask, Differ, "処理を中止します。"}, Click(m.CmdSave, "Yes", "No"))
@@ -184,10 +183,6 @@ Public Class DetailTests
                                                Assert.Equal({"1", "04/05", "300"}, UI.Cells(g, 1, 0, 2))
                                                UI.Edit(g, 2, 1, "04/09")
                                                Assert.Equal("購入数量が未入力です。" & vbLf & "必ず入力をしてください。", Click(b.CmdSave, "Yes").Last())
-                                               Using d As New Dialogs()
-                                                   UI.Edit(g, 2, 2, "2.5")
-                                                   Assert.Equal({"購入数量は整数で入力してください"}, d.Messages)
-                                               End Using
                                                UI.Edit(g, 2, 2, "50")
                                                UI.Edit(g, 3, 2, "20")
                                                Assert.Equal("日付が未入力です。" & vbLf & "必ず入力をしてください。", Click(b.CmdSave, "Yes").Last())

@@ -313,6 +313,34 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
+    Public Sub C1_K_group0DeletingTheLastGroupsLeavesAnEmptyListAndStaysOpen()
+        UI.Run(Sub()
+                   Dim form = OpenShinki()
+                   Dim shown As List(Of String) = Nothing, edited As String() = Nothing, back As String() = Nothing, open As Boolean
+                   UI.Modal(Of k_group1)(Sub() UI.Click(form.btn_group),
+                                         Sub(g)
+                                             UI.Modal(Of K_group0)(Sub() UI.Click(g.btn_group),
+                                                                   Sub(e)
+                                                                       For Each i As ListViewItem In e.ListView1.Items
+                                                                           i.Checked = True
+                                                                       Next
+                                                                       shown = UI.Answer(Sub() UI.Click(e.btn_delete), "Yes", "OK")
+                                                                       edited = Items(e.ListView1)
+                                                                       open = e.Visible
+                                                                       UI.Click(e.btn_back)
+                                                                   End Sub)
+                                             back = Items(g.ListView1)
+                                             UI.Click(g.btn_back)
+                                         End Sub)
+                   Assert.Equal("グループの削除が完了しました。", shown.Last())
+                   Assert.True(open)
+                   Assert.Empty(edited)
+                   Assert.Empty(back)
+                   Assert.Empty(UI.Rows("SELECT * FROM t_グループ一覧"))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub C1_K_group0RejectsBlankAndDuplicateNamesAndRenamesOneCheckedGroupOnly()
         UI.Run(Sub()
                    Dim form = OpenShinki()

@@ -239,17 +239,15 @@ Public Class SummaryTests
                 Assert.Equal(CInt(c(3)), h.grdList(1, 1))
             Next
             Dim g = h.grdList
-            Assert.Equal({"文字が混在しています。ご確認ください。"}, FirstLines(UI.Answer(Sub() UI.Edit(g, 1, 1, "3日"))))
-            Retype(g, "30")
             UI.Pick(g, 1, 2, "1")
+            Dim save = Function() FirstLines(UI.Answer(Sub() UI.Click(h.CmdSave), "Yes"))
+            Assert.Empty(UI.Answer(Sub() UI.Edit(g, 1, 7, "abc")))     ' not a number: the cell stays empty
+            Assert.Null(g(1, 7))
+            Assert.Equal({"総括表を保存してもよろしいですか？", "未入力の個所があります。"}, save())
+            Retype(g)
             Assert.Equal({"０（ゼロ）のみが入力されています。ご確認ください。"}, FirstLines(UI.Answer(Sub() UI.Edit(g, 1, 7, "0"))))
             Retype(g)
-            Dim save = Function() FirstLines(UI.Answer(Sub() UI.Click(h.CmdSave), "Yes"))
             Assert.Equal({"総括表を保存してもよろしいですか？", "０（ゼロ）と入力されています。ご確認ください。"}, save())
-            Retype(g)
-            Assert.Equal({"購入数量（㍑）は整数で入力してください"}, FirstLines(UI.Answer(Sub() UI.Edit(g, 1, 7, "2.5"))))
-            Retype(g, "")
-            Assert.Equal({"総括表を保存してもよろしいですか？", "未入力の個所があります。"}, save())
             Retype(g)
             Assert.Empty(UI.Rows("SELECT * FROM [" & Table & "]"))
             Assert.Equal({"保存はされましたか？"}, FirstLines(UI.Answer(Sub() UI.Click(h.CmdReturn), "No")))

@@ -234,7 +234,7 @@ Namespace C1.Win.C1FlexGrid
         End Property
 
         ' Typed columns convert what is stored; "" and DBNull become Nothing; fixed rows keep the
-        ' value as given; a value that does not convert is kept as it is.
+        ' value as given; a value set in code that does not convert is kept as it is.
         Private Function Coerce(v As Object, row As Integer, col As Integer) As Object
             If TypeOf v Is DBNull Then Return Nothing
             Dim t As Type = _cols(col).DataType
@@ -464,12 +464,15 @@ Namespace C1.Win.C1FlexGrid
             If hadFocus AndAlso CanFocus Then Focus()
             If _redraw Then Invalidate()
             If cancel OrElse r >= _rows.Count OrElse c >= _cols.Count Then Return
+            ' A text that does not convert to the column's type is not stored: the cell keeps its value.
+            Dim v As Object = Coerce(txt, r, c), t As Type = _cols(c).DataType
+            If v IsNot Nothing AndAlso t IsNot Nothing AndAlso r >= _fixedRows AndAlso Not t.IsInstanceOfType(v) Then Return
             If _allowAddNew AndAlso r = _rows.Count - 1 Then
                 If txt = "" Then Return
                 _rows.Add(New Global.C1.Win.C1FlexGrid.Row(_cols.Count))
                 UpdateScroll()
             End If
-            Item(r, c) = txt
+            Item(r, c) = v
             RaiseEvent AfterEdit(Me, New RowColEventArgs(r, c))
         End Sub
 
