@@ -234,8 +234,8 @@ Namespace C1.Win.C1FlexGrid
         End Property
 
         ' Typed columns convert what is stored; "" and DBNull become Nothing; fixed rows keep the
-        ' value as given; a value set in code that does not convert is kept as it is.
-        Private Function Coerce(v As Object, row As Integer, col As Integer) As Object
+        ' value as given; a value that does not convert is kept as it is and sets failed.
+        Private Function Coerce(v As Object, row As Integer, col As Integer, Optional ByRef failed As Boolean = False) As Object
             If TypeOf v Is DBNull Then Return Nothing
             Dim t As Type = _cols(col).DataType
             If v Is Nothing OrElse t Is Nothing OrElse row < _fixedRows Then Return v
@@ -244,6 +244,7 @@ Namespace C1.Win.C1FlexGrid
             Try
                 Return Convert.ChangeType(v, t, CultureInfo.CurrentCulture)
             Catch ex As Exception
+                failed = True
                 Return v
             End Try
         End Function
@@ -465,8 +466,8 @@ Namespace C1.Win.C1FlexGrid
             If _redraw Then Invalidate()
             If cancel OrElse r >= _rows.Count OrElse c >= _cols.Count Then Return
             ' A text that does not convert to the column's type is not stored: the cell keeps its value.
-            Dim v As Object = Coerce(txt, r, c), t As Type = _cols(c).DataType
-            If v IsNot Nothing AndAlso t IsNot Nothing AndAlso r >= _fixedRows AndAlso Not t.IsInstanceOfType(v) Then Return
+            Dim failed As Boolean, v As Object = Coerce(txt, r, c, failed)
+            If failed Then Return
             If _allowAddNew AndAlso r = _rows.Count - 1 Then
                 If txt = "" Then Return
                 _rows.Add(New Global.C1.Win.C1FlexGrid.Row(_cols.Count))
