@@ -83,6 +83,7 @@ Friend Class J_List
 			Next 
 			wTab.Update(1, False)
 		Next 
+		wTab.Close()
 
         Dia.ShowDialog()
 

@@ -45,6 +45,7 @@ Friend Class J_shinki
             End If
             RecOto.MoveNext()
         Loop
+        RecOto.Close()
         RecOto = Nothing
     End Sub
 
@@ -166,6 +167,13 @@ Friend Class J_shinki
         End If
 
 
+        ' The tier list is empty when every tier of this base number is already registered.
+        If cmbNisya.Text = "" Then
+            MsgBox("登録番号（二者三者コード）が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", 0 + 0, "入力エラー")
+            cmbNisya.Focus()
+            Exit Sub
+        End If
+
         'すでに登録されていないかどうかをチェック
         rec = DB.OpenRecordset("t_登録番号一覧")
         Do Until rec.EOF
@@ -173,6 +181,7 @@ Friend Class J_shinki
             If FindMotouri = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00")) & "-" & cmbNisya.Text Then
                 MsgBox("登録番号『" & rec.Fields("登録番号").Value & "』は既に登録がされています。", 0 + 0, "登録エラー")
                 TxtDetail(1).Focus()
+                rec.Close()
                 Exit Sub
             Else
                 rec.MoveNext()
@@ -277,6 +286,7 @@ Friend Class J_shinki
             CmbMotouri.Items.Add(RecOto.Fields(0).Value)
             RecOto.MoveNext()
         Loop
+        RecOto.Close()
     End Sub
 
     Private Sub J_shinki_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed

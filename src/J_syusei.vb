@@ -115,6 +115,7 @@ Friend Class J_syusei
             End If
             rdoT_Soukatsuhyou.MoveNext()
         Loop
+        rdoT_Soukatsuhyou.Close()
         Me.Close()
     End Sub
 

@@ -72,7 +72,7 @@ Friend Class K_List
             I = I + 1
             ' These rows are left out of the print just as the grid's WHERE clause leaves them out
             ' of the list.
-            If RcTF!フリガナ = "★削除データのため一時復活" Then
+            If Not IsDBNull(RcTF!フリガナ) AndAlso RcTF!フリガナ = "★削除データのため一時復活" Then
                 'Nothing
             Else
                 RcPF.AddNew()
@@ -95,8 +95,11 @@ Friend Class K_List
 
             RcTF.MoveNext()
         Loop
+        RcTF.Close()
+        RcPF.Close()
 
         Dlg.ShowDialog() '帳票イメージのレポート
+        Dlg.Dispose()
     End Sub
 
     Private Sub CmdReturn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdReturn.Click
@@ -165,6 +168,7 @@ Friend Class K_List
                 .AddItem(V_str)
                 RC.MoveNext()
             Loop
+            RC.Close()
 
             .Rows.Fixed = 1 'ヘッダーFix
 

@@ -507,9 +507,8 @@ Public Class K_group0
         End If
 
         ' A new sorter is built on every click so it carries the clicked column and the current
-        ' order. Every column is compared as a string, so group numbers sort as text: "10" comes
-        ' before "9".
-        ListView1.ListViewItemSorter = New SortComparer(e.Column, SortComparer.DataTypeEnum.String, Me.ListView1.Sorting)
+        ' order. Group numbers (column 0) are compared as numbers, the names as strings.
+        ListView1.ListViewItemSorter = New SortComparer(e.Column, If(e.Column = 0, SortComparer.DataTypeEnum.Number, SortComparer.DataTypeEnum.String), Me.ListView1.Sorting)
         Me.ListView1.Sort()
         
     End Sub

@@ -138,8 +138,8 @@ Public Class k_group1
             ListView1.Sorting = System.Windows.Forms.SortOrder.Ascending
             intPrevSortColumn = e.Column
         End If
-        ' Every column is compared as text, so group numbers sort "10" before "9".
-        ListView1.ListViewItemSorter = New SortComparer(e.Column, SortComparer.DataTypeEnum.String, ListView1.Sorting)
+        ' Group numbers (column 0) are compared as numbers, the names as text.
+        ListView1.ListViewItemSorter = New SortComparer(e.Column, If(e.Column = 0, SortComparer.DataTypeEnum.Number, SortComparer.DataTypeEnum.String), ListView1.Sorting)
         ListView1.Sort()
     End Sub
     Private Class SortComparer

@@ -318,6 +318,7 @@ Friend Class K_shinki
                     .CmbGroup.Items.Add(RS.Fields(1).Value)
                     RS.MoveNext()
                 Loop
+                RS.Close()
                 ' The selection is restored after the rebuild, so the newly added group names
                 ' appear without losing the user's filter.
                 .CmbGroup.SelectedItem = cmbGroup_txt
@@ -524,7 +525,7 @@ Friend Class K_shinki
             Case 7 'フリガナ -->半角５５文字まで
                 If (KeyAscii <> 8) And (KeyAscii <> 13) Then 'BackSpace と Enter を除外
                     BBS = VBStrings.LenB(TxtDetail(7).Text)
-                    If BBS > 55 Then
+                    If BBS > 54 Then
                         KeyAscii = 0
                         GoTo EventExitSub
                     End If
@@ -631,8 +632,7 @@ EventExitSub:
         End If
 
         'ListViewItemSorterを設定し、ListView1.Sortを呼ぶ
-        ListView1.ListViewItemSorter = New SortComparer(e.Column, SortComparer.DataTypeEnum.String, ListView1.Sorting)
-        ' Group numbers are compared as strings, so "10" sorts before "9".
+        ListView1.ListViewItemSorter = New SortComparer(e.Column, If(e.Column = 0, SortComparer.DataTypeEnum.Number, SortComparer.DataTypeEnum.String), ListView1.Sorting)
         ListView1.Sort()
     End Sub
 

@@ -380,7 +380,7 @@ Friend Class K_syusei
                 If (KeyAscii = 8) Or (KeyAscii = 13) Then
                 Else
                     sLenB = VBStrings.LenB(TxtDetail(7).Text)
-                    If sLenB > 55 Then
+                    If sLenB > 54 Then
                         KeyAscii = 0
                     End If
                 End If
@@ -449,6 +449,7 @@ SkipKey:
         ' The group dialog gets a reference to this form and runs modally.
         F.Opener = Me
         F.ShowDialog(Me)
+        F.Dispose()
     End Sub
 
 
@@ -477,7 +478,7 @@ SkipKey:
         End If
         '項目の並べ替えを行うためのクラスを作成する
         Me.ListView1.ListViewItemSorter = _
-            New SortComparer(e.Column, SortComparer.DataTypeEnum.String, Me.ListView1.Sorting)
+            New SortComparer(e.Column, If(e.Column = 0, SortComparer.DataTypeEnum.Number, SortComparer.DataTypeEnum.String), Me.ListView1.Sorting)
 
         '並べ替えを行う
         Me.ListView1.Sort()

@@ -95,6 +95,7 @@ NextLoop:
                 ' Clearing the name makes a later OK stop at the missing-name message instead of
                 ' inserting a duplicate.
                 tboxGroup.Clear()
+                rs.Close()
                 Exit Sub
             End If
             rs.MoveNext()
@@ -119,6 +120,7 @@ NextLoop:
             ' Checked again here so the insert never relies on the LostFocus check having run.
             If rs.Fields.Item("グループ名").Value = tboxGroup.Text Then
                 MsgBox("このグループ名は、既に登録してあります。" & Chr(13) & "名前を変更してください。", , "グループ名の重複")
+                rs.Close()
                 Exit Sub
             End If
             rs.MoveNext()
@@ -163,6 +165,7 @@ NextLoop:
                 rs.Update(DAO.UpdateTypeEnum.dbUpdateRegular)
             End If
         Next j
+        rs.Close()
 
         MsgBox("新規グループの登録が完了しました。" & Chr(13) & "総括表に戻ります。", , "新規登録の完了")
 
@@ -189,9 +192,7 @@ NextLoop:
             Me.intPrevSortColumn = e.Column
         End If
         '読み替え順に従い再度ソートする
-        Me.ListView1.ListViewItemSorter = New SortComparer(e.Column, SortComparer.DataTypeEnum.String, Me.ListView1.Sorting)
-        ' Every column is compared as a string, so purchaser numbers sort by text, e.g. "10"
-        ' before "9".
+        Me.ListView1.ListViewItemSorter = New SortComparer(e.Column, If(e.Column = 0, SortComparer.DataTypeEnum.Number, SortComparer.DataTypeEnum.String), Me.ListView1.Sorting)
         Me.ListView1.Sort()
     End Sub
 

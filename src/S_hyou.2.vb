@@ -34,6 +34,7 @@ Partial Friend Class S_hyou
                                     Else
                                         '数量が０（ゼロ）である項目は無いか？
                                         If grdList(myRow, myCol) = 0 Then
+                                            .Select(myRow, myCol)
                                             MsgBox("０（ゼロ）と入力されています。ご確認ください。", , "入力エラー")
                                             .StartEditing()
                                             Exit Sub
@@ -60,6 +61,7 @@ Partial Friend Class S_hyou
                     myRecord.Delete()
                     myRecord.MoveNext()
                 Loop
+                myRecord.Close()
                 myRecord = DB.OpenRecordset(myTable)        '新たにデータを追加1
                 For myRow = 1 To .Rows.Count - 1
                     ' Same blank-row test as the check loop. The two must stay identical, or a row
@@ -97,6 +99,7 @@ Partial Friend Class S_hyou
                                                      " AND 登録番号='" & Replace(myTouroku, "'", "''") & "';")
             myRecord.Edit()
             myRecord.Fields("明細").Value = myMeisai
+            myMeisai2 = myMeisai
             myRecord.Update()
             myRecord.Close()
             MsgBox("データの保存が完了しました。" & vbLf & "新規購入者入力画面へと移動します。", , "データ保存の確認")

@@ -134,6 +134,7 @@ Partial Friend Class S_hyou
                 lblCyokukin.Text = DB_T.Fields("直近供給先").Value
             End If
             lblAdr.Text = DB_T.Fields("所在地").Value
+            DB_T.Close()
 
             'フェックスグリッド
             With Me.grdList
@@ -281,6 +282,7 @@ Partial Friend Class S_hyou
                 CmbGroup.Items.Add(DB_T.Fields(1).Value)
                 DB_T.MoveNext()
             Loop
+            DB_T.Close()
 
             Dim u As Long
             Dim v As Short

@@ -142,6 +142,7 @@ Partial Friend Class S_hyou
                 CmbGroup.Items.Add(myDyna1.Fields(1).Value)
                 myDyna1.MoveNext()
             Loop
+            myDyna1.Close()
         End Sub
 
         ''' <summary>
@@ -174,6 +175,7 @@ Partial Friend Class S_hyou
                                         .StartEditing()
                                         Exit Sub
                                     ElseIf grdList.Item(i, j) = 0 Then
+                                        .Select(i, j)
                                         MsgBox("０（ゼロ）と入力されています。ご確認ください。", MsgBoxStyle.OkOnly, "入力エラー")
                                         .StartEditing()
                                         Exit Sub
@@ -308,8 +310,8 @@ Partial Friend Class S_hyou
             Select Case grdList.Col
                 Case 1, 7
                     If Not (Asc(eventArgs.KeyChar) = Keys.Back) And Not (Asc(eventArgs.KeyChar) = Keys.Enter) Then
-                        If InStr("0123456789", Asc(eventArgs.KeyChar)) = 0 Then
-                            eventArgs.Handled = False
+                        If InStr("0123456789", eventArgs.KeyChar) = 0 Then
+                            eventArgs.Handled = True
                             Exit Sub
                         End If
                     End If

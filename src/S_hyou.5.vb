@@ -41,14 +41,14 @@ Partial Friend Class S_hyou
 					Select Case LblMonth.Text
 
 						Case 1, 3, 5, 7, 8, 10, 12
-							If grdList.Item(eventArgs.Row, 1) > 31 Then
+							If grdList.Item(eventArgs.Row, 1) > 31 Or grdList.Item(eventArgs.Row, 1) < 1 Then
 								MsgBox("日付が間違っています。ご確認ください。", MsgBoxStyle.OkOnly, "入力エラー")
 								grdList.Item(eventArgs.Row, 1) = ""
 								.StartEditing()
 								Exit Sub
 							End If
 						Case 4, 6, 9, 11
-							If grdList.Item(eventArgs.Row, 1) > 30 Then
+							If grdList.Item(eventArgs.Row, 1) > 30 Or grdList.Item(eventArgs.Row, 1) < 1 Then
 								MsgBox("日付が間違っています。ご確認ください。", MsgBoxStyle.OkOnly, "入力エラー")
 								grdList.Item(eventArgs.Row, 1) = ""
 								.StartEditing()
@@ -59,14 +59,14 @@ Partial Friend Class S_hyou
 								' February allows 29 days only when the year label is one of these
 								' values; every other year caps at 28.
 								Case 20, 24, 28, 32, 36, 40, 44
-									If grdList.Item(eventArgs.Row, 1) > 29 Then
+									If grdList.Item(eventArgs.Row, 1) > 29 Or grdList.Item(eventArgs.Row, 1) < 1 Then
 										MsgBox("日付が間違っています。ご確認ください。", MsgBoxStyle.OkOnly, "入力エラー")
 										grdList.Item(eventArgs.Row, 1) = ""
 										.StartEditing()
 										Exit Sub
 									End If
 								Case Else
-									If grdList.Item(eventArgs.Row, 1) > 28 Then
+									If grdList.Item(eventArgs.Row, 1) > 28 Or grdList.Item(eventArgs.Row, 1) < 1 Then
 										MsgBox("日付が間違っています。ご確認ください。", MsgBoxStyle.OkOnly, "入力エラー")
 										grdList.Item(eventArgs.Row, 1) = ""
 										.StartEditing()
@@ -103,10 +103,13 @@ Partial Friend Class S_hyou
 				rs = DB.OpenRecordset(SQL)
 
 				With S_hyou.DefInstance.grdList
-					grdList.Item(eventArgs.Row, 3) = rs.Fields("氏名").Value
-					grdList.Item(eventArgs.Row, 4) = rs.Fields("所在地").Value
-					grdList.Item(eventArgs.Row, 5) = rs.Fields("電話番号").Value
-					grdList.Item(eventArgs.Row, 6) = rs.Fields("所属農林漁協等組合名").Value
+					' A number that no listed purchaser has fills nothing.
+					If Not rs.EOF Then
+						grdList.Item(eventArgs.Row, 3) = rs.Fields("氏名").Value
+						grdList.Item(eventArgs.Row, 4) = rs.Fields("所在地").Value
+						grdList.Item(eventArgs.Row, 5) = rs.Fields("電話番号").Value
+						grdList.Item(eventArgs.Row, 6) = rs.Fields("所属農林漁協等組合名").Value
+					End If
 				End With
 				rs.Close()
 				rs = Nothing
@@ -140,10 +143,13 @@ Partial Friend Class S_hyou
 				rs = DB.OpenRecordset(SQL)
 
 				With S_hyou.DefInstance.grdList
-					grdList.Item(eventArgs.Row, 2) = rs.Fields("SEQ_購入者").Value
-					grdList.Item(eventArgs.Row, 4) = rs.Fields("所在地").Value
-					grdList.Item(eventArgs.Row, 5) = rs.Fields("電話番号").Value
-					grdList.Item(eventArgs.Row, 6) = rs.Fields("所属農林漁協等組合名").Value
+					' A name that no listed purchaser has fills nothing.
+					If Not rs.EOF Then
+						grdList.Item(eventArgs.Row, 2) = rs.Fields("SEQ_購入者").Value
+						grdList.Item(eventArgs.Row, 4) = rs.Fields("所在地").Value
+						grdList.Item(eventArgs.Row, 5) = rs.Fields("電話番号").Value
+						grdList.Item(eventArgs.Row, 6) = rs.Fields("所属農林漁協等組合名").Value
+					End If
 				End With
 				rs.Close()
 				rs = Nothing

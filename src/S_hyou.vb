@@ -52,6 +52,7 @@ Partial Friend Class S_hyou
                                         Exit Sub
                                     Else
                                         If grdList.Item(myRow, myCol) = 0 Then
+                                            grdList.Select(myRow, myCol)
                                             MsgBox("０（ゼロ）と入力されています。ご確認ください。", , "入力エラー")
                                             grdList.StartEditing()
                                             Exit Sub
@@ -116,6 +117,7 @@ Partial Friend Class S_hyou
                     End If
                 Next
 
+                RS3.Close()
                 ' Quotes in the registration number are doubled so they stay inside the string
                 ' literal. Year and month are joined in without quotes, so they must be numeric.
                 RS3 = DB.OpenRecordset("SELECT * FROM(t_総括表一覧) WHERE 作成年=" & myYear & " AND 作成月=" & myMonth & " AND 登録番号='" & Replace(myTouroku, "'", "''") & "';")
@@ -123,7 +125,9 @@ Partial Friend Class S_hyou
                 ' recordset has no current record, and only the first match is updated.
                 RS3.Edit()
                 RS3.Fields("明細").Value = myMeisai
+                myMeisai2 = myMeisai
                 RS3.Update()
+                RS3.Close()
 
 
                 MsgBox("データの保存が完了しました。" & ControlChars.Lf & "一括入力画面へと移動します。", , "データ保存の確認")
@@ -158,8 +162,8 @@ Partial Friend Class S_hyou
 
                     ' One confirmation covers the whole selection, so Exit For stops asking after
                     ' the first Yes.
-                    For myRow = grdList.Row To grdList.RowSel Step 1
-                        If grdList.Item(grdList.Row, 8) = "あり" Then
+                    For myRow = Math.Min(grdList.Row, grdList.RowSel) To Math.Max(grdList.Row, grdList.RowSel) Step 1
+                        If grdList.Item(myRow, 8) = "あり" Then
 
                             Select Case MsgBox("削除される行のデータには明細が含まれています。" & ControlChars.Cr & "このまま削除を続けますと元に戻すことはできません。" _
                                                & ControlChars.Cr & "処理を続けますか？", MsgBoxStyle.YesNo, "削除の確認")
@@ -174,16 +178,16 @@ Partial Friend Class S_hyou
                             End Select
                         End If
                     Next
-                    ' Each pass removes the row at the cursor, and the rows below move up. The
-                    ' loop therefore runs once for each selected row.
-                    For myRow = grdList.Row To grdList.RowSel Step 1
-                        If grdList.Item(grdList.Row, 8) = "あり" Then
+                    ' Each pass removes the top row of the selection, and the rows below move up.
+                    ' The loop therefore runs once for each selected row.
+                    For myRow = Math.Min(grdList.Row, grdList.RowSel) To Math.Max(grdList.Row, grdList.RowSel) Step 1
+                        If grdList.Item(Math.Min(grdList.Row, grdList.RowSel), 8) = "あり" Then
                             ' The detail table is dropped while its name in column 9 is still in
                             ' the grid, and the detail count drops by one.
-                            DB.TableDefs.Delete(grdList.Item(grdList.Row, 9))
+                            DB.TableDefs.Delete(grdList.Item(Math.Min(grdList.Row, grdList.RowSel), 9))
                             myMeisai2 -= 1
                         End If
-                        grdList.RemoveItem(grdList.Row)
+                        grdList.RemoveItem(Math.Min(grdList.Row, grdList.RowSel))
                     Next
                 End If
 

@@ -74,7 +74,7 @@ Partial Friend Class S_hyou2
 			If CmbKounyu.Text = Rs.Fields(1).Value Then
                 Txtdetail(0).Text = Rs.Fields(0).Value
                 For i = 2 To 4
-                    Txtdetail(i).Text = Rs.Fields(i).Value
+                    Txtdetail(i).Text = "" & Rs.Fields(i).Value
                 Next
             End If
             Rs.MoveNext()
@@ -240,8 +240,8 @@ NoAction:
 
         With grdList
             If .Row <> 0 Then
-                For i = .Row To .RowSel
-                    .RemoveItem(.Row)
+                For i = Math.Min(.Row, .RowSel) To Math.Max(.Row, .RowSel)
+                    .RemoveItem(Math.Min(.Row, .RowSel))
                 Next
             End If
         End With
@@ -307,6 +307,8 @@ flg:
         Dim max_row, max_col As Short
         Dim Rs As DAO.Recordset
 
+        ' With no purchaser chosen (none yet, or the group changed) there is nothing to save.
+        If CmbKounyu.Text = "" Then GoTo Nothing1
         'データを保存するか問い合わせをする
         If MsgBox("データを保存しますか", MsgBoxStyle.YesNo, "入力データの保存の確認") = MsgBoxResult.No Then
             GoTo Nothing1
@@ -408,6 +410,7 @@ Nothing1:
             CmbKounyu.Items.Add(Rs.Fields(1).Value)
             Rs.MoveNext()
         End While
+        Rs.Close()
 
         Rs = DB.OpenRecordset("t_グループ一覧")
         ' The leading empty item selects all purchasers in CmbGroup_SelectedIndexChanged.
@@ -416,6 +419,7 @@ Nothing1:
             CmbGroup.Items.Add(Rs.Fields(1).Value)
             Rs.MoveNext()
         End While
+        Rs.Close()
 
         ' The day check in grdList_AfterEdit reads these two labels, so S_hyou must already hold
         ' the year and month.
@@ -499,19 +503,18 @@ Nothing1:
                     myMatubi = LblMonth.Text
 
                     ' myMatubi holds the label text and is compared with numbers, so only a month
-                    ' from 1 to 12 selects a limit. Any other text skips the day check. Only the
-                    ' upper day limit is tested here.
+                    ' from 1 to 12 selects a limit. Any other text skips the day check.
                     Select Case myMatubi
 
                         Case 1, 3, 5, 7, 8, 10, 12
-                            If grdList.Item(eventArgs.Row, 1) > 31 Then
+                            If grdList.Item(eventArgs.Row, 1) > 31 Or grdList.Item(eventArgs.Row, 1) < 1 Then
                                 MsgBox("日付が間違っています。ご確認ください。", , "入力エラー")
                                 grdList.Item(eventArgs.Row, 1) = ""
                                 .StartEditing()
                                 GoTo Nothing1
                             End If
                         Case 4, 6, 9, 11
-                            If grdList.Item(eventArgs.Row, 1) > 30 Then
+                            If grdList.Item(eventArgs.Row, 1) > 30 Or grdList.Item(eventArgs.Row, 1) < 1 Then
                                 MsgBox("日付が間違っています。ご確認ください。", , "入力エラー")
                                 grdList.Item(eventArgs.Row, 1) = ""
                                 .StartEditing()
@@ -525,7 +528,7 @@ Nothing1:
                                 ' Only these LblYear values allow 29 February. Every other year
                                 ' caps February at 28.
                                 Case 20, 24, 28, 32, 36, 40, 44
-                                    If grdList.Item(eventArgs.Row, 1) > 29 Then
+                                    If grdList.Item(eventArgs.Row, 1) > 29 Or grdList.Item(eventArgs.Row, 1) < 1 Then
                                         MsgBox("日付が間違っています。ご確認ください。", , "入力エラー")
                                         grdList.Item(eventArgs.Row, 1) = ""
                                         .StartEditing()
@@ -533,7 +536,7 @@ Nothing1:
                                     End If
                                 Case Else
 
-                                    If grdList.Item(eventArgs.Row, 1) > 28 Then
+                                    If grdList.Item(eventArgs.Row, 1) > 28 Or grdList.Item(eventArgs.Row, 1) < 1 Then
                                         MsgBox("日付が間違っています。ご確認ください。", , "入力エラー")
                                         grdList.Item(eventArgs.Row, 1) = ""
                                         .StartEditing()
@@ -602,8 +605,8 @@ Nothing2:
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         Select Case grdList.Col
             Case 1, 2
-                If Not (Asc(eventArgs.KeyChar) = 8) And Not (Asc(eventArgs.KeyChar) = 13) AndAlso InStr("-0123456789", CStr(Asc(eventArgs.KeyChar))) = 0 Then
-                    eventArgs.Handled = False
+                If Not (Asc(eventArgs.KeyChar) = 8) And Not (Asc(eventArgs.KeyChar) = 13) AndAlso InStr("-0123456789", eventArgs.KeyChar) = 0 Then
+                    eventArgs.Handled = True
                     GoTo NoAction
                 End If
         End Select
@@ -671,6 +674,7 @@ NoAction:
             CmbKounyu.Items.Add(Rs.Fields(1).Value)
             Rs.MoveNext()
         End While
+        Rs.Close()
 
         ' Txtdetail(0) and the grid keep the previous purchaser's values until a new one is picked
         ' in CmbKounyu.

@@ -156,6 +156,7 @@ Friend Class S_print
         frm = New S_view2
         ' Both print tables are fully written and closed before the modal viewer opens.
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub CmdReturn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdReturn.Click
@@ -449,6 +450,7 @@ Friend Class S_print
         'テストのため、画面(RDCビュアー)を呼ぶことにしたコード
         frm = New S_view2
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 End Class

@@ -105,7 +105,7 @@ Friend Class S_shinki
             ElseIf IsNumeric(CmbMonth.Text) = False Then
                 MsgBox("作成月の欄に文字が含まれています。" & vbLf & "半角の数値だけで入力してください。", MsgBoxStyle.OKOnly, "入力エラー")
                 Exit Sub
-            ElseIf CmbMonth.Text > 12 Then
+            ElseIf CmbMonth.Text > 12 Or CmbMonth.Text < 1 Then
                 MsgBox("作成月が1～12以外の数値で書かれています。" & vbLf & "ご確認ください。", MsgBoxStyle.OKOnly, "入力エラー")
                 Exit Sub
             ElseIf TxtInputer.Text = "" Then
@@ -129,6 +129,7 @@ Friend Class S_shinki
                     If myTable1 = "ts_" & VB6.Format(TxtYear.Text, "00") & VB6.Format(CmbMonth.Text, "00") & "_" & myTouroku Then
                         MsgBox("登録番号、作成年月ともに同じデータが存在します。" & vbLf & "ご確認ください", MsgBoxStyle.OKOnly, "総括表データの重複エラー")
                         ' A duplicate ends the method without creating a row or a table.
+                        RcSzk.Close()
                         GoTo GoSaikai
                     End If
                     RcSzk.MoveNext()

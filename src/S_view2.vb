@@ -78,6 +78,7 @@ Public Class S_view2
                 ' closes.
                 Dim S_print As New S_print2
                 S_print.ShowDialog()
+                S_print.Dispose()
 
             Case 604
                 Me.Close()

@@ -132,6 +132,12 @@ Friend Module UI
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Extends the selection from the cursor row to row r, as a Shift+click on r does
+    ''' (the grid reads the Shift key from the keyboard, which a test can't hold).</summary>
+    Public Sub ShiftClick(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal r As Integer)
+        GetType(C1.Win.C1FlexGrid.C1FlexGrid).GetField("_rowSel", Hidden).SetValue(grid, r)
+    End Sub
+
     ''' <summary>Clicks the heading of column c (the grid must not be scrolled).</summary>
     Public Sub ClickHeader(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal c As Integer)
         Dim x = 5 + Enumerable.Range(0, c).Where(Function(i) grid.Cols(i).Visible).Sum(Function(i) grid.Cols(i).Width)

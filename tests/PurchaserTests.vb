@@ -143,8 +143,8 @@ Public Class PurchaserTests
                    UI.Exec("INSERT INTO t_購入者一覧 (氏名, 所在地, 電話番号, 所属農林漁協等組合名, フリガナ) VALUES " &
                            "('旧購入者', '東京都', '03-1111-2222', '', '★削除データのため一時復活'), " &
                            "('青木花子', '札幌市', '011-234-5678', '北海道東部地区農林漁業協同組合連合会本部', 'ｱｵｷ')")
-                   For i = 4 To 30
-                       UI.Exec("INSERT INTO t_購入者一覧 (氏名, 所在地, 電話番号, フリガナ) VALUES ('購入者" & i & "', '港区', '03-1234-5678', 'ｺｳ')")
+                   For i = 4 To 30   ' the last with no フリガナ, as an old version's data may have
+                       UI.Exec("INSERT INTO t_購入者一覧 (氏名, 所在地, 電話番号, フリガナ) VALUES ('購入者" & i & "', '港区', '03-1234-5678', " & If(i = 30, "NULL", "'ｺｳ'") & ")")
                    Next
                    UI.Exec("INSERT INTO p_購入者一覧 (SEQ_購入者, 氏名) VALUES (99, '前回の行')")
                    Dim doc As DataDynamics.ActiveReports.Document.Document = Nothing, tools As String() = Nothing

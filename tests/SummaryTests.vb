@@ -262,12 +262,16 @@ Public Class SummaryTests
     Public Sub D4_DeletingARowWithDetailsDropsItsTableAndReturnWaitsForASave()
         UI.Run(Sub()
             Seed()
-            StoredSheet(5, 4, 1, "3,2,30," & Table & "_001", "4,1,10")
+            StoredSheet(5, 4, 1, "4,1,10", "3,2,30," & Table & "_001")
             Dim h = Open("０５年０４月")
-            h.grdList.Select(1, 1)
             Dim del = Function(a As String) FirstLines(UI.Answer(Sub() UI.Click(h.CmdDelete), "Yes", a)).Skip(1)
-            Assert.Equal({"削除される行のデータには明細が含まれています。", "削除を中止します。"}, del("No"))
+            For Each sel In {New Integer() {1, 2}, New Integer() {2, 1}}          ' the row with details below the cursor, then above it
+                h.grdList.Select(sel(0), 1)
+                UI.ShiftClick(h.grdList, sel(1))
+                Assert.Equal({"削除される行のデータには明細が含まれています。", "削除を中止します。"}, del("No"))
+            Next
             Assert.Equal(4, h.grdList.Rows.Count)
+            h.grdList.Select(2, 1)
             Assert.Equal({"削除される行のデータには明細が含まれています。", "削除を続けます。"}, del("Yes"))
             Assert.Equal({"1", "4", "1", "甲野"}, UI.Cells(h.grdList, 1, 0, 3))
             Assert.Empty(UI.Rows("SELECT name FROM sqlite_master WHERE name = '" & Table & "_001'"))
@@ -291,6 +295,9 @@ Public Class SummaryTests
     Public Sub D5_S_hyou2EntersAPurchasersRowsIntoTheSameTable()
         UI.Run(Sub()
             Seed()
+            UI.Exec("UPDATE t_購入者一覧 SET 所属農林漁協等組合名 = NULL WHERE SEQ_購入者 = 2")   ' as an old version's data may leave it
+            UI.Exec("INSERT INTO t_グループ一覧 (グループ名, 旧グループ番号) VALUES ('A班', 0)")
+            UI.Exec("INSERT INTO t_グループ登録リスト VALUES (1, 1)")
             Dim h = NewSheet()
             UI.Edit(h.grdList, 1, 1, "1")
             UI.Pick(h.grdList, 1, 2, "1")
@@ -300,7 +307,7 @@ Public Class SummaryTests
             Dim s = UI.OpenForm(Of S_hyou2)()
             Assert.Equal({"5", "4"}, {s.LblYear.Text, s.LblMonth.Text})
             s.CmbKounyu.SelectedItem = "乙山"
-            Assert.Equal({"2", "B町", "0002"}, {s.Txtdetail(0).Text, s.Txtdetail(2).Text, s.Txtdetail(3).Text})
+            Assert.Equal({"2", "B町", "0002", ""}, {s.Txtdetail(0).Text, s.Txtdetail(2).Text, s.Txtdetail(3).Text, s.Txtdetail(4).Text})
             Dim g = s.grdList
             Assert.Equal(2, g.Rows.Count)
             UI.Edit(g, 1, 1, "7")
@@ -311,7 +318,15 @@ Public Class SummaryTests
             UI.Edit(g, 2, 2, "-5")
             Assert.Equal("45 ", s.LblKei.Text)
             Assert.Equal({"データを保存しますか", "データを保存しました。"}, save())
-            Assert.Equal({"1|1|甲野|10", "7|2|乙山|50", "8|2|乙山|-5"}, UI.Rows("SELECT 日付, SEQ_購入者, 氏名, 購入数量 FROM [" & Table & "] ORDER BY 日付"))
+            Dim saved = {"1|1|甲野|A町|10", "7|2|乙山|B町|50", "8|2|乙山|B町|-5"}
+            Assert.Equal(saved, UI.Rows("SELECT 日付, SEQ_購入者, 氏名, 所在地, 購入数量 FROM [" & Table & "] ORDER BY 日付"))
+            g.Select(2, 1)
+            UI.ShiftClick(g, 1)                          ' both rows, selected upward
+            UI.Answer(Sub() UI.Click(s.CmdDelete), "Yes")
+            Assert.Equal(2, g.Rows.Count)
+            s.CmbGroup.SelectedItem = "A班"               ' no purchaser chosen now: saving has nothing to write
+            Assert.Empty(UI.Answer(Sub() UI.Click(s.CmdSave), "Yes"))
+            Assert.Equal(saved, UI.Rows("SELECT 日付, SEQ_購入者, 氏名, 所在地, 購入数量 FROM [" & Table & "] ORDER BY 日付"))
             s.CmbKounyu.SelectedItem = "甲野"
             Assert.Equal({"1", "1", "10"}, UI.Cells(g, 1, 0, 2))
             Assert.Equal({"作成ボタンを押して保存した後、"}, FirstLines(UI.Answer(Sub() UI.Click(s.cmdReturn), "Yes")))
@@ -435,12 +450,17 @@ Public Class SummaryTests
     Public Sub C4_CmbGroupNarrowsThePurchaserListsOfS_hyouAndS_hyou2()
         UI.Run(Sub()
             Seed()
-            UI.Exec("INSERT INTO t_グループ一覧 (グループ名, 旧グループ番号) VALUES ('A班', 0)")
+            UI.Exec("INSERT INTO t_グループ一覧 (グループ名, 旧グループ番号) VALUES ('A班', 0), ('B班', 0)")
             UI.Exec("INSERT INTO t_グループ登録リスト VALUES (3, 1), (1, 1)")
             Dim h = NewSheet()
             Dim g = h.grdList
             Dim lists = Function() {g.Cols(2).ComboList, g.Cols(3).ComboList}
             Assert.Equal({"1|2|3|", "乙山|甲野|丙川|"}, lists())
+            h.CmbGroup.SelectedItem = "B班"              ' no members: the cells take typed text, which fills nothing
+            Assert.Equal({"", ""}, lists())
+            UI.Edit(g, 1, 2, "9")
+            UI.Edit(g, 1, 3, "丁野")
+            Assert.Equal({"9", "丁野", "", "", ""}, UI.Cells(g, 1, 2, 6))
             h.CmbGroup.SelectedItem = "A班"
             Assert.Equal({"1|3|", "甲野|丙川|"}, lists())
             UI.Edit(g, 1, 1, "2")
