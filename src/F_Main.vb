@@ -399,6 +399,7 @@ Public Class F_Main
                                     DR2.Close()
                                     DR2 = Nothing
                                     Cursor.Current = cursol
+                                    DBid.Close()
                                     GoTo 10
                                 Else
                                     MsgBox("処理を続行します。" & vbCr & "ただし登録番号【" & DR1.Fields("登録番号").Value & "】は追加されません。")
@@ -411,6 +412,7 @@ Public Class F_Main
                                     DR2.Close()
                                     DR2 = Nothing
                                     Cursor.Current = cursol
+                                    DBid.Close()
                                     GoTo 10
                                 Else
                                     MsgBox("処理を続行します。" & vbCr & "ただし登録番号【" & DR1.Fields("登録番号").Value & "】は追加されません。")
@@ -444,6 +446,7 @@ Public Class F_Main
                                 MsgBox("処理を中止します。")
                                 DR2.Close()
                                 Cursor.Current = cursol
+                                DBid.Close()
                                 GoTo 10
                             Else
                                 MsgBox("処理を続行します。" & vbCr & "ただし購入者【" & DR1.Fields("氏名").Value & "】は追加されません。")
@@ -479,6 +482,7 @@ Public Class F_Main
                                         MsgBox("処理を中止します。")
                                         DR2.Close()
                                         Cursor.Current = cursol
+                                        DBid.Close()
                                         GoTo 10
                                     Else
                                         MsgBox("処理を続行します。" & vbCr & "ただし総括表【" & DR1.Fields("登録番号").Value & "（旧コード）】は追加されません。")
@@ -491,6 +495,7 @@ Public Class F_Main
                                     MsgBox("処理を中止します。")
                                     DR2.Close()
                                     Cursor.Current = cursol
+                                    DBid.Close()
                                     GoTo 10
                                 Else
                                     MsgBox("処理を続行します。" & vbCr & "ただし総括表【" & DR1.Fields("登録番号").Value & "】は追加されません。")
@@ -809,6 +814,7 @@ Public Class F_Main
             DR1 = Nothing
             DR2 = Nothing
 
+            DBid.Close()
             Cursor.Current = cursol
             MsgBox("処理が終了しました。")
         Else
@@ -862,9 +868,16 @@ Public Class F_Main
                 If DS = Nothing Then Exit Do    'レコードなしの場合は処理を抜ける
                 RecSU = RecSU + 1               'レコードナンバーをカウント
                 Dim s As String = DS
-                ' This is a plain comma split. A line with fewer than six fields makes tokens(5)
-                ' throw an IndexOutOfRangeException, and extra fields are ignored.
+                ' This is a plain comma split. A line with fewer than six fields is refused, and
+                ' extra fields are ignored.
                 Dim tokens As String() = s.Split(","c)
+                If UBound(tokens) < 5 Then
+                    MsgBox("このデータは事業所情報ですか？" & vbCr & "項目の数が足りません。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "項目数エラー")
+                    StReader.Close()
+                    DR1.Close()
+                    Cursor.Current = cursol
+                    GoTo 10
+                End If
 
                 ' Widths are converted and values trimmed before the checks, so the length limits
                 ' below count characters after conversion.
@@ -892,13 +905,14 @@ Public Class F_Main
                 'v1.5. 20100316 登録番号のチェック
                 If Mid(tokens(0), 3, 1) <> "-" Or _
                     Mid(tokens(0), 8, 1) <> "-" Or _
-                    Mid(tokens(0), 11, 1) <> "-" Then
-                    ' The number must have '-' at characters 3, 8 and 11, e.g. 13-1234-02-A. This
-                    ' check runs before the CInt checks so that slices 1-2 and 9-10 lie between
-                    ' separators. A non-numeric slice still makes CInt throw an
-                    ' InvalidCastException.
+                    Mid(tokens(0), 11, 1) <> "-" Or _
+                    Not IsNumeric(Mid(tokens(0), 1, 2)) Or Not IsNumeric(Mid(tokens(0), 9, 2)) Then
+                    ' The number must have '-' at characters 3, 8 and 11, e.g. 13-1234-02-A, and
+                    ' numbers in slices 1-2 and 9-10. This check runs before the CInt checks, so
+                    ' they read only numbers.
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "登録番号が規定の形式ではありません。" & vbCr & "ご確認ください。" & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "登録番号エラー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
@@ -907,6 +921,7 @@ Public Class F_Main
                 If CInt(Mid(tokens(0), 1, 2)) < 1 Or CInt(Mid(tokens(0), 1, 2)) > 47 Then
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "登録番号（県コード）の数値が違います。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "登録番号（県コード）エラー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
@@ -917,12 +932,14 @@ Public Class F_Main
                     CInt(Mid(tokens(0), 9, 2)) = 9 Or CInt(Mid(tokens(0), 9, 2)) = 12 Then 'v1.5 9, 12は該当元売ないため削除。
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "登録番号（元売コード）の数値が違います。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "登録番号（元売コード）エラー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 Else
                     If CInt(Mid(tokens(0), 9, 2)) = 6 Then     'v1.5. 20100316 元売コード06（旧ジャパン）はNG
                         MsgBox("このデータは事業所情報ですか？" & vbCr & "登録番号内（元売コード）の数値６は登録できません。" & vbCr & "このコードに該当する元売は、旧（株）ジャパンエナジーです。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "登録番号（元売コード）エラー")
                         StReader.Close()
+                        DR1.Close()
                         Cursor.Current = cursol
                         GoTo 10
                     End If
@@ -931,6 +948,7 @@ Public Class F_Main
                 If CInt(Mid(tokens(0), 9, 2)) = 8 Then '2010/3/5 登録番号【元売コード＝８】入力不可
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "登録番号（元売コード）の数値８は登録できません。" & vbCr & "このコードに該当する元売は、旧九州石油（株）です。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "登録番号（元売コード）エラー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
@@ -941,6 +959,7 @@ Public Class F_Main
                     ' after the '-' at position 11.
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "登録番号の桁数が違います。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "登録番号桁オーバー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
@@ -948,18 +967,21 @@ Public Class F_Main
                 If Len(tokens(1)) > 30 Then
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "事業所名称が３０文字を越えています。" & vbCr & "全角３０文字以内でお願いします。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "事業所名称の文字数オーバー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
                 If Len(tokens(2)) > 44 Then
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "事業所住所が４４文字を越えています。" & vbCr & "全角４４文字以内でお願いします。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "事業所住所の文字数オーバー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
                 If Len(tokens(4)) > 18 Then
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "直近供給先が１８文字を越えています。" & vbCr & "全角１８文字以内でお願いします。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "直近供給先の文字数オーバー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
@@ -967,6 +989,7 @@ Public Class F_Main
                 If tokens(5) <> "二者" And tokens(5) <> "三者" And tokens(5) <> "四者" Then
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "二者、三者、四者以外の言葉が入っています。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "二者三者四者の別エラー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
@@ -1065,11 +1088,11 @@ Public Class F_Main
                     DR2.Close()
                     DR2 = Nothing
                     StReader.Close()
-                    ' The INSERT appends '-A' to every staged number, so a stored number is the
-                    ' CSV value plus that suffix. INSERT ... SELECT maps columns by position, so
-                    ' the alias has no effect.
+                    ' Each staged number is stored as given: it already carries its tier letter
+                    ' (12 characters). INSERT ... SELECT maps columns by position, so the alias
+                    ' has no effect.
                     DB.Execute("INSERT INTO t_登録番号一覧 ( 登録番号, 名称, 所在地, 電話番号, 系列名, 直近供給先, 二者三者の別 ) " & _
-                    "SELECT [登録番号] & ""-A"" AS 登録番号12, u_登録番号一覧.名称, u_登録番号一覧.所在地, u_登録番号一覧.電話番号, u_登録番号一覧.系列名, u_登録番号一覧.直近供給先, u_登録番号一覧.二者三者の別 " & _
+                    "SELECT [登録番号] AS 登録番号12, u_登録番号一覧.名称, u_登録番号一覧.所在地, u_登録番号一覧.電話番号, u_登録番号一覧.系列名, u_登録番号一覧.直近供給先, u_登録番号一覧.二者三者の別 " & _
                     "FROM u_登録番号一覧;")
                     Cursor.Current = cursol
                     MsgBox("処理が終了しました。")
@@ -1122,9 +1145,15 @@ Public Class F_Main
                 If DS = Nothing Then Exit Do    'レコードなしの場合は処理を抜ける
                 RecSU = RecSU + 1               'レコードナンバーをカウント
                 Dim s As String = DS
-                ' A line with fewer than five fields makes tokens(4) throw an
-                ' IndexOutOfRangeException.
+                ' A line with fewer than five fields is refused.
                 Dim tokens As String() = s.Split(","c)
+                If UBound(tokens) < 4 Then
+                    MsgBox("このデータは購入者情報ですか？" & vbCr & "項目の数が足りません。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "項目数エラー")
+                    StReader.Close()
+                    DR1.Close()
+                    Cursor.Current = cursol
+                    GoTo 10
+                End If
 
                 ' Name, address and union are widened, while フリガナ and phone are narrowed. The
                 ' limits below (42, 55, 44, 18) therefore count converted characters, and the
@@ -1149,24 +1178,28 @@ Public Class F_Main
                 If Len(tokens(0)) > 42 Then
                     MsgBox("このデータは購入者情報ですか？" & vbCr & "購入者の氏名が４２文字を越えています。" & vbCr & "全角４２文字以内でお願いします。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "氏名の文字数オーバー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
                 If Len(tokens(1)) > 55 Then
                     MsgBox("このデータは購入者情報ですか？" & vbCr & "フリガナが５５文字を越えています。" & vbCr & "半角５５文字以内でお願いします。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "フリガナの文字数オーバー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
                 If Len(tokens(2)) > 44 Then
                     MsgBox("このデータは購入者情報ですか？" & vbCr & "購入者の住所が４４文字を越えています。" & vbCr & "全角４４文字以内でお願いします。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "住所の文字数オーバー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
                 If Len(tokens(4)) > 18 Then
                     MsgBox("このデータは購入者情報ですか？" & vbCr & "所属農林漁協等組合名が１８文字を越えています。" & vbCr & "全角１８文字以内でお願いします。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "所属農林漁協当組合名の文字数オーバー")
                     StReader.Close()
+                    DR1.Close()
                     Cursor.Current = cursol
                     GoTo 10
                 End If
@@ -1259,7 +1292,7 @@ Public Class F_Main
         Dim NoFlag As Short
         Dim TourokuNo As String
         Dim nt As DAO.TableDef
-        ' KeyData4 queues detail table names from index 1; a 1001st name throws.
+        ' KeyData4 queues detail table names from index 1, growing with each name.
         Dim KeyData4(1000) As String
         Dim cursol As Windows.Forms.Cursor
         cursol = Cursor.Current
@@ -1305,6 +1338,7 @@ Public Class F_Main
                                     MsgBox("処理を中止します。")
                                     DR2.Close()
                                     Cursor.Current = cursol
+                                    DBid.Close()
                                     GoTo 10
                                 Else
                                     MsgBox("処理を続行します。" & vbCr & "ただし登録番号【" & DR1.Fields("登録番号").Value & "】は追加されません。")
@@ -1316,6 +1350,7 @@ Public Class F_Main
                                     MsgBox("処理を中止します。")
                                     DR2.Close()
                                     Cursor.Current = cursol
+                                    DBid.Close()
                                     GoTo 10
                                 Else
                                     MsgBox("処理を続行します。" & vbCr & "ただし登録番号【" & DR1.Fields("登録番号").Value & "】は追加されません。")
@@ -1347,6 +1382,7 @@ Public Class F_Main
                                 MsgBox("処理を中止します。")
                                 DR2.Close()
                                 Cursor.Current = cursol
+                                DBid.Close()
                                 GoTo 10
                             Else
                                 MsgBox("処理を続行します。" & vbCr & "ただし購入者【" & DR1.Fields("氏名").Value & "】は追加されません。")
@@ -1379,6 +1415,7 @@ Public Class F_Main
                                         MsgBox("処理を中止します。")
                                         DR2.Close()
                                         Cursor.Current = cursol
+                                        DBid.Close()
                                         GoTo 10
                                     Else
                                         MsgBox("処理を続行します。" & vbCr & "ただし総括表【" & DR1.Fields("登録番号").Value & "（旧コード）】" & DR1.Fields("作成年").Value & "年" & DR1.Fields("作成月").Value & "月分は追加されません。")
@@ -1391,6 +1428,7 @@ Public Class F_Main
                                     MsgBox("処理を中止します。")
                                     DR2.Close()
                                     Cursor.Current = cursol
+                                    DBid.Close()
                                     GoTo 10
                                 Else
                                     MsgBox("処理を続行します。" & vbCr & "ただし総括表【" & DR1.Fields("登録番号").Value & "】" & DR1.Fields("作成年").Value & "年" & DR1.Fields("作成月").Value & "月分は追加されません。")
@@ -1635,14 +1673,14 @@ Public Class F_Main
             'グループ登録リスト重複削除
             DB.TableDefs.Refresh()
             ' Collapses t_グループ登録リスト to distinct (SEQ_購入者, グループ番号) pairs: collect them, delete
-            ' every row, then insert them again. More than 1000 distinct pairs makes KeyData3
-            ' throw an IndexOutOfRangeException.
+            ' every row, then insert them again. KeyData3 is sized by the row count, which no
+            ' number of distinct pairs exceeds.
             DR2 = DB.OpenRecordset("t_グループ登録リスト")
             If DR2.RecordCount <> 0 Then
                 DR2.MoveFirst()
                 k = 0
                 KeyData3 = Nothing
-                ReDim KeyData3(2, 1000)
+                ReDim KeyData3(2, DR2.RecordCount)
                 Do Until DR2.EOF = True
                     NewRecord = 0
                     If k <> 0 Then
@@ -1677,6 +1715,7 @@ Public Class F_Main
                     End If
                 Next
             End If
+            DR2.Close()
 
             '総括表一覧の更新
             DR1 = DBid.OpenRecordset("t_総括表一覧")
@@ -1800,6 +1839,7 @@ Public Class F_Main
                                 DR4.Fields("明細住所").Value = DR5.Fields("明細住所").Value
                                 If IsDBNull(DR5.Fields("明細テーブル名").Value) = False Then
                                     h = h + 1
+                                    ReDim Preserve KeyData4(h)
                                     KeyData4(h) = DR5.Fields("明細テーブル名").Value
                                 End If
                             End If
@@ -1899,6 +1939,7 @@ Public Class F_Main
 
             Next
 
+            DBid.Close()
             Cursor.Current = cursol
             MsgBox("処理が終了しました。")
         Else

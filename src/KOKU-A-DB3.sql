@@ -54,14 +54,14 @@ CREATE TABLE p_明細 (
 CREATE TABLE p_明細ヘッダ (処理年月 TEXT, 販売業者住所 TEXT, 販売業者氏名 TEXT);
 
 -- Saved queries: staged CSV rows repeated within the file, and staged rows that the import
--- would add again (dealers get "-A" appended on insert). Sorted by the key the code reads.
+-- would add again (dealers compared on the number as stored). Sorted by the key the code reads.
 CREATE VIEW u_登録番号一覧の重複チェック AS
   SELECT * FROM u_登録番号一覧 WHERE 登録番号 IN
     (SELECT 登録番号 FROM u_登録番号一覧 GROUP BY 登録番号 HAVING count(*) > 1)
   ORDER BY 登録番号;
 
 CREATE VIEW u_登録番号一覧と既存データの重複チェック AS
-  SELECT u.* FROM u_登録番号一覧 u INNER JOIN t_登録番号一覧 t ON t.登録番号 = u.登録番号 || '-A'
+  SELECT u.* FROM u_登録番号一覧 u INNER JOIN t_登録番号一覧 t ON t.登録番号 = u.登録番号
   ORDER BY u.登録番号;
 
 CREATE VIEW u_購入者一覧の重複チェック AS

@@ -140,7 +140,30 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
     End Sub
 
     <Fact>
-    Public Sub F4_DealerCsvIsConvertedCheckedAndInsertedWithADashA()
+    Public Sub F3_Ver2ImportTakesOverMoreThanAThousandMembershipsAndDetailTables()
+        UI.Run(Sub()
+                   UI.Start()
+                   Dim details = Enumerable.Range(1, 1000).Select(Function(d) """ts_2106_13-1234-06-B_" & d.ToString("0000") & """")
+                   Dim mdb = OldDb("KOKU-A-DB2", Ver2 & "
+WITH RECURSIVE n(x) AS (SELECT 10 UNION ALL SELECT x + 1 FROM n WHERE x < 40) INSERT INTO t_購入者一覧 SELECT x, '丙' || x, 'C町', '0' || x, NULL, 'ﾍｲ' FROM n;
+WITH RECURSIVE n(x) AS (SELECT 10 UNION ALL SELECT x + 1 FROM n WHERE x < 40) INSERT INTO t_グループ一覧 SELECT x, '班' || x FROM n;
+INSERT INTO t_グループ登録リスト SELECT SEQ_購入者, グループ番号 FROM t_購入者一覧, t_グループ一覧;
+INSERT INTO t_総括表一覧 VALUES (21, 6, '13-1234-06-B', '担当', 'ts_2106_13-1234-06-B', 1000);
+CREATE TABLE ""ts_2106_13-1234-06-B"" AS SELECT * FROM ""ts_2105_13-1234-06-B"" WHERE 0;
+WITH RECURSIVE n(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM n WHERE x < 1000) INSERT INTO ""ts_2106_13-1234-06-B""
+  SELECT 6, 4, '甲', 'A町', '0001', NULL, 1, 'あり', 'ts_2106_13-1234-06-B_' || substr('000' || x, -4), '甲', 'A町' FROM n;
+" & String.Join(";" & vbLf, details.Select(Function(t) "CREATE TABLE " & t & " (日付 TEXT, SEQ_購入者 SMALLINT, 氏名 TEXT, 所在地 TEXT, 電話番号 TEXT, 購入数量 INTEGER)")))
+                   UI.Exec("PRAGMA synchronous = OFF")   ' a thousand tables are written: no disk sync after each
+                   Dim msg As New Dialogs(mdb)
+                   Run(Function(f) f.btnUpload3, msg)
+                   Assert.Equal({Done}, msg.Messages)
+                   Assert.Equal({"1056"}, UI.Rows("SELECT count(*) FROM t_グループ登録リスト"))   ' 33 purchasers in each of 32 groups
+                   Assert.Equal(1001, DB.TableDefs.Cast(Of DAO.TableDef)().Count(Function(t) t.Name Like "ts_210[56]_13-1234-06-B_*"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F4_DealerCsvIsConvertedCheckedAndInsertedAsGiven()
         UI.Run(Sub()
                    UI.Start()
                    Dim file = Csv("Jigyousya-Jouhou.csv", "１３-1234-01-A,ｺｳ商店,大阪市1-2,０６－１１,供給所,三者",
@@ -148,8 +171,8 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Dim msg As New Dialogs(file)
                    Run(Function(f) f.btnUpload1, msg)
                    Assert.Equal({Done}, msg.Messages)
-                   Assert.Equal({"13-1234-01-A-A|コウ商店|大阪市１－２|06-11|出光興産（株）|供給所|三者|False",
-                                 "13-1234-02-B-A|乙石油|京都市|075-22|ＪＸ日鉱日石エネルギー（株）||二者|False"},
+                   Assert.Equal({"13-1234-01-A|コウ商店|大阪市１－２|06-11|出光興産（株）|供給所|三者|False",
+                                 "13-1234-02-B|乙石油|京都市|075-22|ＪＸ日鉱日石エネルギー（株）||二者|False"},
                                 UI.Rows("SELECT 登録番号, 名称, 所在地, 電話番号, 系列名, 直近供給先, 二者三者の別, 新旧フラグ FROM t_登録番号一覧 ORDER BY SEQ_登録番号"))
                End Sub)
     End Sub
@@ -213,7 +236,7 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
                    Run(Function(f) f.btnUpload1, msg)
                    Assert.Equal("新規と既存のデータとの間に登録番号のダブりがあります。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラーとなった登録番号：" & vbCr &
                                 "　13-1234-01-A" & vbCr & "　13-1234-02-A" & vbCr & vbCr & "作業を中止します。", msg.Messages.Single())
-                   Assert.Equal({"13-1234-01-A-A", "13-1234-02-A-A"}, UI.Rows("SELECT 登録番号 FROM t_登録番号一覧"))
+                   Assert.Equal({"13-1234-01-A", "13-1234-02-A"}, UI.Rows("SELECT 登録番号 FROM t_登録番号一覧"))
                End Sub)
     End Sub
 

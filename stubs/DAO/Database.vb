@@ -51,6 +51,10 @@ Namespace DAO
             Return ro
         End Function
 
+        Public Sub Close()
+            Conn.Close()
+        End Sub
+
         Public Sub Execute(Query As String)
             Using cmd = Command(New JetSql(Query).Sql)
                 cmd.ExecuteNonQuery()
