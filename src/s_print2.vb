@@ -73,10 +73,10 @@ Public Class S_print2
                 myRecord.Fields("Print SEQ").Value = i        'Print SEQ
                 ' Takes characters 6 to 10 of the date text. Characters 1 to 5 are dropped.
                 myRecord.Fields("日付").Value = Mid(.Fields("日付").Value, 6, 5)    '日付
-                ' Names are cut to 32 characters and addresses to 46. A Null in these fields stops
-                ' the copy with an exception, leaving p_明細 partly filled.
-                myRecord.Fields("氏名").Value = Mid(.Fields("氏名").Value, 1, 32)    '氏名
-                myRecord.Fields("所在地").Value = Mid(.Fields("所在地").Value, 1, 46)    '所在地
+                ' Names are cut to 32 characters and addresses to 46. A Null in these fields is
+                ' left Null in p_明細.
+                If IsDBNull(.Fields("氏名").Value) = False Then myRecord.Fields("氏名").Value = Mid(.Fields("氏名").Value, 1, 32)    '氏名
+                If IsDBNull(.Fields("所在地").Value) = False Then myRecord.Fields("所在地").Value = Mid(.Fields("所在地").Value, 1, 46)    '所在地
                 myRecord.Fields("電話番号").Value = .Fields("電話番号").Value    '電話番号
                 myRecord.Fields("購入数量").Value = .Fields("購入数量").Value    '購入数量
                 myRecord.Update()
@@ -123,6 +123,7 @@ Public Class S_print2
         ' ShowDialog blocks until the preview closes.
         myForm = New S_view3
         myForm.ShowDialog()
+        myForm.Dispose()
 
     End Sub
 
@@ -154,8 +155,8 @@ Public Class S_print2
                 myRecord.AddNew()
                 myRecord.Fields("Print SEQ").Value = i        'Print SEQ
                 myRecord.Fields("日付").Value = Mid(.Fields("日付").Value, 6, 5)    '日付
-                myRecord.Fields("氏名").Value = Mid(.Fields("氏名").Value, 1, 32)    '氏名
-                myRecord.Fields("所在地").Value = Mid(.Fields("所在地").Value, 1, 46)    '所在地
+                If IsDBNull(.Fields("氏名").Value) = False Then myRecord.Fields("氏名").Value = Mid(.Fields("氏名").Value, 1, 32)    '氏名
+                If IsDBNull(.Fields("所在地").Value) = False Then myRecord.Fields("所在地").Value = Mid(.Fields("所在地").Value, 1, 46)    '所在地
                 myRecord.Fields("電話番号").Value = .Fields("電話番号").Value    '電話番号
                 myRecord.Fields("購入数量").Value = .Fields("購入数量").Value    '購入数量
                 myRecord.Update()
@@ -193,6 +194,7 @@ Public Class S_print2
         myRecord = Nothing
         myForm = New S_view3
         myForm.ShowDialog()
+        myForm.Dispose()
 
     End Sub
     ''' <summary>
@@ -221,7 +223,7 @@ Public Class S_print2
 
         'ソート設定
         ListView1.ListViewItemSorter = _
-            New SortComparer(e.Column, SortComparer.DataTypeEnum.String, ListView1.Sorting)
+            New SortComparer(e.Column, If(e.Column = 2, SortComparer.DataTypeEnum.Number, SortComparer.DataTypeEnum.String), ListView1.Sorting)
         'ソート
         ListView1.Sort()
     End Sub
@@ -245,7 +247,7 @@ Public Class S_print2
         End Enum
 
         ''' <summary>
-        ''' ColumnClick always passes String, so 購入数量 sorts as text, and "10" comes before "9".
+        ''' ColumnClick passes Number for 購入数量 (column 2), so "9" comes before "10", and String for the others.
         ''' </summary>
         Public Sub New(ByVal ColumnIndex As Integer, _
                 ByVal DataType As DataTypeEnum, _

@@ -319,6 +319,38 @@ Public Class DetailTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub E5_S_print2CopiesDetailRowsWithoutNameOrAddressFromTheButtonAndADoubleClick()
+        UI.Run(Sub()
+                   Dim hyou = OpenSheet()
+                   Meisai(hyou, 1, Sub(m)
+                                       Enter(m.grdList, "04/05,1,100", "04/03,2,200")
+                                       Click(m.CmdSave, "Yes", "OK")
+                                   End Sub)
+                   Click(hyou.CmdSave, "Yes", "OK")
+                   UI.Exec("UPDATE [" & Detail1 & "] SET 氏名 = NULL WHERE SEQ_購入者 = 1")     ' as rows from an older version's table may be
+                   UI.Exec("UPDATE [" & Detail1 & "] SET 所在地 = NULL WHERE SEQ_購入者 = 2")
+                   UI.Click(S_Menu.DefInstance.BtnPrint)
+                   Dim list = UI.OpenForm(Of S_print)()
+                   list.ListView1.Items(0).Selected = True
+                   UI.Modal(Of S_view2)(Sub() UI.Click(list.CmdPrint),
+                       Sub(v2)
+                           UI.Modal(Of S_print2)(Sub() UI.Tool(v2.Viewer1, "明細を表示"),
+                               Sub(p2)
+                                   p2.ListView1.Items(0).Selected = True
+                                   For Each open In New Action() {Sub() UI.Click(p2.btnPreview),
+                                                                  Sub() GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p2.ListView1, {EventArgs.Empty})}
+                                       UI.Exec("DELETE FROM p_明細")
+                                       UI.Modal(Of S_view3)(open, Sub(v3) UI.Tool(v3.Viewer1, "閉じる"))
+                                       Assert.Equal({"1|04/03|乙川二郎||0002|200", "2|04/05||Ａ町１|0001|100"}, UI.Rows("SELECT * FROM p_明細 WHERE [Print SEQ] < 3 ORDER BY [Print SEQ]"))
+                                   Next
+                                   UI.Click(p2.btnReturn)
+                               End Sub)
+                           v2.Close()
+                       End Sub)
+               End Sub)
+    End Sub
+
     ' ---- C3 ----
 
     <Fact>
