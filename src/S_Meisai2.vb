@@ -73,8 +73,8 @@ Friend Class S_Meisai2
                 Txtdetail(0).Text = myrs.Fields(0).Value '管理SEQにseqのデータを入れる
                 For a = 2 To 4 '購入者情報をテキストボックスにセット
                     ' Fields 2 to 4 of t_購入者一覧 go into the boxes with the same index: address,
-                    ' phone and union.
-                    Txtdetail(a).Text = myrs.Fields(a).Value '索引として配列2～4番目を充てる
+                    ' phone and union. A Null field shows as an empty box.
+                    Txtdetail(a).Text = myrs.Fields(a).Value & "" '索引として配列2～4番目を充てる
                 Next a
             End If '選択された購入者と同じ場合
             myrs.MoveNext()
@@ -141,8 +141,8 @@ Friend Class S_Meisai2
             If Not .Row = 0 Then
                 ' The same row index is removed on every pass because the rows below move up into
                 ' it.
-                For a = .Row To .RowSel
-                    .RemoveItem(.Row)
+                For a = Math.Min(.Row, .RowSel) To Math.Max(.Row, .RowSel)
+                    .RemoveItem(Math.Min(.Row, .RowSel))
                 Next a
             End If
             mySum = 0   '数量の合計を与える変数
@@ -319,6 +319,7 @@ Friend Class S_Meisai2
             CmbKounyu.Items.Add(myTable.Fields(1).Value) 'コンボボックスに追加
             myTable.MoveNext() '(次のレコードを取得) 
         Loop
+        myTable.Close()
         'グループリストを取得し、フィールドの値をコンボボックスに追加
         myTable = DB.OpenRecordset("t_グループ一覧") 'グループ一覧テーブルをオープン
         ' The blank first entry stands for "all buyers" and is handled in
@@ -328,6 +329,7 @@ Friend Class S_Meisai2
             CmbGroup.Items.Add(myTable.Fields(1).Value) 'コンボボックスに追加
             myTable.MoveNext() '(次のレコードを取得) 
         Loop
+        myTable.Close()
 
         'グリッド設定
         With grdList
@@ -463,20 +465,21 @@ Friend Class S_Meisai2
             ' columns.
             Case 1 To 2
                 If Not (Asc(eventArgs.KeyChar) = 8) And Not (Asc(eventArgs.KeyChar) = 13) Then
-                    If InStr("-0123456789", CStr(Asc(eventArgs.KeyChar))) = 0 Then
-                        eventArgs.Handled = False
+                    If InStr("-0123456789", eventArgs.KeyChar) = 0 Then
+                        eventArgs.Handled = True
                         Exit Sub
                     End If
                 End If
         End Select
         With grdList
             ' The designer sets KeyActionEnter to None, so Enter is handled here. It moves one
-            ' cell right, and from the quantity column it wraps to the date of the next row.
+            ' cell right, and from the quantity column it wraps to the date of the next row (of
+            ' the same row when it is the last).
             If (KeyAscii = Keys.Return) Then
                 lrow = .Row
                 lcol = .Col
                 If .Col = 2 Then
-                    .Row = lrow + 1
+                    .Row = Math.Min(lrow + 1, .Rows.Count - 1)
                     .Col = 1
                 Else
                     .Col = lcol + 1
@@ -519,6 +522,7 @@ Friend Class S_Meisai2
             CmbKounyu.Items.Add(mydef2Tbl.Fields(1).Value)
             mydef2Tbl.MoveNext()
         Loop
+        mydef2Tbl.Close()
 
         ' Only the address, phone and union boxes are cleared, because the buyer list has just
         ' been rebuilt. Box 0 keeps its SEQ.

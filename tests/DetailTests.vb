@@ -200,6 +200,46 @@ Public Class DetailTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub E2_BulkEntryTakesAPurchaserWithoutAUnionAndDeletesAnUpwardSelection()
+        UI.Run(Sub()
+                   Dim hyou = OpenSheet()
+                   UI.Exec("INSERT INTO t_購入者一覧 (氏名, 所在地, 電話番号, フリガナ) VALUES ('丙山三郎', 'Ｃ町３', '0003', 'ﾍｲﾔﾏ')")
+                   Meisai(hyou, 1, Sub(m)
+                                       Enter(m.grdList, "04/05,1,300")
+                                       UI.Modal(Of S_Meisai2)(Sub() UI.Click(m.CmdAll),
+                                           Sub(b)
+                                               Dim g = b.grdList
+                                               b.CmbKounyu.SelectedItem = "丙山三郎"
+                                               Application.DoEvents()
+                                               Assert.Equal({"3", "Ｃ町３", "0003", ""}, {0, 2, 3, 4}.Select(Function(i) b.Txtdetail(i).Text))
+                                               For r = 1 To 3
+                                                   UI.Edit(g, r, 1, "04/1" & r)
+                                                   UI.Edit(g, r, 2, CStr(r * 10))
+                                               Next
+                                               g.Select(3, 1)
+                                               ShiftClick(g, 2)
+                                               Click(b.CmdDelete, "Yes")
+                                               Assert.Equal({"1", "04/11", "10"}, UI.Cells(g, 1, 0, 2))
+                                               Assert.Equal({3, "10"}, {CObj(g.Rows.Count), b.LblKei.Text})
+                                               b.Close()
+                                           End Sub, "Yes", "OK")
+                                   End Sub)
+               End Sub)
+    End Sub
+
+    ''' <summary>Holds Shift and clicks grid row r (column 1) with the X pointer, as a user extends a selection.</summary>
+    Private Shared Sub ShiftClick(ByVal g As C1.Win.C1FlexGrid.C1FlexGrid, ByVal r As Integer)
+        Dim p = g.PointToScreen(New Drawing.Point(g.Cols(0).Width + 5, r * g.Rows.DefaultSize + 5))
+        For Each args In {String.Format("mousemove {0} {1} keydown shift", p.X, p.Y), "click 1", "keyup shift"}
+            Process.Start("xdotool", args).WaitForExit()
+            For i = 1 To 10     ' Mono reads the key state as it takes each event in
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Next
+        Next
+    End Sub
+
     ' ---- E3 ----
 
     <Fact>
