@@ -151,6 +151,7 @@ Next_row:
 				newtable.Delete()
 				newtable.MoveNext()
 			End While
+			newtable.Close()
 			
 			' テーブルを開く
 			newtable = DB.OpenRecordset(myTable2)
@@ -181,6 +182,7 @@ Next_row:
 Next_row2: 
 				Next 
 			End With
+			newtable.Close()
 			
 			' Records the table name and seller details on the opener's row before the bulk-entry
 			' form runs. This is the same bookkeeping the save button does.
@@ -264,10 +266,10 @@ Exit_Sub:
 		With grdList
             ' Row 0 is the header, so nothing is removed when it is current.
             If .Row = 0 Then GoTo Chk_end2
-			' Removes as many rows as the selection spans. Each removal is taken at the current
-			' Row, because the rows below move up into its place.
-			For start_row = .Row To .RowSel
-                .RemoveItem(.Row)
+			' Removes as many rows as the selection spans, dragged either way. Each removal is taken
+			' at the selection's top row, because the rows below move up into its place.
+			For start_row = Math.Min(.Row, .RowSel) To Math.Max(.Row, .RowSel)
+                .RemoveItem(Math.Min(.Row, .RowSel))
 			Next 
         End With
 Chk_end2:
@@ -685,6 +687,7 @@ Chk_end10:
             CmbGroup.Items.Add(tmpGroup.Fields(1).Value)
             tmpGroup.MoveNext()
         End While
+        tmpGroup.Close()
 
         ll = 0
         end_row = 0
@@ -847,15 +850,15 @@ Exit_Sub:
                     '入力規則設定
                     '13 CR 8 BS    -(数字入力)
                     If (Asc(eventArgs.KeyChar) <> 8) And (Asc(eventArgs.KeyChar) <> 13) Then
-                        If InStr("0123456789", Asc(eventArgs.KeyChar)) = 0 Then
-                            eventArgs.Handled = False
+                        If InStr("0123456789", eventArgs.KeyChar) = 0 Then
+                            eventArgs.Handled = True
                             GoTo Exit_Sub
                         End If
                     End If
                 Case 4, 5 '所在地、電話番号のチェック
                     ' Enter in the address or phone column sends one TAB for each column up to
                     ' column 6, so input resumes at the quantity.
-                    If key = Asc(CStr(13)) Then
+                    If key = 13 Then
                         Dim i As Short
                         For i = 1 To 6 - grdList.Col
                             SendKeys.Send("{TAB}")
@@ -873,7 +876,7 @@ Exit_Sub:
                     If grdList.Col = 6 Then
                         row = grdList.Row
                         col = grdList.Col
-                        grdList.Row = row + 1
+                        grdList.Row = Math.Min(row + 1, grdList.Rows.Count - 1)
                         grdList.Col = 0
                     End If
                     col = grdList.Col
@@ -1027,6 +1030,7 @@ Next_row:
             CmbGroup.Items.Add(stmt2.Fields(1).Value)
             stmt2.MoveNext()
         End While
+        stmt2.Close()
 
 
 Exit_Sub:
