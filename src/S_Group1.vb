@@ -173,7 +173,7 @@ Public Class S_Group1
         Cntr = 0.0#
         For i = 1 To s.grdList.Rows.Count - 1
             ' Buyers are made distinct by column 2, so the first row with a given number supplies
-            ' the name from column 3. Later rows with no number in column 2 are skipped.
+            ' the name from column 3. Rows with no number in column 2 are skipped.
             If Cntr <> 0.0# Then
                 If Not IsNothing(s.grdList.Item(i, 2)) Then
                     For j = 1 To Cntr
@@ -186,7 +186,7 @@ Public Class S_Group1
                     moto(Cntr, 1) = s.grdList.Item(i, 2)
                     moto(Cntr, 2) = s.grdList.Item(i, 3)
                 End If
-            Else
+            ElseIf Not IsNothing(s.grdList.Item(i, 2)) Then
                 Cntr += 1
                 moto(1, 1) = s.grdList.Item(i, 2)
                 moto(1, 2) = s.grdList.Item(i, 3)
@@ -231,6 +231,7 @@ NextLoop1:
                 MsgBox("このグループ名は、既に登録してあります。" & Chr(13) & _
                        "名前を変更してください。", MsgBoxStyle.OkOnly, "グループ名の重複")
                 Me.tboxGroup.Clear()
+                test1.Close()
                 Exit Sub
             End If
             test1.MoveNext()
@@ -258,6 +259,7 @@ NextLoop1:
             If test1.Fields("グループ名").Value = Me.tboxGroup.Text Then
                 MsgBox("このグループ名は、既に登録してあります。" & Chr(13) & _
                        "名前を変更してください。", MsgBoxStyle.OkOnly, "グループ名の重複")
+                test1.Close()
                 Exit Sub
             End If
             test1.MoveNext()
