@@ -56,6 +56,19 @@ Public Class DetailTests
         Next
     End Sub
 
+    ''' <summary>総括表 印　　　　刷 → S_print, first sheet 印　刷 → S_view2 明細を表示 → S_print2, given to act (which closes
+    ''' it); then S_view2 is closed.</summary>
+    Private Shared Sub Print2(ByVal act As Action(Of S_print2))
+        UI.Click(S_Menu.DefInstance.BtnPrint)
+        Dim list = UI.OpenForm(Of S_print)()
+        list.ListView1.Items(0).Selected = True
+        UI.Modal(Of S_view2)(Sub() UI.Click(list.CmdPrint),
+                             Sub(v2)
+                                 UI.Modal(Of S_print2)(Sub() UI.Tool(v2.Viewer1, "明細を表示"), act)
+                                 v2.Close()
+                             End Sub)
+    End Sub
+
     Private Shared Function Tables() As String()
         Return UI.Rows("SELECT name FROM sqlite_master WHERE name LIKE 'ts%' ORDER BY name")
     End Function
@@ -328,28 +341,20 @@ Public Class DetailTests
                                        Click(m.CmdSave, "Yes", "OK")
                                    End Sub)
                    Click(hyou.CmdSave, "Yes", "OK")
-                   UI.Click(S_Menu.DefInstance.BtnPrint)
-                   Dim list = UI.OpenForm(Of S_print)()
-                   list.ListView1.Items(0).Selected = True
                    Dim doc As Document.Document = Nothing
-                   UI.Modal(Of S_view2)(Sub() UI.Click(list.CmdPrint),
-                       Sub(v2)
-                           UI.Modal(Of S_print2)(Sub() UI.Tool(v2.Viewer1, "明細を表示"),
-                               Sub(p2)
-                                   Assert.Equal({"5", "甲野一郎", "300", Detail1, "Ａ町１", "甲野商店"},
-                                                p2.ListView1.Items.Cast(Of ListViewItem).Single().SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
-                                   Assert.Equal({"印刷する明細を選択してください。"}, Click(p2.btnPreview))
-                                   p2.ListView1.Items(0).Selected = True
-                                   UI.Modal(Of S_view3)(Sub() UI.Click(p2.btnPreview),
-                                       Sub(v3)
-                                           doc = v3.Viewer1.Document
-                                           CheckFourCopies(v3.Viewer1)
-                                           UI.Tool(v3.Viewer1, "閉じる")
-                                       End Sub)
-                                   UI.Click(p2.btnReturn)
-                               End Sub)
-                           v2.Close()
-                       End Sub)
+                   Print2(Sub(p2)
+                              Assert.Equal({"5", "甲野一郎", "300", Detail1, "Ａ町１", "甲野商店"},
+                                           p2.ListView1.Items.Cast(Of ListViewItem).Single().SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+                              Assert.Equal({"印刷する明細を選択してください。"}, Click(p2.btnPreview))
+                              p2.ListView1.Items(0).Selected = True
+                              UI.Modal(Of S_view3)(Sub() UI.Click(p2.btnPreview),
+                                  Sub(v3)
+                                      doc = v3.Viewer1.Document
+                                      CheckFourCopies(v3.Viewer1)
+                                      UI.Tool(v3.Viewer1, "閉じる")
+                                  End Sub)
+                              UI.Click(p2.btnReturn)
+                          End Sub)
                    Assert.Equal(1, doc.Pages.Count)
                    Assert.Equal({"平成３年４月５日", "Ａ町１", "甲野商店"}, {"tboxMonth", "tboxHAddress", "tboxHName"}.Select(Function(n) UI.Txt(doc, 0, n).Single()))
                    Assert.Equal({"04/03", "04/05", ""}, UI.Txt(doc, 0, "tboxDay").Take(3))
@@ -370,24 +375,16 @@ Public Class DetailTests
                    Click(hyou.CmdSave, "Yes", "OK")
                    UI.Exec("UPDATE [" & Detail1 & "] SET 氏名 = NULL WHERE SEQ_購入者 = 1")     ' as rows from an older version's table may be
                    UI.Exec("UPDATE [" & Detail1 & "] SET 所在地 = NULL WHERE SEQ_購入者 = 2")
-                   UI.Click(S_Menu.DefInstance.BtnPrint)
-                   Dim list = UI.OpenForm(Of S_print)()
-                   list.ListView1.Items(0).Selected = True
-                   UI.Modal(Of S_view2)(Sub() UI.Click(list.CmdPrint),
-                       Sub(v2)
-                           UI.Modal(Of S_print2)(Sub() UI.Tool(v2.Viewer1, "明細を表示"),
-                               Sub(p2)
-                                   p2.ListView1.Items(0).Selected = True
-                                   For Each open In New Action() {Sub() UI.Click(p2.btnPreview),
-                                                                  Sub() GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p2.ListView1, {EventArgs.Empty})}
-                                       UI.Exec("DELETE FROM p_明細")
-                                       UI.Modal(Of S_view3)(open, Sub(v3) UI.Tool(v3.Viewer1, "閉じる"))
-                                       Assert.Equal({"1|04/03|乙川二郎||0002|200", "2|04/05||Ａ町１|0001|100"}, UI.Rows("SELECT * FROM p_明細 WHERE [Print SEQ] < 3 ORDER BY [Print SEQ]"))
-                                   Next
-                                   UI.Click(p2.btnReturn)
-                               End Sub)
-                           v2.Close()
-                       End Sub)
+                   Print2(Sub(p2)
+                              p2.ListView1.Items(0).Selected = True
+                              For Each open In New Action() {Sub() UI.Click(p2.btnPreview),
+                                                             Sub() GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p2.ListView1, {EventArgs.Empty})}
+                                  UI.Exec("DELETE FROM p_明細")
+                                  UI.Modal(Of S_view3)(open, Sub(v3) UI.Tool(v3.Viewer1, "閉じる"))
+                                  Assert.Equal({"1|04/03|乙川二郎||0002|200", "2|04/05||Ａ町１|0001|100"}, UI.Rows("SELECT * FROM p_明細 WHERE [Print SEQ] < 3 ORDER BY [Print SEQ]"))
+                              Next
+                              UI.Click(p2.btnReturn)
+                          End Sub)
                End Sub)
     End Sub
 
