@@ -335,9 +335,9 @@ NextWork1:
         'ListViewItemSorterプロパティで，IComparerインターフェイスを実装した
         'オブジェクトを指定すると，独自の順序で並び替えられる
         'Sortメソッドを呼び出す
-        '文字列として比較する
+        '購入者番号（0列目）は数値として、その他は文字列として比較する
         Me.ListView1.ListViewItemSorter = New SortComparer( _
-            e.Column, SortComparer.DataTypeEnum.String, Me.ListView1.Sorting)
+            e.Column, If(e.Column = 0, SortComparer.DataTypeEnum.Number, SortComparer.DataTypeEnum.String), Me.ListView1.Sorting)
         ' Sort is called explicitly so the new comparer is applied at once.
         Me.ListView1.Sort()
     End Sub

@@ -341,7 +341,7 @@ Partial Friend Class S_hyou
                         If .Col = 7 Then
                             i = .Row
                             j = .Col
-                            .Row = i + 1
+                            .Row = Math.Min(i + 1, .Rows.Count - 1)
                             .Col = 0
                         End If
                         j = grdList.Col

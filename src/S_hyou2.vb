@@ -620,7 +620,7 @@ Nothing2:
                 ' other column it moves one column right. KeyActionEnter is None in the designer
                 ' so the grid does not also move on Enter.
                 If .Col = 2 Then
-                    .Row = myRow + 1
+                    .Row = Math.Min(myRow + 1, .Rows.Count - 1)
                     .Col = 1
                 Else
                     .Col = myCol + 1

@@ -231,7 +231,7 @@ Public Class DetailTests
                                                    UI.Edit(g, r, 2, CStr(r * 10))
                                                Next
                                                g.Select(3, 1)
-                                               ShiftClick(g, 2)
+                                               UI.ShiftClick(g, 2)
                                                Click(b.CmdDelete, "Yes")
                                                Assert.Equal({"1", "04/11", "10"}, UI.Cells(g, 1, 0, 2))
                                                Assert.Equal({3, "10"}, {CObj(g.Rows.Count), b.LblKei.Text})
@@ -239,18 +239,6 @@ Public Class DetailTests
                                            End Sub, "Yes", "OK")
                                    End Sub)
                End Sub)
-    End Sub
-
-    ''' <summary>Holds Shift and clicks grid row r (column 1) with the X pointer, as a user extends a selection.</summary>
-    Private Shared Sub ShiftClick(ByVal g As C1.Win.C1FlexGrid.C1FlexGrid, ByVal r As Integer)
-        Dim p = g.PointToScreen(New Drawing.Point(g.Cols(0).Width + 5, r * g.Rows.DefaultSize + 5))
-        For Each args In {String.Format("mousemove {0} {1} keydown shift", p.X, p.Y), "click 1", "keyup shift"}
-            Process.Start("xdotool", args).WaitForExit()
-            For i = 1 To 10     ' Mono reads the key state as it takes each event in
-                Application.DoEvents()
-                Threading.Thread.Sleep(10)
-            Next
-        Next
     End Sub
 
     ' ---- E3 ----
