@@ -195,6 +195,8 @@ Friend Class S_Meisai2
         '変数定義
         Dim myList As Short
 
+        ' With no purchaser chosen (none yet, or the group changed) there is nothing to save.
+        If CmbKounyu.Text = "" Then Exit Sub
         If MsgBox("データを保存しますか", MsgBoxStyle.YesNo, "入力データの保存の確認") = MsgBoxResult.No Then Exit Sub
 
         '意味のない空行のチェック---------------------------------

@@ -223,6 +223,7 @@ Public Class DetailTests
                                        UI.Modal(Of S_Meisai2)(Sub() UI.Click(m.CmdAll),
                                            Sub(b)
                                                Dim g = b.grdList
+                                               Assert.Empty(Click(b.CmdSave, "Yes"))     ' no purchaser chosen: nothing to save
                                                b.CmbKounyu.SelectedItem = "丙山三郎"
                                                Application.DoEvents()
                                                Assert.Equal({"3", "Ｃ町３", "0003", ""}, {0, 2, 3, 4}.Select(Function(i) b.Txtdetail(i).Text))
