@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text
 Imports KokuA3System
 
-''' <summary>F1–F5: F_Main's export and imports, run from MainMenu with the dialogs answered.</summary>
+''' <summary>F_Main's export and imports, run from MainMenu with the dialogs answered.</summary>
 Public Class DataTransferTests
     Implements IDisposable
 
@@ -42,10 +42,10 @@ Public Class DataTransferTests
         End Using
     End Sub
 
-    ' ---- F1–F5, each on data made here ----
+    ' ---- export and imports, each on data made here ----
 
     <Fact>
-    Public Sub F1_ExportWritesEveryTsTableAndBothListsInShiftJis()
+    Public Sub ExportWritesEveryTsTableAndBothListsInShiftJis()
         UI.Run(Sub()
                    Dim dir = NewFolder()
                    UI.Start()
@@ -82,7 +82,7 @@ CREATE TABLE ""ts_2104_13-1111-01"" (日付 SMALLINT, SEQ_購入者 SMALLINT, �
 INSERT INTO ""ts_2104_13-1111-01"" VALUES (3, 9, '乙', 'B町', '0002', NULL, 100), (5, 5, '丙', 'C町', '0003', '組合', 50);"
 
     <Fact>
-    Public Sub F2_Ver1ImportAddsDealersWithADashAPurchasersAndSummariesWithSeqRemapped()
+    Public Sub Ver1ImportAddsDealersWithADashAPurchasersAndSummariesWithSeqRemapped()
         UI.Run(Sub()
                    UI.Start()
                    Dim mdb = OldDb("KOKU-A-DB", Ver1)
@@ -119,7 +119,7 @@ CREATE TABLE ""ts_2105_13-1234-06-B_001"" (日付 TEXT, SEQ_購入者 SMALLINT, 
 INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '0002', 30);"
 
     <Fact>
-    Public Sub F3_Ver2ImportAddsGroupsMembershipsSummariesAndDetailTables()
+    Public Sub Ver2ImportAddsGroupsMembershipsSummariesAndDetailTables()
         UI.Run(Sub()
                    UI.Start()
                    Dim mdb = OldDb("KOKU-A-DB2", Ver2)
@@ -140,7 +140,7 @@ INSERT INTO ""ts_2105_13-1234-06-B_001"" VALUES ('05/02', 6, '乙', 'B町', '000
     End Sub
 
     <Fact>
-    Public Sub F3_Ver2ImportTakesOverMoreThanAThousandMembershipsAndDetailTables()
+    Public Sub Ver2ImportTakesOverMoreThanAThousandMembershipsAndDetailTables()
         UI.Run(Sub()
                    UI.Start()
                    Dim details = Enumerable.Range(1, 1000).Select(Function(d) """ts_2106_13-1234-06-B_" & d.ToString("0000") & """")
@@ -163,7 +163,7 @@ WITH RECURSIVE n(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM n WHERE x < 1000) I
     End Sub
 
     <Fact>
-    Public Sub F4_DealerCsvIsConvertedCheckedAndInsertedAsGiven()
+    Public Sub DealerCsvIsConvertedCheckedAndInsertedAsGiven()
         UI.Run(Sub()
                    UI.Start()
                    Dim file = Csv("Jigyousya-Jouhou.csv", "１３-1234-01-A,ｺｳ商店,大阪市1-2,０６－１１,供給所,三者",
@@ -178,7 +178,7 @@ WITH RECURSIVE n(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM n WHERE x < 1000) I
     End Sub
 
     <Fact>
-    Public Sub F5_PurchaserCsvIsConvertedAndInserted()
+    Public Sub PurchaserCsvIsConvertedAndInserted()
         UI.Run(Sub()
                    UI.Start()
                    Dim file = Csv("Kounyusya-Jouhou.csv", "山田 太郎,ヤマダ タロウ,港区1-2,０３－１,ABC漁協", "鈴木,ｽｽﾞｷ,北区,03-2,")
@@ -190,10 +190,10 @@ WITH RECURSIVE n(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM n WHERE x < 1000) I
                End Sub)
     End Sub
 
-    ' ---- the rules and error paths these jobs rest on ----
+    ' ---- the rules and error paths of the imports ----
 
     <Fact>
-    Public Sub F4_BadLineStopsTheImportWithItsLineNumberAndInsertsNothing()
+    Public Sub DealerCsvBadLineStopsTheImportWithItsLineNumberAndInsertsNothing()
         UI.Run(Sub()
                    UI.Start()
                    Dim file = Csv("Jigyousya-Jouhou.csv", "13-1234-01-A,甲,大阪市,06-1,供給所,三者", "48-1234-01-A,乙,京都市,075-2,供給所,三者")
@@ -206,7 +206,7 @@ WITH RECURSIVE n(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM n WHERE x < 1000) I
     End Sub
 
     <Fact>
-    Public Sub F5_LengthLimitsCountCharactersAfterWideningAndStopTheImport()
+    Public Sub PurchaserCsvLengthLimitsCountCharactersAfterWideningAndStopTheImport()
         UI.Run(Sub()
                    UI.Start()
                    Dim file = Csv("Kounyusya-Jouhou.csv", StrDup(21, "ﾀﾞ") & ",ﾀﾞ,港区,03-1,", StrDup(43, "あ") & ",ｱ,港区,03-2,")
@@ -219,7 +219,7 @@ WITH RECURSIVE n(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM n WHERE x < 1000) I
     End Sub
 
     <Fact>
-    Public Sub F4_NumbersRepeatedInTheFileOrAlreadyImportedStopTheImport()
+    Public Sub DealerCsvNumbersRepeatedInTheFileOrAlreadyImportedStopTheImport()
         UI.Run(Sub()
                    UI.Start()
                    Dim repeated = Csv("Jigyousya-Jouhou.csv", "13-1234-01-A,甲,大阪市,06-1,供給所,三者",
@@ -241,7 +241,7 @@ WITH RECURSIVE n(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM n WHERE x < 1000) I
     End Sub
 
     <Fact>
-    Public Sub F5_PurchasersMatchingOnNameAddressAndPhoneStopTheImport()
+    Public Sub PurchaserCsvRowsMatchingOnNameAddressAndPhoneStopTheImport()
         UI.Run(Sub()
                    UI.Start()
                    Dim repeated = Csv("Kounyusya-Jouhou.csv", "山田,ﾔﾏﾀﾞ,港区,03-1,", "山田,ﾔﾏﾀﾞ,北区,03-1,", "山田,ﾔﾏﾀﾞ,港区,03-1,")
@@ -261,7 +261,7 @@ WITH RECURSIVE n(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM n WHERE x < 1000) I
     End Sub
 
     <Fact>
-    Public Sub F2_DuplicateDealerAnsweredNoWritesNothing()
+    Public Sub Ver1DuplicateDealerAnsweredNoWritesNothing()
         UI.Run(Sub()
                    UI.Start()
                    UI.Exec("INSERT INTO t_登録番号一覧 (登録番号, 名称) VALUES ('13-1111-01-A', '出光販売')")
@@ -276,7 +276,7 @@ WITH RECURSIVE n(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM n WHERE x < 1000) I
     End Sub
 
     <Fact>
-    Public Sub F3_DuplicatePurchaserAnsweredYesIsNotAddedAndItsOldSeqMapsToTheStoredOne()
+    Public Sub Ver2DuplicatePurchaserAnsweredYesIsNotAddedAndItsOldSeqMapsToTheStoredOne()
         UI.Run(Sub()
                    UI.Start()
                    UI.Exec("INSERT INTO t_購入者一覧 (氏名, 所在地, 電話番号) VALUES ('丁', 'D町', '0004'), ('甲', 'A町', '0001')")

@@ -1,6 +1,6 @@
 Imports KokuA3System
 
-''' <summary>Dealers (事業者): jobs A1–A5.</summary>
+''' <summary>Dealers (事業者): J_List, J_shinki, J_syusei and the dealer list preview.</summary>
 Public Class DealerTests
 
     Private Const Yamada = "('13-1234-01-A', '山田石油', '東京都', '03-1234-5678', '出光興産（株）', '二者', 0)"
@@ -56,7 +56,7 @@ Public Class DealerTests
     End Function
 
     <Fact>
-    Public Sub A1_J_ListListsTheCurrentDealersAndSortsOnAHeaderClick()
+    Public Sub J_ListListsTheCurrentDealersAndSortsOnAHeaderClick()
         UI.Run(Sub()
                    Dim list = OpenList(Yamada, "('01-0002-05-B', '青木商店', '北海道', '011-234-5678', 'コスモ石油（株）', '三者', 0)",
                                        "('13-1234-06-A', '旧データ', '東京都', '03-1234-5678', '', '二者', 1)")
@@ -76,7 +76,7 @@ Public Class DealerTests
     End Sub
 
     <Fact>
-    Public Sub A2_J_shinkiRegistersADealerAndReturnsToTheList()
+    Public Sub J_shinkiRegistersADealerAndReturnsToTheList()
         UI.Run(Sub()
                    OpenList()
                    Dim f = OpenNew()
@@ -103,7 +103,7 @@ Public Class DealerTests
     End Sub
 
     <Fact>
-    Public Sub A2_J_shinkiChecksEachFieldInTurnAndRefusesADuplicate()
+    Public Sub J_shinkiChecksEachFieldInTurnAndRefusesADuplicate()
         UI.Run(Sub()
                    OpenList(Yamada)
                    Dim f = OpenNew()
@@ -173,7 +173,7 @@ Public Class DealerTests
     End Sub
 
     <Fact>
-    Public Sub A2_J_shinkiOffersTheUnusedTiersAndUpdatesSiblingsOnYesOnly()
+    Public Sub J_shinkiOffersTheUnusedTiersAndUpdatesSiblingsOnYesOnly()
         UI.Run(Sub()
                    OpenList(Yamada, Yamada.Replace("-A'", "-C'"))
                    Dim f = OpenNew()
@@ -204,7 +204,7 @@ Public Class DealerTests
     End Sub
 
     <Fact>
-    Public Sub A3_J_syuseiEditsADealerAndReturnsToTheList()
+    Public Sub J_syuseiEditsADealerAndReturnsToTheList()
         UI.Run(Sub()
                    OpenList(Yamada)
                    Dim f = OpenEdit("13-1234-01-A")
@@ -225,7 +225,7 @@ Public Class DealerTests
     End Sub
 
     <Fact>
-    Public Sub A3_J_syuseiChecksItsFieldsAndUpdatesSiblingsOnYesOnly()
+    Public Sub J_syuseiChecksItsFieldsAndUpdatesSiblingsOnYesOnly()
         UI.Run(Sub()
                    OpenList(Yamada, Yamada.Replace("-A'", "-B'"))
                    Dim f = OpenEdit("13-1234-01-A")
@@ -260,7 +260,7 @@ Public Class DealerTests
     End Sub
 
     <Fact>
-    Public Sub A4_J_syuseiDeletesADealerWithItsSummariesAndDetailTables()
+    Public Sub J_syuseiDeletesADealerWithItsSummariesAndDetailTables()
         UI.Run(Sub()
                    OpenList(Yamada, "('01-0002-05-B', '青木商店', '北海道', '011-234-5678', 'コスモ石油（株）', '三者', 0)")
                    UI.Exec("INSERT INTO t_総括表一覧 (作成年, 作成月, 登録番号, テーブル名) VALUES (21, 4, '13-1234-01-A', 'ts_2104_13-1234-01-A'), " &
@@ -287,7 +287,7 @@ Public Class DealerTests
     End Sub
 
     <Fact>
-    Public Sub A5_J_ListPrintsThePreviewInTheGridsOrderFromTheViewer()
+    Public Sub J_ListPrintsThePreviewInTheGridsOrderFromTheViewer()
         UI.Run(Sub()
                    ' 21 dealers, stored in descending number order; the 20th has a long name.
                    Dim dealers = Enumerable.Range(1, 21).Reverse().Select(Function(i) $"('13-{i:0000}-01-A', '{If(i = 20, New String("長"c, 32), "事業所" & i)}', '東京都', '03-1234-5678', '出光興産（株）', '二者', 0)")

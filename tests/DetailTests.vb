@@ -1,7 +1,7 @@
 Imports KokuA3System
 Imports DataDynamics.ActiveReports
 
-''' <summary>Detail sheets (明細): jobs E1–E5 and C3, from a summary row in S_hyou.</summary>
+''' <summary>Detail sheets (明細) and their groups, from a summary row in S_hyou.</summary>
 Public Class DetailTests
 
     Private Const Detail1 = "ts_0304_13-1234-01-A_001"
@@ -85,10 +85,10 @@ Public Class DetailTests
                      docs.Select(Function(x) Enumerable.Range(0, x.Pages.Count).Select(Function(p) UI.Txt(x, p, "tboxType").Single()).Distinct().Single()))
     End Sub
 
-    ' ---- E1 ----
+    ' ---- S_Meisai: entering a detail sheet ----
 
     <Fact>
-    Public Sub E1_SavingTheDetailSheetWritesItsTableAndMarksTheSummaryRow()
+    Public Sub SavingTheDetailSheetWritesItsTableAndMarksTheSummaryRow()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    Dim seen = Meisai(hyou, 1, Sub(m)
@@ -119,7 +119,7 @@ Public Class DetailTests
     End Sub
 
     <Fact>
-    Public Sub E1_SaveChecksDayQuantityAndTheSummaryTotal()
+    Public Sub DetailSaveChecksDayQuantityAndTheSummaryTotal()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    Const Ask = "明細を保存してもよろしいですか？"
@@ -147,10 +147,10 @@ Public Class DetailTests
                End Sub)
     End Sub
 
-    ' ---- E2 ----
+    ' ---- S_Meisai2: bulk entry ----
 
     <Fact>
-    Public Sub E2_BulkEntryAddsAPurchasersRowsToTheDetailTable()
+    Public Sub BulkEntryAddsAPurchasersRowsToTheDetailTable()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
@@ -183,7 +183,7 @@ Public Class DetailTests
     End Sub
 
     <Fact>
-    Public Sub E2_BulkEntryChecksItsRowsAndRenumbersItsOwnGrid()
+    Public Sub BulkEntryChecksItsRowsAndRenumbersItsOwnGrid()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
@@ -214,7 +214,7 @@ Public Class DetailTests
     End Sub
 
     <Fact>
-    Public Sub E2_BulkEntryTakesAPurchaserWithoutAUnionAndDeletesAnUpwardSelection()
+    Public Sub BulkEntryTakesAPurchaserWithoutAUnionAndDeletesAnUpwardSelection()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    UI.Exec("INSERT INTO t_購入者一覧 (氏名, 所在地, 電話番号, フリガナ) VALUES ('丙山三郎', 'Ｃ町３', '0003', 'ﾍｲﾔﾏ')")
@@ -242,10 +242,10 @@ Public Class DetailTests
                End Sub)
     End Sub
 
-    ' ---- E3 ----
+    ' ---- deleting a detail sheet ----
 
     <Fact>
-    Public Sub E3_DeletingTheDetailSheetDropsItsTableAndClearsTheSummaryRow()
+    Public Sub DeletingTheDetailSheetDropsItsTableAndClearsTheSummaryRow()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
@@ -266,7 +266,7 @@ Public Class DetailTests
     End Sub
 
     <Fact>
-    Public Sub E3_RowDeleteInS_hyouAsksBeforeDroppingTheDetail()
+    Public Sub RowDeleteInS_hyouAsksBeforeDroppingTheDetail()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
@@ -285,10 +285,10 @@ Public Class DetailTests
                End Sub)
     End Sub
 
-    ' ---- E4 ----
+    ' ---- printing the sheet being edited ----
 
     <Fact>
-    Public Sub E4_PrintPreviewsTheSheetInS_MeisaiViewAndPrintsFourLabelledCopies()
+    Public Sub PrintPreviewsTheSheetInS_MeisaiViewAndPrintsFourLabelledCopies()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
@@ -318,10 +318,10 @@ Public Class DetailTests
                End Sub)
     End Sub
 
-    ' ---- E5 ----
+    ' ---- printing a stored detail sheet ----
 
     <Fact>
-    Public Sub E5_S_print2PreviewsAStoredDetailSheetInS_view3()
+    Public Sub S_print2PreviewsAStoredDetailSheetInS_view3()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
@@ -354,7 +354,7 @@ Public Class DetailTests
     End Sub
 
     <Fact>
-    Public Sub E5_S_print2CopiesDetailRowsWithoutNameOrAddressFromTheButtonAndADoubleClick()
+    Public Sub S_print2CopiesDetailRowsWithoutNameOrAddressFromTheButtonAndADoubleClick()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
@@ -377,10 +377,10 @@ Public Class DetailTests
                End Sub)
     End Sub
 
-    ' ---- C3 ----
+    ' ---- S_Group1: a group of the sheet's purchasers ----
 
     <Fact>
-    Public Sub C3_S_Group1MakesAGroupOfTheDetailSheetsPurchasers()
+    Public Sub S_Group1MakesAGroupOfTheDetailSheetsPurchasers()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    Meisai(hyou, 1, Sub(m)
@@ -402,7 +402,7 @@ Public Class DetailTests
     End Sub
 
     <Fact>
-    Public Sub C3_GroupNeedsPurchasersANewNameAndACheckedPurchaser()
+    Public Sub S_Group1NeedsPurchasersANewNameAndACheckedPurchaser()
         UI.Run(Sub()
                    Dim hyou = OpenSheet()
                    UI.Exec("INSERT INTO t_グループ一覧 (グループ名, 旧グループ番号) VALUES ('春組', 0)")

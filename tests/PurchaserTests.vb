@@ -1,7 +1,7 @@
 Imports KokuA3System
 Imports Microsoft.VisualBasic.Compatibility.VB6
 
-''' <summary>Purchasers (購入者) and groups: jobs B1–B6 and C1.</summary>
+''' <summary>Purchasers (購入者) and groups: K_List, K_shinki, K_syusei, k_group1 and K_group0.</summary>
 Public Class PurchaserTests
 
     Private Const Kana = "ﾔﾏﾀﾞ ﾀﾛｳ"
@@ -46,7 +46,7 @@ Public Class PurchaserTests
     End Function
 
     <Fact>
-    Public Sub B1_K_ListListsThePurchasersAndSortsOnAHeaderClick()
+    Public Sub K_ListListsThePurchasersAndSortsOnAHeaderClick()
         UI.Run(Sub()
                    Dim menu = UI.Start()
                    UI.Exec("INSERT INTO t_購入者一覧 (氏名, 所在地, 電話番号, 所属農林漁協等組合名, フリガナ) VALUES " &
@@ -73,7 +73,7 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
-    Public Sub B2_K_shinkiRegistersAPurchaserWithItsGroupAndReturnsToK_List()
+    Public Sub K_shinkiRegistersAPurchaserWithItsGroupAndReturnsToK_List()
         UI.Run(Sub()
                    Dim form = OpenShinki()
                    Assert.True(form.Visible)
@@ -95,7 +95,7 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
-    Public Sub B3_K_syuseiEditsAPurchaserAndRewritesItsGroups()
+    Public Sub K_syuseiEditsAPurchaserAndRewritesItsGroups()
         UI.Run(Sub()
                    Dim form = OpenSyusei()
                    Assert.Equal({"1", "山田太郎", "東京都港区", "03", "港漁協", "1234", "5678", Kana},
@@ -118,7 +118,7 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
-    Public Sub B4_K_syuseiDeletesAPurchaserAndItsGroupRows()
+    Public Sub K_syuseiDeletesAPurchaserAndItsGroupRows()
         UI.Run(Sub()
                    Dim form = OpenSyusei()
                    UI.Exec("INSERT INTO t_購入者一覧 (氏名, 所在地, 電話番号, フリガナ) VALUES ('青木花子', '札幌市', '011-234-5678', 'ｱｵｷ')")
@@ -137,7 +137,7 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
-    Public Sub B5_K_ListPrintFillsTheListTableAndPreviewsListKounyusya()
+    Public Sub K_ListPrintFillsTheListTableAndPreviewsListKounyusya()
         UI.Run(Sub()
                    Dim list = OpenList(True)
                    UI.Exec("INSERT INTO t_購入者一覧 (氏名, 所在地, 電話番号, 所属農林漁協等組合名, フリガナ) VALUES " &
@@ -172,7 +172,7 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
-    Public Sub B6_k_group1ChecksTheOpenersGroupsAndHandsBackTheChecked()
+    Public Sub k_group1ChecksTheOpenersGroupsAndHandsBackTheChecked()
         UI.Run(Sub()
                    Dim form = OpenShinki()
                    Dim shown As String() = Nothing
@@ -190,7 +190,7 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
-    Public Sub C1_K_group0AddsRenamesAndDeletesGroupNamesAndHandsTheListBack()
+    Public Sub K_group0AddsRenamesAndDeletesGroupNamesAndHandsTheListBack()
         UI.Run(Sub()
                    Dim form = OpenShinki()
                    UI.Exec("INSERT INTO t_グループ登録リスト VALUES (5, 1), (5, 2)")
@@ -229,7 +229,7 @@ Public Class PurchaserTests
     ' ---- rules and error paths ----
 
     <Fact>
-    Public Sub B2_K_shinkiChecksRequiredFieldsAndPhoneRulesAndAsksBeforeReturning()
+    Public Sub K_shinkiChecksRequiredFieldsAndPhoneRulesAndAsksBeforeReturning()
         UI.Run(Sub()
                    Dim form = OpenShinki()
                    Const Required = "が入力されていません。" & vbLf & "購入者情報については氏名、所在地、電話番号は入力してください。"
@@ -259,7 +259,7 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
-    Public Sub B2_K_shinkiOpenedFromS_hyouRefreshesItsPickLists()
+    Public Sub K_shinkiOpenedFromS_hyouRefreshesItsPickLists()
         UI.Run(Sub()
                    UI.Start()
                    UI.Exec("INSERT INTO t_登録番号一覧 (登録番号, 名称, 所在地, 電話番号, 系列名, 直近供給先, 二者三者の別, 新旧フラグ) VALUES " &
@@ -287,7 +287,7 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
-    Public Sub B3_K_syuseiChecksFieldsAndPhoneRulesAndKeepsSixDigitAreaCodes()
+    Public Sub K_syuseiChecksFieldsAndPhoneRulesAndKeepsSixDigitAreaCodes()
         UI.Run(Sub()
                    Dim form = OpenSyusei()
                    Dim before = UI.Rows("SELECT * FROM t_購入者一覧")
@@ -313,7 +313,7 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
-    Public Sub C1_K_group0DeletingTheLastGroupsLeavesAnEmptyListAndStaysOpen()
+    Public Sub K_group0DeletingTheLastGroupsLeavesAnEmptyListAndStaysOpen()
         UI.Run(Sub()
                    Dim form = OpenShinki()
                    Dim shown As List(Of String) = Nothing, edited As String() = Nothing, back As String() = Nothing, open As Boolean
@@ -341,7 +341,7 @@ Public Class PurchaserTests
     End Sub
 
     <Fact>
-    Public Sub C1_K_group0RejectsBlankAndDuplicateNamesAndRenamesOneCheckedGroupOnly()
+    Public Sub K_group0RejectsBlankAndDuplicateNamesAndRenamesOneCheckedGroupOnly()
         UI.Run(Sub()
                    Dim form = OpenShinki()
                    Dim shown As List(Of String) = Nothing

@@ -1,10 +1,10 @@
 Imports KokuA3System
 
-''' <summary>G1: the program starts at MainMenu on its own database.</summary>
+''' <summary>The program starts at MainMenu on its own database.</summary>
 Public Class StartTests
 
     <Fact>
-    Public Sub G1_MainMenuOpensTheDatabaseAndReturnsFromF_Main()
+    Public Sub MainMenuOpensTheDatabaseAndReturnsFromF_Main()
         UI.Run(Sub()
                    Dim menu = UI.Start()
                    Assert.Equal("農林漁業用国産Ａ重油　総括表作成支援システム", menu.Text)

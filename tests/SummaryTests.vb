@@ -3,7 +3,7 @@ Imports C1.Win.C1FlexGrid
 Imports KokuA3System
 Imports Doc = DataDynamics.ActiveReports.Document.Document
 
-''' <summary>Summary sheets (総括表): jobs D1–D7, C2 and C4, from MainMenu through S_Menu.</summary>
+''' <summary>Summary sheets (総括表) and their groups, from MainMenu through S_Menu.</summary>
 Public Class SummaryTests
 
     Private Const Dealer = "13-1234-01-A"
@@ -86,10 +86,10 @@ Public Class SummaryTests
         Return msgs.Select(Function(m) m.Split(ControlChars.Lf, ControlChars.Cr)(0)).ToArray()
     End Function
 
-    ' ---- D1 ----
+    ' ---- S_shinki: a new sheet ----
 
     <Fact>
-    Public Sub D1_S_shinkiCreatesTheSheetAndItsTableThenOpensS_hyou()
+    Public Sub S_shinkiCreatesTheSheetAndItsTableThenOpensS_hyou()
         UI.Run(Sub()
             Seed()
             UI.Exec("CREATE TABLE [" & Table & "] (日付 SMALLINT)")     ' left over, with no listing row
@@ -109,7 +109,7 @@ Public Class SummaryTests
     End Sub
 
     <Fact>
-    Public Sub D1_S_shinkiChecksEachFieldAndRefusesADuplicateSheet()
+    Public Sub S_shinkiChecksEachFieldAndRefusesADuplicateSheet()
         UI.Run(Sub()
             Seed()
             UI.Exec("INSERT INTO t_登録番号一覧 (登録番号, 名称, 系列名, 二者三者の別) VALUES ('13-1234-02-A', '二号店', 'ＪＸ', '二者')")
@@ -141,10 +141,10 @@ Public Class SummaryTests
         End Sub)
     End Sub
 
-    ' ---- D2, D3 ----
+    ' ---- S_List: opening and deleting a stored sheet ----
 
     <Fact>
-    Public Sub D2_S_ListOpensAStoredSheetInS_hyou()
+    Public Sub S_ListOpensAStoredSheetInS_hyou()
         UI.Run(Sub()
             Seed()
             StoredSheet(5, 4, 1, "9,1,40", "2,2,30," & Table & "_001")
@@ -165,7 +165,7 @@ Public Class SummaryTests
     End Sub
 
     <Fact>
-    Public Sub D3_S_ListDeletesASheetWithItsTableAndDetailTables()
+    Public Sub S_ListDeletesASheetWithItsTableAndDetailTables()
         UI.Run(Sub()
             Seed()
             StoredSheet(5, 4, 2, "2,2,30," & Table & "_001", "3,3,5," & Table & "_002", "4,1,6")
@@ -183,10 +183,10 @@ Public Class SummaryTests
         End Sub)
     End Sub
 
-    ' ---- D4 ----
+    ' ---- S_hyou: entering rows ----
 
     <Fact>
-    Public Sub D4_S_hyouFillsRowsFromTheNumberOrNameInsertsDeletesSavesAndReturns()
+    Public Sub S_hyouFillsRowsFromTheNumberOrNameInsertsDeletesSavesAndReturns()
         UI.Run(Sub()
             Seed()
             Dim h = NewSheet()
@@ -226,7 +226,7 @@ Public Class SummaryTests
     End Sub
 
     <Fact>
-    Public Sub D4_S_hyouChecksTheDayForTheMonthAndTheQuantityAndKeepsUnsavedRows()
+    Public Sub S_hyouChecksTheDayForTheMonthAndTheQuantityAndKeepsUnsavedRows()
         UI.Run(Sub()
             Seed()
             Dim h As S_hyou = Nothing
@@ -259,7 +259,7 @@ Public Class SummaryTests
     End Sub
 
     <Fact>
-    Public Sub D4_DeletingARowWithDetailsDropsItsTableAndReturnWaitsForASave()
+    Public Sub DeletingARowWithDetailsDropsItsTableAndReturnWaitsForASave()
         UI.Run(Sub()
             Seed()
             StoredSheet(5, 4, 1, "4,1,10", "3,2,30," & Table & "_001")
@@ -289,10 +289,10 @@ Public Class SummaryTests
         End Sub)
     End Sub
 
-    ' ---- D5 ----
+    ' ---- S_hyou2: bulk entry ----
 
     <Fact>
-    Public Sub D5_S_hyou2EntersAPurchasersRowsIntoTheSameTable()
+    Public Sub S_hyou2EntersAPurchasersRowsIntoTheSameTable()
         UI.Run(Sub()
             Seed()
             UI.Exec("UPDATE t_購入者一覧 SET 所属農林漁協等組合名 = NULL WHERE SEQ_購入者 = 2")   ' as an old version's data may leave it
@@ -336,10 +336,10 @@ Public Class SummaryTests
         End Sub)
     End Sub
 
-    ' ---- D6, D7 ----
+    ' ---- printing ----
 
     <Fact>
-    Public Sub D6_S_hyouPrintPreviewsTheGridInS_view1AndPrintsFourLabelledCopies()
+    Public Sub S_hyouPrintPreviewsTheGridInS_view1AndPrintsFourLabelledCopies()
         UI.Run(Sub()
             Seed()
             StoredSheet(5, 4, 0, Enumerable.Range(1, 12).Select(Function(i) String.Format("{0},{1},{2}", i, (i Mod 3) + 1, i * 10)).ToArray())
@@ -371,7 +371,7 @@ Public Class SummaryTests
     End Sub
 
     <Fact>
-    Public Sub D7_S_printPreviewsAStoredSheetInS_view2WithItsDetailButtonOnlyWhenItHasDetails()
+    Public Sub S_printPreviewsAStoredSheetInS_view2WithItsDetailButtonOnlyWhenItHasDetails()
         UI.Run(Sub()
             Seed()
             StoredSheet(5, 4, 0, "9,1,40", "2,2,30", "2,1,5")
@@ -410,10 +410,10 @@ Public Class SummaryTests
         End Sub)
     End Sub
 
-    ' ---- C2, C4 ----
+    ' ---- groups ----
 
     <Fact>
-    Public Sub C2_S_GroupMakesAGroupOfTheSheetsPurchasers()
+    Public Sub S_GroupMakesAGroupOfTheSheetsPurchasers()
         UI.Run(Sub()
             Seed()
             UI.Exec("INSERT INTO t_グループ一覧 (グループ名, 旧グループ番号) VALUES ('既存班', 0)")
@@ -447,7 +447,7 @@ Public Class SummaryTests
     End Sub
 
     <Fact>
-    Public Sub C4_CmbGroupNarrowsThePurchaserListsOfS_hyouAndS_hyou2()
+    Public Sub CmbGroupNarrowsThePurchaserListsOfS_hyouAndS_hyou2()
         UI.Run(Sub()
             Seed()
             UI.Exec("INSERT INTO t_グループ一覧 (グループ名, 旧グループ番号) VALUES ('A班', 0), ('B班', 0)")
