@@ -8,7 +8,7 @@ Namespace DAO
         Friend ReadOnly Params As New List(Of String)
         ''' <summary>The one table a plain SELECT reads (no join), else Nothing.</summary>
         Friend BaseTable As String
-        Private ReadOnly t As New List(Of String)
+        Private ReadOnly tokens As New List(Of String)
         Private selectAt As Integer = -1
         Private fromAt As Integer = -1
 
@@ -37,34 +37,34 @@ Namespace DAO
                 End While
             End If
             For i = i To src.Count - 1
-                t.Add(Map(src, i))
+                tokens.Add(Map(src, i))
             Next
 
-            Dim s = FirstSig(t)
+            Dim s = FirstSig(tokens)
             If s < 0 Then Return
-            If Eq(t(s), "DELETE") Then
+            If Eq(tokens(s), "DELETE") Then
                 ' DELETE * FROM t / DELETE t.* FROM(t) / DELETE t.col FROM(t) -> DELETE FROM t
                 Dim f = TopFrom(s)
                 For k = s + 1 To f - 1
-                    t(k) = " "
+                    tokens(k) = " "
                 Next
             End If
-            For k = 0 To t.Count - 1
+            For k = 0 To tokens.Count - 1
                 ' FROM(t) -> FROM t
-                If Eq(t(k), "FROM") Then
-                    Dim a = NextSig(t, k), b = NextSig(t, a), c = NextSig(t, b)
-                    If c > 0 AndAlso t(a) = "(" AndAlso IsName(t(b)) AndAlso t(c) = ")" Then
-                        t(a) = " "
-                        t(c) = " "
+                If Eq(tokens(k), "FROM") Then
+                    Dim a = NextSig(tokens, k), b = NextSig(tokens, a), c = NextSig(tokens, b)
+                    If c > 0 AndAlso tokens(a) = "(" AndAlso IsName(tokens(b)) AndAlso tokens(c) = ")" Then
+                        tokens(a) = " "
+                        tokens(c) = " "
                     End If
                 End If
             Next
-            If Eq(t(s), "SELECT") Then
+            If Eq(tokens(s), "SELECT") Then
                 selectAt = s
                 fromAt = TopFrom(s)
-                Dim a = NextSig(t, fromAt), b = NextSig(t, a)
-                If a > 0 AndAlso IsName(t(a)) AndAlso (b < 0 OrElse t(b) = ";" OrElse Eq(t(b), "WHERE") OrElse Eq(t(b), "ORDER")) Then
-                    BaseTable = If(t(a).StartsWith(""""), t(a).Substring(1, t(a).Length - 2).Replace("""""", """"), t(a))
+                Dim a = NextSig(tokens, fromAt), b = NextSig(tokens, a)
+                If a > 0 AndAlso IsName(tokens(a)) AndAlso (b < 0 OrElse tokens(b) = ";" OrElse Eq(tokens(b), "WHERE") OrElse Eq(tokens(b), "ORDER")) Then
+                    BaseTable = If(tokens(a).StartsWith(""""), tokens(a).Substring(1, tokens(a).Length - 2).Replace("""""", """"), tokens(a))
                 End If
             End If
         End Sub
@@ -72,21 +72,21 @@ Namespace DAO
         ''' <summary>The SQLite text.</summary>
         Friend ReadOnly Property Sql As String
             Get
-                Return String.Concat(t)
+                Return String.Concat(tokens)
             End Get
         End Property
 
         ''' <summary>The text between SELECT and FROM.</summary>
         Friend ReadOnly Property SelectList As String
             Get
-                Return String.Concat(t.GetRange(selectAt + 1, fromAt - selectAt - 1))
+                Return String.Concat(tokens.GetRange(selectAt + 1, fromAt - selectAt - 1))
             End Get
         End Property
 
         ''' <summary>The SELECT with the base table's rowid added as a last column.</summary>
         Friend ReadOnly Property SqlWithRowid As String
             Get
-                Return String.Concat(t.GetRange(0, fromAt)) & ", " & Quote(BaseTable) & ".rowid " & String.Concat(t.GetRange(fromAt, t.Count - fromAt))
+                Return String.Concat(tokens.GetRange(0, fromAt)) & ", " & Quote(BaseTable) & ".rowid " & String.Concat(tokens.GetRange(fromAt, tokens.Count - fromAt))
             End Get
         End Property
 
@@ -131,12 +131,12 @@ Namespace DAO
         ''' <summary>Index of the FROM at parenthesis depth 0 after position s.</summary>
         Private Function TopFrom(s As Integer) As Integer
             Dim depth = 0
-            For k = s + 1 To t.Count - 1
-                If t(k) = "(" Then depth += 1
-                If t(k) = ")" Then depth -= 1
-                If depth = 0 AndAlso Eq(t(k), "FROM") Then Return k
+            For k = s + 1 To tokens.Count - 1
+                If tokens(k) = "(" Then depth += 1
+                If tokens(k) = ")" Then depth -= 1
+                If depth = 0 AndAlso Eq(tokens(k), "FROM") Then Return k
             Next
-            Return t.Count
+            Return tokens.Count
         End Function
 
         Private Shared Function Tokenize(s As String) As List(Of String)
