@@ -51,7 +51,7 @@ Namespace DAO
 
         Public ReadOnly Property Fields As Fields
             Get
-                Open()
+                CheckOpen()
                 Return _fields
             End Get
         End Property
@@ -68,14 +68,14 @@ Namespace DAO
 
         Public ReadOnly Property EOF As Boolean
             Get
-                Open()
+                CheckOpen()
                 Return _eof
             End Get
         End Property
 
         Public ReadOnly Property RecordCount As Integer
             Get
-                Open()
+                CheckOpen()
                 Return _rows.Count
             End Get
         End Property
@@ -104,7 +104,7 @@ Namespace DAO
         End Sub
 
         Public Sub AddNew()
-            Writable()
+            CheckWritable()
             _buffer.Clear()
             _mode = EditMode.AddNew
             ' An autonumber (INTEGER PRIMARY KEY) can be read before Update: the value SQLite will give.
@@ -123,8 +123,8 @@ Namespace DAO
         End Sub
 
         Public Sub Edit()
-            Writable()
-            Current()
+            CheckWritable()
+            CheckCurrent()
             _buffer.Clear()
             _mode = EditMode.Edit
         End Sub
@@ -172,8 +172,8 @@ Namespace DAO
         End Sub
 
         Public Sub Delete()
-            Writable()
-            Current()
+            CheckWritable()
+            CheckCurrent()
             Using cmd = _db.Command("DELETE FROM " & JetSql.Quote(_base) & " WHERE rowid = @rid",
                                     New Dictionary(Of String, Object) From {{"rid", _rows(_pos)(_fields.Count)}})
                 cmd.ExecuteNonQuery()
@@ -192,12 +192,12 @@ Namespace DAO
             Dim name = _fields(index).Name
             If _mode <> EditMode.None AndAlso _buffer.ContainsKey(name) Then Return _buffer(name)
             If _mode = EditMode.AddNew Then Return If(String.Equals(name, _autoKey, StringComparison.OrdinalIgnoreCase), CObj(_autoValue), DBNull.Value)
-            Current()
+            CheckCurrent()
             Return _rows(_pos)(index)
         End Function
 
         Friend Sub SetValue(index As Integer, value As Object)
-            Open()
+            CheckOpen()
             If _mode = EditMode.None Then Fail(3020, "Update or CancelUpdate without AddNew or Edit.")
             Dim name = _fields(index).Name
             Dim col = Columns().Find(Function(c) String.Equals(c(0), name, StringComparison.OrdinalIgnoreCase))
@@ -225,16 +225,16 @@ Namespace DAO
             Return _columns
         End Function
 
-        Private Sub Open()
+        Private Sub CheckOpen()
             If _rows Is Nothing Then Fail(3420, "Object invalid or no longer set.")
         End Sub
 
-        Private Sub Current()
+        Private Sub CheckCurrent()
             If EOF OrElse _deleted Then Fail(3021, "No current record.")
         End Sub
 
-        Private Sub Writable()
-            Open()
+        Private Sub CheckWritable()
+            CheckOpen()
             If _base Is Nothing Then Fail(3027, "Cannot update. Database or object is read-only.")
         End Sub
     End Class
