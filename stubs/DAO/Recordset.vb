@@ -130,7 +130,7 @@ Namespace DAO
         End Sub
 
         ''' <summary>Writes the AddNew/Edit buffer to the table. Arguments as DAO's (dbUpdateRegular, Force).</summary>
-        Public Sub Update(Optional UpdateType As Integer = 1, Optional Force As Boolean = False)
+        Public Sub Update(Optional UpdateType As Integer = UpdateTypeEnum.dbUpdateRegular, Optional Force As Boolean = False)
             If _mode = EditMode.None Then Fail(3020, "Update or CancelUpdate without AddNew or Edit.")
             Dim names As New List(Of String), values As New Dictionary(Of String, Object)
             For Each kv In _buffer
