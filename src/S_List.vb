@@ -95,28 +95,28 @@ Friend Class S_List
 	Private Sub S_List_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		Dim rd As DAO.Recordset
 
-		Dim ca As Short
+		Dim i As Short
 
 		' This is an inner join on both flag and number, so a sheet with no matching registration
 		' row is never listed.
 		rd = DB.OpenRecordset("SELECT t_総括表一覧.*, t_登録番号一覧.名称, t_登録番号一覧.二者三者の別, t_登録番号一覧.直近供給先 FROM t_総括表一覧 INNER JOIN t_登録番号一覧 ON (t_総括表一覧.新旧フラグ = t_登録番号一覧.新旧フラグ) AND (t_総括表一覧.登録番号 = t_登録番号一覧.登録番号);")
-		ca = 0
+		i = 0
 		Do Until rd.EOF
 			Me.ListView1.Items.Add(StrConv(Format(rd.Fields("作成年").Value, "00") & "年" & Format(rd.Fields("作成月").Value, "00") & "月", VbStrConv.Wide))
-			' ca is the index of the item just added. As a Short, it overflows past 32767 rows.
-			Me.ListView1.Items(ca).SubItems.Add(rd.Fields("登録番号").Value)
-			Me.ListView1.Items(ca).SubItems.Add(rd.Fields("名称").Value)
-			Me.ListView1.Items(ca).SubItems.Add(rd.Fields("二者三者の別").Value)
+			' i is the index of the item just added. As a Short, it overflows past 32767 rows.
+			Me.ListView1.Items(i).SubItems.Add(rd.Fields("登録番号").Value)
+			Me.ListView1.Items(i).SubItems.Add(rd.Fields("名称").Value)
+			Me.ListView1.Items(i).SubItems.Add(rd.Fields("二者三者の別").Value)
 			' A null latest supplier is shown as an empty cell so that every row keeps five
 			' columns.
 			If IsDBNull(rd.Fields("直近供給先").Value) Then
-				Me.ListView1.Items(ca).SubItems.Add("")
+				Me.ListView1.Items(i).SubItems.Add("")
 			Else
-				Me.ListView1.Items(ca).SubItems.Add(rd.Fields("直近供給先").Value)
+				Me.ListView1.Items(i).SubItems.Add(rd.Fields("直近供給先").Value)
 			End If
 
 			rd.MoveNext()
-			ca = ca + CShort(1)
+			i = i + CShort(1)
 		Loop
 		rd.Close()
 		rd = Nothing
