@@ -76,7 +76,6 @@ Friend Class S_shinki
         Dim TbDefSzk As DAO.TableDef
         Dim myTable1 As String
         Dim TbDef As DAO.TableDef
-        Dim strProvName As String
         If ListView1.SelectedItems.Count = 0 Then
             MsgBox("登録番号を選択してください。")
             Exit Sub
@@ -141,8 +140,7 @@ Friend Class S_shinki
                 ' t_総括表一覧. Dropping it lets the TableDefs.Append below succeed instead of failing
                 ' on an existing name.
                 For Each TbDef In DB.TableDefs
-                    strProvName = TbDef.Name
-                    If strProvName = "ts_" & VB6.Format(TxtYear.Text, "00") & VB6.Format(CmbMonth.Text, "00") & "_" & myTouroku Then
+                    If TbDef.Name = "ts_" & VB6.Format(TxtYear.Text, "00") & VB6.Format(CmbMonth.Text, "00") & "_" & myTouroku Then
                         DB.TableDefs.Delete(TbDef.Name)
                         ' Exit For stops enumerating TableDefs right after a member was deleted
                         ' from it.
