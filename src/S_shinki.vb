@@ -254,12 +254,12 @@ GoSaikai:
         RcTouroku.Close()
         RcTouroku = Nothing
 
-        Dim Q As ColumnHeader
-        For Each Q In ListView1.Columns
+        Dim col As ColumnHeader
+        For Each col In ListView1.Columns
             ' Width -1 sizes each column to its longest item.
-            Q.Width = -1
+            col.Width = -1
 
-        Next Q
+        Next col
 
         ' Clears the designer placeholder "Text1" so the empty-field checks work.
         TxtYear.Text = ""
