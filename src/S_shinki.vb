@@ -47,7 +47,7 @@ Friend Class S_shinki
     Private Sub CmbMonth_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles CmbMonth.KeyPress
         ' Enter moves focus to the next control and is swallowed.
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             System.Windows.Forms.SendKeys.Send("{TAB}")
             KeyAscii = 0
         End If
@@ -58,7 +58,7 @@ Friend Class S_shinki
 
     Private Sub CmbTouroku_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             System.Windows.Forms.SendKeys.Send("{TAB}")
             KeyAscii = 0
         End If
@@ -275,7 +275,7 @@ GoSaikai:
 
     Private Sub TxtInputer_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles TxtInputer.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             System.Windows.Forms.SendKeys.Send("{TAB}")
             KeyAscii = 0
         End If
@@ -288,11 +288,11 @@ GoSaikai:
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         ' Only digits, Backspace and Enter are let through. Text can still arrive without key
         ' presses, so Leave and CmdOK_Click check it again.
-        If KeyAscii <> 8 And KeyAscii <> 13 Then
+        If KeyAscii <> Keys.Back And KeyAscii <> Keys.Return Then
             If InStr("0123456789", Chr(KeyAscii)) = 0 Then
                 KeyAscii = 0
             End If
-        ElseIf KeyAscii = 13 Then
+        ElseIf KeyAscii = Keys.Return Then
             System.Windows.Forms.SendKeys.Send("{TAB}")
             KeyAscii = 0
         End If
