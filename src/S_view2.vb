@@ -76,9 +76,9 @@ Public Class S_view2
             Case 603
                 ' ShowDialog is modal, so this preview stays open but blocked until S_print2
                 ' closes.
-                Dim S_print As New S_print2
-                S_print.ShowDialog()
-                S_print.Dispose()
+                Dim frm As New S_print2
+                frm.ShowDialog()
+                frm.Dispose()
 
             Case 604
                 Me.Close()
