@@ -42,7 +42,7 @@ Public Class S_print2
     ''' one-row header, then opens the preview.
     ''' </summary>
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
-        Dim myForm As S_view3
+        Dim frm As S_view3
         Dim myRecord As DAO.Recordset
         Dim myRecord2 As DAO.Recordset
         Dim i, j, n, m As Short
@@ -121,9 +121,9 @@ Public Class S_print2
         myRecord.Close()
         myRecord = Nothing
         ' ShowDialog blocks until the preview closes.
-        myForm = New S_view3
-        myForm.ShowDialog()
-        myForm.Dispose()
+        frm = New S_view3
+        frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -132,7 +132,7 @@ Public Class S_print2
     ''' both places.
     ''' </summary>
     Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
-        Dim myForm As S_view3
+        Dim frm As S_view3
         Dim myRecord As DAO.Recordset
         Dim myRecord2 As DAO.Recordset
         Dim i, j, n, m As Short
@@ -192,9 +192,9 @@ Public Class S_print2
         myRecord.Update()
         myRecord.Close()
         myRecord = Nothing
-        myForm = New S_view3
-        myForm.ShowDialog()
-        myForm.Dispose()
+        frm = New S_view3
+        frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
     ''' <summary>
