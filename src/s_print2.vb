@@ -136,16 +136,16 @@ Public Class S_print2
         Dim myRecord As DAO.Recordset
         Dim myRecord2 As DAO.Recordset
         Dim i, j, n, m As Short
-        Dim itemname As String
+        Dim meisaiTable As String
 
-        itemname = Me.ListView1.SelectedItems(0).SubItems(3).Text
+        meisaiTable = Me.ListView1.SelectedItems(0).SubItems(3).Text
 
         '明細テーブルの内容を印刷用明細テーブルへコピーする。
         '印刷用明細テーブルを全部消去する
         DB.Execute("DELETE * FROM p_明細;")
         myRecord = DB.OpenRecordset("p_明細")
         myRecord2 = DB.OpenRecordset( _
-            "SELECT * FROM [" & Replace(itemname, "]", "") & "] " & _
+            "SELECT * FROM [" & Replace(meisaiTable, "]", "") & "] " & _
             "ORDER BY 日付, SEQ_購入者;")
         With myRecord2
             '１行目にタイトル行を作成するため変数をずらし、印刷SEQを１行目から作成している。
