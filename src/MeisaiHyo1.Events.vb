@@ -6,14 +6,14 @@ Partial Public Class MeisaiHyo1
     Private Sub MeisaiHyo1_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ReportStart
         'データベースオープン
         Dim objDataSource As New DataDynamics.ActiveReports.DataSources.OleDBDataSource
-        Dim strTempPath As String
+        Dim conString As String
 
         ' The database file is expected in the application's folder and is opened through the Jet
         ' 4.0 provider.
-        strTempPath = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & Microsoft.VisualBasic.Compatibility.VB6.Support.GetPath & "\" & "KOKU-A-DB3.mdb"
-        strTempPath = strTempPath & ";Persist Security Info=False"
+        conString = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & Microsoft.VisualBasic.Compatibility.VB6.Support.GetPath & "\" & "KOKU-A-DB3.mdb"
+        conString = conString & ";Persist Security Info=False"
 
-        objDataSource.ConnectionString = strTempPath
+        objDataSource.ConnectionString = conString
         objDataSource.SQL = "SELECT * from p_明細"
 
         DataSource = objDataSource
