@@ -69,14 +69,10 @@ Module Module1
     Public Class VBStrings
 
         Public Shared Function LenB(ByVal stTarget As String) As Integer
-            Dim Lbyte As Integer
-
             ' Bytes are counted as Shift_JIS, where full-width characters take 2 and half-width
             ' ones take 1, so "ＡBC" gives 4. Passing Nothing raises an exception instead of
             ' returning 0.
-            Lbyte = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(stTarget) 'SJISのバイト数
-
-            Return (Lbyte)
+            Return System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(stTarget) 'SJISのバイト数
         End Function
 
     End Class
