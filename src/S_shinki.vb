@@ -47,7 +47,7 @@ Friend Class S_shinki
     Private Sub CmbMonth_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles CmbMonth.KeyPress
         ' Enter moves focus to the next control and is swallowed.
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             System.Windows.Forms.SendKeys.Send("{TAB}")
             KeyAscii = 0
         End If
@@ -58,7 +58,7 @@ Friend Class S_shinki
 
     Private Sub CmbTouroku_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             System.Windows.Forms.SendKeys.Send("{TAB}")
             KeyAscii = 0
         End If
@@ -76,7 +76,6 @@ Friend Class S_shinki
         Dim TbDefSzk As DAO.TableDef
         Dim myTable1 As String
         Dim TbDef As DAO.TableDef
-        Dim strProvName As String
         If ListView1.SelectedItems.Count = 0 Then
             MsgBox("登録番号を選択してください。")
             Exit Sub
@@ -141,8 +140,7 @@ Friend Class S_shinki
                 ' t_総括表一覧. Dropping it lets the TableDefs.Append below succeed instead of failing
                 ' on an existing name.
                 For Each TbDef In DB.TableDefs
-                    strProvName = TbDef.Name
-                    If strProvName = "ts_" & VB6.Format(TxtYear.Text, "00") & VB6.Format(CmbMonth.Text, "00") & "_" & myTouroku Then
+                    If TbDef.Name = "ts_" & VB6.Format(TxtYear.Text, "00") & VB6.Format(CmbMonth.Text, "00") & "_" & myTouroku Then
                         DB.TableDefs.Delete(TbDef.Name)
                         ' Exit For stops enumerating TableDefs right after a member was deleted
                         ' from it.
@@ -256,12 +254,12 @@ GoSaikai:
         RcTouroku.Close()
         RcTouroku = Nothing
 
-        Dim Q As ColumnHeader
-        For Each Q In ListView1.Columns
+        Dim col As ColumnHeader
+        For Each col In ListView1.Columns
             ' Width -1 sizes each column to its longest item.
-            Q.Width = -1
+            col.Width = -1
 
-        Next Q
+        Next col
 
         ' Clears the designer placeholder "Text1" so the empty-field checks work.
         TxtYear.Text = ""
@@ -277,7 +275,7 @@ GoSaikai:
 
     Private Sub TxtInputer_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles TxtInputer.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             System.Windows.Forms.SendKeys.Send("{TAB}")
             KeyAscii = 0
         End If
@@ -290,11 +288,11 @@ GoSaikai:
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         ' Only digits, Backspace and Enter are let through. Text can still arrive without key
         ' presses, so Leave and CmdOK_Click check it again.
-        If KeyAscii <> 8 And KeyAscii <> 13 Then
+        If KeyAscii <> Keys.Back And KeyAscii <> Keys.Return Then
             If InStr("0123456789", Chr(KeyAscii)) = 0 Then
                 KeyAscii = 0
             End If
-        ElseIf KeyAscii = 13 Then
+        ElseIf KeyAscii = Keys.Return Then
             System.Windows.Forms.SendKeys.Send("{TAB}")
             KeyAscii = 0
         End If

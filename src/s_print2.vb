@@ -42,7 +42,7 @@ Public Class S_print2
     ''' one-row header, then opens the preview.
     ''' </summary>
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
-        Dim myForm As S_view3
+        Dim frm As S_view3
         Dim myRecord As DAO.Recordset
         Dim myRecord2 As DAO.Recordset
         Dim i, j, n, m As Short
@@ -121,9 +121,9 @@ Public Class S_print2
         myRecord.Close()
         myRecord = Nothing
         ' ShowDialog blocks until the preview closes.
-        myForm = New S_view3
-        myForm.ShowDialog()
-        myForm.Dispose()
+        frm = New S_view3
+        frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -132,20 +132,20 @@ Public Class S_print2
     ''' both places.
     ''' </summary>
     Private Sub ListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.DoubleClick
-        Dim myForm As S_view3
+        Dim frm As S_view3
         Dim myRecord As DAO.Recordset
         Dim myRecord2 As DAO.Recordset
         Dim i, j, n, m As Short
-        Dim itemname As String
+        Dim meisaiTable As String
 
-        itemname = Me.ListView1.SelectedItems(0).SubItems(3).Text
+        meisaiTable = Me.ListView1.SelectedItems(0).SubItems(3).Text
 
         '明細テーブルの内容を印刷用明細テーブルへコピーする。
         '印刷用明細テーブルを全部消去する
         DB.Execute("DELETE * FROM p_明細;")
         myRecord = DB.OpenRecordset("p_明細")
         myRecord2 = DB.OpenRecordset( _
-            "SELECT * FROM [" & Replace(itemname, "]", "") & "] " & _
+            "SELECT * FROM [" & Replace(meisaiTable, "]", "") & "] " & _
             "ORDER BY 日付, SEQ_購入者;")
         With myRecord2
             '１行目にタイトル行を作成するため変数をずらし、印刷SEQを１行目から作成している。
@@ -192,9 +192,9 @@ Public Class S_print2
         myRecord.Update()
         myRecord.Close()
         myRecord = Nothing
-        myForm = New S_view3
-        myForm.ShowDialog()
-        myForm.Dispose()
+        frm = New S_view3
+        frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
     ''' <summary>
