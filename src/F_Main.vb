@@ -50,10 +50,10 @@ Public Class F_Main
 
                     '最終フィールド判定用の定数
                     Dim fieldNum As Integer = DR1.Fields.Count     'フィールド数
-                    ' fieldCount is the last field index, and a comma follows field i only while i
+                    ' lastIndex is the last field index, and a comma follows field i only while i
                     ' is below it, so no line ends with a comma. With 3 fields, commas follow
                     ' indexes 0 and 1.
-                    Dim fieldCount As Integer = fieldNum - 1       '最終フィールドインデックス
+                    Dim lastIndex As Integer = fieldNum - 1       '最終フィールドインデックス
                     Dim i As Integer
 
                     '■項目名出力
@@ -83,7 +83,7 @@ Public Class F_Main
                         sw.Write(strFieldLine)
 
                         '最終フィールドでなければテキストバッファに「,」を追加
-                        If fieldCount > i Then
+                        If lastIndex > i Then
                             sw.Write(","c)
                         End If
                     Next i
@@ -121,7 +121,7 @@ Public Class F_Main
                             sw.Write(strFieldLine)
 
                             '最終フィールドでなければテキストバッファに「,」を追加
-                            If fieldCount > i Then
+                            If lastIndex > i Then
                                 sw.Write(","c)
                             End If
                         Next i
@@ -152,7 +152,7 @@ Public Class F_Main
             Dim fieldNum1 As Integer = DR1.Fields.Count     'フィールド数
             ' Same header and quoting rules as the ts_ tables. Kounyusya-Jouhou.csv is the file
             ' name btnUpload2 offers by default.
-            Dim fieldCount1 As Integer = fieldNum1 - 1       '最終フィールドインデックス
+            Dim lastIndex1 As Integer = fieldNum1 - 1       '最終フィールドインデックス
             Dim o As Integer
 
             '■項目名出力
@@ -179,7 +179,7 @@ Public Class F_Main
                 sw1.Write(strFieldLine)
 
                 '最終フィールドでなければテキストバッファに「,」を追加
-                If fieldCount1 > o Then
+                If lastIndex1 > o Then
                     sw1.Write(","c)
                 End If
             Next o
@@ -217,7 +217,7 @@ Public Class F_Main
                     sw1.Write(strFieldLine)
 
                     '最終フィールドでなければテキストバッファに「,」を追加
-                    If fieldCount1 > o Then
+                    If lastIndex1 > o Then
                         sw1.Write(","c)
                     End If
                 Next o
@@ -245,7 +245,7 @@ Public Class F_Main
             Dim fieldNum2 As Integer = DR1.Fields.Count     'フィールド数
             ' Same rules again. Jigyousya-Jouhou.csv is the file name btnUpload1 offers by
             ' default.
-            Dim fieldCount2 As Integer = fieldNum2 - 1       '最終フィールドインデックス
+            Dim lastIndex2 As Integer = fieldNum2 - 1       '最終フィールドインデックス
             Dim m As Integer
 
             '■項目名出力
@@ -272,7 +272,7 @@ Public Class F_Main
                 sw2.Write(strFieldLine)
 
                 '最終フィールドでなければテキストバッファに「,」を追加
-                If fieldCount2 > m Then
+                If lastIndex2 > m Then
                     sw2.Write(","c)
                 End If
             Next m
@@ -310,7 +310,7 @@ Public Class F_Main
                     sw2.Write(strFieldLine)
 
                     '最終フィールドでなければテキストバッファに「,」を追加
-                    If fieldCount2 > m Then
+                    If lastIndex2 > m Then
                         sw2.Write(","c)
                     End If
                 Next m
