@@ -1288,7 +1288,7 @@ Public Class F_Main
         '=====変数定義========================================
         Dim DBid As DAO.Database
         Dim DR1, DR2, DR4, DR5 As DAO.Recordset
-        Dim i, j, g, h, k, n, NewRecord As Integer
+        Dim i, j, g, h, k, n, DaburiFlag As Integer
         Dim NoFlag As Short
         Dim TourokuNo As String
         Dim nt As DAO.TableDef
@@ -1682,17 +1682,17 @@ Public Class F_Main
                 KeyData3 = Nothing
                 ReDim KeyData3(2, DR2.RecordCount)
                 Do Until DR2.EOF = True
-                    NewRecord = 0
+                    DaburiFlag = 0
                     If k <> 0 Then
                         For j = 1 To k
                             If KeyData3(1, j) = DR2.Fields("SEQ_購入者").Value And _
                                 KeyData3(2, j) = DR2.Fields("グループ番号").Value Then
-                                NewRecord = 999
+                                DaburiFlag = 999
                                 Exit For
                             End If
                         Next
                     End If
-                    If NewRecord = 0 Then
+                    If DaburiFlag = 0 Then
                         k = k + 1
                         KeyData3(1, k) = DR2.Fields("SEQ_購入者").Value
                         KeyData3(2, k) = DR2.Fields("グループ番号").Value
