@@ -1823,16 +1823,16 @@ Public Class F_Main
                         ' copied after all summaries.
                         If IsDBNull(DR5.Fields("明細の有無").Value) = False Then
                             Dim findmei As DAO.TableDef
-                            Dim taihi As Integer
-                            taihi = 0
+                            Dim findFlag As Integer
+                            findFlag = 0
                             For Each findmei In DBid.TableDefs
                                 If findmei.Name = DR5.Fields("明細テーブル名").Value Then
-                                    taihi = 999
+                                    findFlag = 999
                                     Exit For
                                 End If
                             Next
 
-                            If taihi = 999 Then
+                            If findFlag = 999 Then
                                 DR4.Fields("明細の有無").Value = DR5.Fields("明細の有無").Value
                                 DR4.Fields("明細テーブル名").Value = DR5.Fields("明細テーブル名").Value
                                 DR4.Fields("明細氏名").Value = DR5.Fields("明細氏名").Value
