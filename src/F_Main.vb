@@ -867,10 +867,9 @@ Public Class F_Main
                 ' the read and later lines are ignored.
                 If DS = Nothing Then Exit Do    'レコードなしの場合は処理を抜ける
                 RecSU = RecSU + 1               'レコードナンバーをカウント
-                Dim s As String = DS
                 ' This is a plain comma split. A line with fewer than six fields is refused, and
                 ' extra fields are ignored.
-                Dim tokens As String() = s.Split(","c)
+                Dim tokens As String() = DS.Split(","c)
                 If UBound(tokens) < 5 Then
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "項目の数が足りません。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "項目数エラー")
                     StReader.Close()
@@ -1144,9 +1143,8 @@ Public Class F_Main
                 ' string.
                 If DS = Nothing Then Exit Do    'レコードなしの場合は処理を抜ける
                 RecSU = RecSU + 1               'レコードナンバーをカウント
-                Dim s As String = DS
                 ' A line with fewer than five fields is refused.
-                Dim tokens As String() = s.Split(","c)
+                Dim tokens As String() = DS.Split(","c)
                 If UBound(tokens) < 4 Then
                     MsgBox("このデータは購入者情報ですか？" & vbCr & "項目の数が足りません。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "項目数エラー")
                     StReader.Close()
