@@ -1623,7 +1623,7 @@ Public Class F_Main
                     g = g + 1
                     KeyData2(1, g) = DR2.Fields("グループ番号").Value
                     If IsDBNull(DR2.Fields("旧グループ番号").Value) = True Then
-                        KeyData2(2, g) = CInt(0)
+                        KeyData2(2, g) = 0
                     Else
                         KeyData2(2, g) = DR2.Fields("旧グループ番号").Value
                     End If
