@@ -50,10 +50,10 @@ Public Class F_Main
 
                     '最終フィールド判定用の定数
                     Dim fieldNum As Integer = DR1.Fields.Count     'フィールド数
-                    ' fieldCount is the last field index, and a comma follows field i only while i
+                    ' lastIndex is the last field index, and a comma follows field i only while i
                     ' is below it, so no line ends with a comma. With 3 fields, commas follow
                     ' indexes 0 and 1.
-                    Dim fieldCount As Integer = fieldNum - 1       '最終フィールドインデックス
+                    Dim lastIndex As Integer = fieldNum - 1       '最終フィールドインデックス
                     Dim i As Integer
 
                     '■項目名出力
@@ -83,7 +83,7 @@ Public Class F_Main
                         sw.Write(strFieldLine)
 
                         '最終フィールドでなければテキストバッファに「,」を追加
-                        If fieldCount > i Then
+                        If lastIndex > i Then
                             sw.Write(","c)
                         End If
                     Next i
@@ -121,7 +121,7 @@ Public Class F_Main
                             sw.Write(strFieldLine)
 
                             '最終フィールドでなければテキストバッファに「,」を追加
-                            If fieldCount > i Then
+                            If lastIndex > i Then
                                 sw.Write(","c)
                             End If
                         Next i
@@ -152,7 +152,7 @@ Public Class F_Main
             Dim fieldNum1 As Integer = DR1.Fields.Count     'フィールド数
             ' Same header and quoting rules as the ts_ tables. Kounyusya-Jouhou.csv is the file
             ' name btnUpload2 offers by default.
-            Dim fieldCount1 As Integer = fieldNum1 - 1       '最終フィールドインデックス
+            Dim lastIndex1 As Integer = fieldNum1 - 1       '最終フィールドインデックス
             Dim o As Integer
 
             '■項目名出力
@@ -179,7 +179,7 @@ Public Class F_Main
                 sw1.Write(strFieldLine)
 
                 '最終フィールドでなければテキストバッファに「,」を追加
-                If fieldCount1 > o Then
+                If lastIndex1 > o Then
                     sw1.Write(","c)
                 End If
             Next o
@@ -217,7 +217,7 @@ Public Class F_Main
                     sw1.Write(strFieldLine)
 
                     '最終フィールドでなければテキストバッファに「,」を追加
-                    If fieldCount1 > o Then
+                    If lastIndex1 > o Then
                         sw1.Write(","c)
                     End If
                 Next o
@@ -245,7 +245,7 @@ Public Class F_Main
             Dim fieldNum2 As Integer = DR1.Fields.Count     'フィールド数
             ' Same rules again. Jigyousya-Jouhou.csv is the file name btnUpload1 offers by
             ' default.
-            Dim fieldCount2 As Integer = fieldNum2 - 1       '最終フィールドインデックス
+            Dim lastIndex2 As Integer = fieldNum2 - 1       '最終フィールドインデックス
             Dim m As Integer
 
             '■項目名出力
@@ -272,7 +272,7 @@ Public Class F_Main
                 sw2.Write(strFieldLine)
 
                 '最終フィールドでなければテキストバッファに「,」を追加
-                If fieldCount2 > m Then
+                If lastIndex2 > m Then
                     sw2.Write(","c)
                 End If
             Next m
@@ -310,7 +310,7 @@ Public Class F_Main
                     sw2.Write(strFieldLine)
 
                     '最終フィールドでなければテキストバッファに「,」を追加
-                    If fieldCount2 > m Then
+                    If lastIndex2 > m Then
                         sw2.Write(","c)
                     End If
                 Next m
@@ -867,10 +867,9 @@ Public Class F_Main
                 ' the read and later lines are ignored.
                 If DS = Nothing Then Exit Do    'レコードなしの場合は処理を抜ける
                 RecSU = RecSU + 1               'レコードナンバーをカウント
-                Dim s As String = DS
                 ' This is a plain comma split. A line with fewer than six fields is refused, and
                 ' extra fields are ignored.
-                Dim tokens As String() = s.Split(","c)
+                Dim tokens As String() = DS.Split(","c)
                 If UBound(tokens) < 5 Then
                     MsgBox("このデータは事業所情報ですか？" & vbCr & "項目の数が足りません。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "項目数エラー")
                     StReader.Close()
@@ -1144,9 +1143,8 @@ Public Class F_Main
                 ' string.
                 If DS = Nothing Then Exit Do    'レコードなしの場合は処理を抜ける
                 RecSU = RecSU + 1               'レコードナンバーをカウント
-                Dim s As String = DS
                 ' A line with fewer than five fields is refused.
-                Dim tokens As String() = s.Split(","c)
+                Dim tokens As String() = DS.Split(","c)
                 If UBound(tokens) < 4 Then
                     MsgBox("このデータは購入者情報ですか？" & vbCr & "項目の数が足りません。" & vbCr & "ご確認ください。" & vbCr & vbCr & "エラー行：" & RecSU & "行目" & vbCr & vbCr & "作業を中止します。", , "項目数エラー")
                     StReader.Close()
@@ -1288,7 +1286,7 @@ Public Class F_Main
         '=====変数定義========================================
         Dim DBid As DAO.Database
         Dim DR1, DR2, DR4, DR5 As DAO.Recordset
-        Dim i, j, g, h, k, n, NewRecord As Integer
+        Dim i, j, g, h, k, n, DaburiFlag As Integer
         Dim NoFlag As Short
         Dim TourokuNo As String
         Dim nt As DAO.TableDef
@@ -1625,7 +1623,7 @@ Public Class F_Main
                     g = g + 1
                     KeyData2(1, g) = DR2.Fields("グループ番号").Value
                     If IsDBNull(DR2.Fields("旧グループ番号").Value) = True Then
-                        KeyData2(2, g) = CInt(0)
+                        KeyData2(2, g) = 0
                     Else
                         KeyData2(2, g) = DR2.Fields("旧グループ番号").Value
                     End If
@@ -1682,17 +1680,17 @@ Public Class F_Main
                 KeyData3 = Nothing
                 ReDim KeyData3(2, DR2.RecordCount)
                 Do Until DR2.EOF = True
-                    NewRecord = 0
+                    DaburiFlag = 0
                     If k <> 0 Then
                         For j = 1 To k
                             If KeyData3(1, j) = DR2.Fields("SEQ_購入者").Value And _
                                 KeyData3(2, j) = DR2.Fields("グループ番号").Value Then
-                                NewRecord = 999
+                                DaburiFlag = 999
                                 Exit For
                             End If
                         Next
                     End If
-                    If NewRecord = 0 Then
+                    If DaburiFlag = 0 Then
                         k = k + 1
                         KeyData3(1, k) = DR2.Fields("SEQ_購入者").Value
                         KeyData3(2, k) = DR2.Fields("グループ番号").Value
@@ -1823,16 +1821,16 @@ Public Class F_Main
                         ' copied after all summaries.
                         If IsDBNull(DR5.Fields("明細の有無").Value) = False Then
                             Dim findmei As DAO.TableDef
-                            Dim taihi As Integer
-                            taihi = 0
+                            Dim findFlag As Integer
+                            findFlag = 0
                             For Each findmei In DBid.TableDefs
                                 If findmei.Name = DR5.Fields("明細テーブル名").Value Then
-                                    taihi = 999
+                                    findFlag = 999
                                     Exit For
                                 End If
                             Next
 
-                            If taihi = 999 Then
+                            If findFlag = 999 Then
                                 DR4.Fields("明細の有無").Value = DR5.Fields("明細の有無").Value
                                 DR4.Fields("明細テーブル名").Value = DR5.Fields("明細テーブル名").Value
                                 DR4.Fields("明細氏名").Value = DR5.Fields("明細氏名").Value
