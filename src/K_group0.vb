@@ -191,7 +191,7 @@ Public Class K_group0
         Dim shtSelectedCount As Short 'チェックのされているindex
         Dim shtNowCount As Short    'グループ数
         ' Indices run from 0 to 100, so at most 101 checked group numbers fit.
-        Dim shtSelectedGruops(100) As Short         'index
+        Dim shtSelectedGroups(100) As Short         'index
 
         ' 呼び出し元のフォームを取得する
         frmClass = CType(Opener, k_group1)
@@ -209,7 +209,7 @@ Public Class K_group0
             If frmClass.ListView1.Items(shtLCount).Checked = True Then
                 ' Stores the group number from the first column, not the row position, so the
                 ' checks can be restored after the list is rebuilt.
-                shtSelectedGruops(shtSelectedCount) = CShort(frmClass.ListView1.Items(shtLCount).Text)                                       'index番号
+                shtSelectedGroups(shtSelectedCount) = CShort(frmClass.ListView1.Items(shtLCount).Text)                                       'index番号
                 shtSelectedCount = shtSelectedCount + 1
             End If
         Next shtLCount
@@ -228,7 +228,7 @@ Public Class K_group0
                 For shtLCount2 = 0 To shtSelectedCount - 1
                     ' Matches on the numeric value of the group number, so a check stays with its
                     ' group even when rows were added or removed here.
-                    If shtSelectedGruops(shtLCount2) = CDbl(frmClass.ListView1.Items(shtLCount).Text) Then
+                    If shtSelectedGroups(shtLCount2) = CDbl(frmClass.ListView1.Items(shtLCount).Text) Then
                         'チェックされている場合
                         frmClass.ListView1.Items(shtLCount).Checked = True
                     End If
@@ -335,19 +335,19 @@ Public Class K_group0
         End If
 
         '複数にチェックされているかどうか
-        Dim nUMoji As Long
-        nUMoji = 0
+        Dim lngCheckCount As Long
+        lngCheckCount = 0
         For shtCNT = 0 To Me.ListView1.Items.Count - 1
             If Me.ListView1.Items(shtCNT).Checked = True Then
-                nUMoji = nUMoji + 1
+                lngCheckCount = lngCheckCount + 1
             End If
         Next shtCNT
         ' Rename needs exactly one checked group. Zero or more than one stops before the table is
         ' opened.
-        If nUMoji > 1 Then
+        If lngCheckCount > 1 Then
             MsgBox("チェックが複数のグループにされています。" & vbCr & "名前の変更は、１つずつ行なってください。")
             Exit Sub
-        ElseIf nUMoji = 0 Then
+        ElseIf lngCheckCount = 0 Then
             MsgBox("変更するグループがチェックされていません。" & vbCr & "処理を終了します。")
             Exit Sub
         End If
@@ -373,7 +373,7 @@ Public Class K_group0
         rs.Close()
         rs = Nothing
 
-        nUMoji = 0
+        lngCheckCount = 0
         For shtCNT = 0 To Me.ListView1.Items.Count - 1
             '名前を変更するグループがチェックされているので、情報を取得
             If Me.ListView1.Items(shtCNT).Checked = True Then
