@@ -14,7 +14,7 @@ Public Class k_group1
 #End Region
 
 
-    Private Sub g_list1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub k_group1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim SQL As String
         Dim rs As DAO.Recordset
         Dim ks As K_syusei
