@@ -146,7 +146,7 @@ Friend Class K_shinki
         Dim RS As DAO.Recordset
         Dim NewID As Int16
         Dim strSQL As String
-        Dim StrGroup As String
+        Dim strCmbNo As String
         Dim cmbGroup_txt As String
 
 
@@ -216,13 +216,13 @@ Friend Class K_shinki
 
                 RS = DB.OpenRecordset(strSQL)
 
-                StrGroup = ""
+                strCmbNo = ""
 
                 Do Until RS.EOF
                     ' Builds a FlexGrid ComboList: values joined by "|", with a trailing "|", e.g.
-                    ' "1|2|3|". StrGroup holds field 0 (SEQ_購入者) in ID order, and strCmb holds
+                    ' "1|2|3|". strCmbNo holds field 0 (SEQ_購入者) in ID order, and strCmb holds
                     ' field 1 (氏名) in フリガナ order.
-                    StrGroup = StrGroup & "" & RS.Fields(0).Value & "|"
+                    strCmbNo = strCmbNo & "" & RS.Fields(0).Value & "|"
                     RS.MoveNext()
                 Loop
 
@@ -271,10 +271,10 @@ Friend Class K_shinki
 
                 RS = DB.OpenRecordset(strSQL)
 
-                StrGroup = ""
+                strCmbNo = ""
 
                 Do Until RS.EOF
-                    StrGroup = StrGroup & "" & RS.Fields(0).Value & "|"
+                    strCmbNo = strCmbNo & "" & RS.Fields(0).Value & "|"
                     RS.MoveNext()
                 Loop
 
@@ -323,7 +323,7 @@ Friend Class K_shinki
                 ' appear without losing the user's filter.
                 .CmbGroup.SelectedItem = cmbGroup_txt
 
-                .grdList.Cols(2).ComboList = StrGroup      '氏名
+                .grdList.Cols(2).ComboList = strCmbNo      '氏名
                 .grdList.Cols(3).ComboList = strCmb        'フリガナ
             End With
             myForm = ""
@@ -487,7 +487,7 @@ Friend Class K_shinki
     Private Sub Txtdetail_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles TxtDetail.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         Dim Index As Short = TxtDetail.GetIndex(eventSender)
-        Dim BBS As Integer
+        Dim sLenB As Integer
         Select Case Index
             '数値だけを入力可能にする項目
             Case 3, 5, 6 '電話番号
@@ -508,32 +508,32 @@ Friend Class K_shinki
                 ' full-width character bring it to 84. Pasted text bypasses KeyPress, so
                 ' TxtDetail_Leave repeats the check.
                 If (KeyAscii <> 8) And (KeyAscii <> 13) Then 'BackSpace と Enter を除外
-                    BBS = VBStrings.LenB(TxtDetail(1).Text)
-                    If BBS > 82 Then
+                    sLenB = VBStrings.LenB(TxtDetail(1).Text)
+                    If sLenB > 82 Then
                         KeyAscii = 0
                         GoTo EventExitSub
                     End If
                 End If
             Case 2 '所在地　-->全角４４文字まで
                 If (KeyAscii <> 8) And (KeyAscii <> 13) Then 'BackSpace と Enter を除外
-                    BBS = VBStrings.LenB(TxtDetail(2).Text)
-                    If BBS > 86 Then
+                    sLenB = VBStrings.LenB(TxtDetail(2).Text)
+                    If sLenB > 86 Then
                         KeyAscii = 0
                         GoTo EventExitSub
                     End If
                 End If
             Case 7 'フリガナ -->半角５５文字まで
                 If (KeyAscii <> 8) And (KeyAscii <> 13) Then 'BackSpace と Enter を除外
-                    BBS = VBStrings.LenB(TxtDetail(7).Text)
-                    If BBS > 54 Then
+                    sLenB = VBStrings.LenB(TxtDetail(7).Text)
+                    If sLenB > 54 Then
                         KeyAscii = 0
                         GoTo EventExitSub
                     End If
                 End If
             Case 4 '所属農林　-->全角１８文字まで
                 If (KeyAscii <> 8) And (KeyAscii <> 13) Then 'BackSpace と Enter を除外
-                    BBS = VBStrings.LenB(TxtDetail(4).Text)
-                    If BBS > 34 Then
+                    sLenB = VBStrings.LenB(TxtDetail(4).Text)
+                    If sLenB > 34 Then
                         KeyAscii = 0
                         GoTo EventExitSub
                     End If
@@ -560,35 +560,35 @@ EventExitSub:
     ''' </summary>
     Private Sub TxtDetail_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TxtDetail.Leave
         Dim Index As Short = TxtDetail.GetIndex(eventSender)
-        Dim WW As Integer
+        Dim sLenB As Integer
         Select Case Index
             '制限文字数オーバーをチェックする項目
             Case 1  '氏名（漢字） -->全角４２文字まで
-                WW = VBStrings.LenB(TxtDetail(1).Text)
-                If WW > 84 Then
+                sLenB = VBStrings.LenB(TxtDetail(1).Text)
+                If sLenB > 84 Then
                     MsgBox("制限文字数を超えています。" & vbLf & "全角４２文字以内で入力してください。", , "文字数オーバー")
                     TxtDetail(1).Focus()
                 End If
             Case 2  '所在地 -->全角４４文字まで
-                WW = VBStrings.LenB(TxtDetail(2).Text)
-                If WW > 88 Then
+                sLenB = VBStrings.LenB(TxtDetail(2).Text)
+                If sLenB > 88 Then
                     MsgBox("制限文字数を超えています。" & vbLf & "全角４４文字以内で入力してください。", , "文字数オーバー")
                     TxtDetail(2).Focus()
                 End If
             Case 4  '農林漁協 -->全角１８文字まで
-                WW = VBStrings.LenB(TxtDetail(4).Text)
-                If WW > 36 Then
+                sLenB = VBStrings.LenB(TxtDetail(4).Text)
+                If sLenB > 36 Then
                     MsgBox("制限文字数を超えています。" & vbLf & "全角１８文字以内で入力してください。", , "文字数オーバー")
                     TxtDetail(4).Focus()
                 End If
             Case 7  'フリガナ -->半角５５文字まで
-                WW = VBStrings.LenB(TxtDetail(7).Text)
+                sLenB = VBStrings.LenB(TxtDetail(7).Text)
                 ' LenB differs from Len only when some character counts double, so the half-width
                 ' rule is tested before the length rule.
-                If WW <> Len(TxtDetail(7).Text) Then
+                If sLenB <> Len(TxtDetail(7).Text) Then
                     MsgBox("全角の文字が含まれています。" & vbLf & "フリガナは全て半角文字で入力してください。", , "文字型エラー")
                     TxtDetail(7).Focus()
-                ElseIf WW > 55 Then
+                ElseIf sLenB > 55 Then
                     MsgBox("制限文字数を超えています。" & vbLf & "半角５５文字以内で入力してください。", , "文字数オーバー")
                     TxtDetail(7).Focus()
                 End If
