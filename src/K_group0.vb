@@ -221,8 +221,8 @@ Public Class K_group0
         'ListView1へ表示
         shtNowCount = 0
         For shtLCount = 0 To shtGroupMax - 1
-            frmClass.ListView1.Items.Add(CStr(Me.ListView1.Items(shtLCount).Text))
-            frmClass.ListView1.Items(shtNowCount).SubItems.Add(CStr(Me.ListView1.Items(shtLCount).SubItems(1).Text))
+            frmClass.ListView1.Items.Add(Me.ListView1.Items(shtLCount).Text)
+            frmClass.ListView1.Items(shtNowCount).SubItems.Add(Me.ListView1.Items(shtLCount).SubItems(1).Text)
 
             If (shtSelectedCount <> 0) Then
                 For shtLCount2 = 0 To shtSelectedCount - 1
