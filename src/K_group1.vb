@@ -21,7 +21,6 @@ Public Class k_group1
         Dim kk As K_shinki
         ' Int16 counters overflow past 32767 rows.
         Dim c1, c2, c3 As Int16
-        Dim Owner As String
 
         SQL = ""
         SQL = SQL & "SELECT t_グループ一覧.* FROM t_グループ一覧;"
@@ -41,10 +40,8 @@ Public Class k_group1
         rs = Nothing
 
         '呼び出し元判定用
-        Owner = CStr(Me.Owner.Name)
-
         '新規の場合は初期のリストを作製する
-        If Owner = "K_syusei" Then
+        If Me.Owner.Name = "K_syusei" Then
             ks = CType(Opener, K_syusei)
             For c2 = 0 To ks.ListView1.Items.Count - 1
                 For c3 = 0 To ListView1.Items.Count - 1
@@ -75,11 +72,8 @@ Public Class k_group1
         Dim kc As K_shinki
         Dim ks As K_syusei
         Dim c1, c2 As Int16
-        Dim Owner As String
 
-        Owner = CStr(Me.Owner.Name)
-
-        If Owner = "K_syusei" Then
+        If Me.Owner.Name = "K_syusei" Then
             ks = CType(Opener, K_syusei)
             ' The opener's list is replaced by the checked rows alone, so unchecked groups drop
             ' out and nothing checked leaves it empty.
