@@ -493,7 +493,7 @@ Friend Class K_shinki
             Case 3, 5, 6 '電話番号
                 ' Only digits, Backspace (8) and Enter (13) reach the phone fields. Every other
                 ' key is zeroed and swallowed at EventExitSub.
-                If (KeyAscii <> 8) And (KeyAscii <> 13) Then 'BackSpace と Enter を除外
+                If (KeyAscii <> Keys.Back) And (KeyAscii <> Keys.Enter) Then 'BackSpace と Enter を除外
                     If InStr("0123456789", Chr(KeyAscii)) = 0 Then
                         KeyAscii = 0
                         GoTo EventExitSub
@@ -507,7 +507,7 @@ Friend Class K_shinki
                 ' limit. Typing stops once the text is past 82 units, which lets one more
                 ' full-width character bring it to 84. Pasted text bypasses KeyPress, so
                 ' TxtDetail_Leave repeats the check.
-                If (KeyAscii <> 8) And (KeyAscii <> 13) Then 'BackSpace と Enter を除外
+                If (KeyAscii <> Keys.Back) And (KeyAscii <> Keys.Enter) Then 'BackSpace と Enter を除外
                     sLenB = VBStrings.LenB(TxtDetail(1).Text)
                     If sLenB > 82 Then
                         KeyAscii = 0
@@ -515,7 +515,7 @@ Friend Class K_shinki
                     End If
                 End If
             Case 2 '所在地　-->全角４４文字まで
-                If (KeyAscii <> 8) And (KeyAscii <> 13) Then 'BackSpace と Enter を除外
+                If (KeyAscii <> Keys.Back) And (KeyAscii <> Keys.Enter) Then 'BackSpace と Enter を除外
                     sLenB = VBStrings.LenB(TxtDetail(2).Text)
                     If sLenB > 86 Then
                         KeyAscii = 0
@@ -523,7 +523,7 @@ Friend Class K_shinki
                     End If
                 End If
             Case 7 'フリガナ -->半角５５文字まで
-                If (KeyAscii <> 8) And (KeyAscii <> 13) Then 'BackSpace と Enter を除外
+                If (KeyAscii <> Keys.Back) And (KeyAscii <> Keys.Enter) Then 'BackSpace と Enter を除外
                     sLenB = VBStrings.LenB(TxtDetail(7).Text)
                     If sLenB > 54 Then
                         KeyAscii = 0
@@ -531,7 +531,7 @@ Friend Class K_shinki
                     End If
                 End If
             Case 4 '所属農林　-->全角１８文字まで
-                If (KeyAscii <> 8) And (KeyAscii <> 13) Then 'BackSpace と Enter を除外
+                If (KeyAscii <> Keys.Back) And (KeyAscii <> Keys.Enter) Then 'BackSpace と Enter を除外
                     sLenB = VBStrings.LenB(TxtDetail(4).Text)
                     If sLenB > 34 Then
                         KeyAscii = 0
@@ -541,7 +541,7 @@ Friend Class K_shinki
         End Select
         ' Enter moves focus to the next control in tab order. Handled stops the key from reaching
         ' the text box.
-        If eventArgs.KeyChar = Chr(13) Then
+        If eventArgs.KeyChar = ControlChars.Cr Then
             '挿入するコード (ここから) ----------------------------------------
             Me.SelectNextControl(CType(eventSender, System.Windows.Forms.Control), True, True, True, True)
             eventArgs.Handled = True

@@ -342,7 +342,7 @@ Friend Class K_syusei
         Select Case index
             ' Phone boxes accept only digits. Backspace (8) and Enter (13) always pass.
             Case 3, 5, 6 : '半角数値
-                If (KeyAscii = 8) Or (KeyAscii = 13) Then
+                If (KeyAscii = Keys.Back) Or (KeyAscii = Keys.Enter) Then
                 Else
                     If InStr("0123456789", Chr(KeyAscii)) = 0 Then : KeyAscii = 0
                     End If
@@ -350,7 +350,7 @@ Friend Class K_syusei
         End Select
         Select Case index
             Case 1
-                If (KeyAscii = 8) Or (KeyAscii = 13) Then
+                If (KeyAscii = Keys.Back) Or (KeyAscii = Keys.Enter) Then
                 Else
                     sLenB = VBStrings.LenB(TxtDetail(1).Text)
                     ' The limit here is two below the Leave limit at 899. Text at 82 still accepts
@@ -361,7 +361,7 @@ Friend Class K_syusei
                     End If
                 End If
             Case 2
-                If (KeyAscii = 8) Or (KeyAscii = 13) Then
+                If (KeyAscii = Keys.Back) Or (KeyAscii = Keys.Enter) Then
                 Else
                     sLenB = VBStrings.LenB(TxtDetail(2).Text)
                     If sLenB > 86 Then
@@ -369,7 +369,7 @@ Friend Class K_syusei
                     End If
                 End If
             Case 4
-                If (KeyAscii = 8) Or (KeyAscii = 13) Then
+                If (KeyAscii = Keys.Back) Or (KeyAscii = Keys.Enter) Then
                 Else
                     sLenB = VBStrings.LenB(TxtDetail(4).Text)
                     If sLenB > 34 Then
@@ -377,7 +377,7 @@ Friend Class K_syusei
                     End If
                 End If
             Case 7
-                If (KeyAscii = 8) Or (KeyAscii = 13) Then
+                If (KeyAscii = Keys.Back) Or (KeyAscii = Keys.Enter) Then
                 Else
                     sLenB = VBStrings.LenB(TxtDetail(7).Text)
                     If sLenB > 54 Then
@@ -386,7 +386,7 @@ Friend Class K_syusei
                 End If
         End Select
         ' Enter moves focus to the next control and is consumed, so it never reaches the text box.
-        If eventArgs.KeyChar = Chr(13) Then
+        If eventArgs.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(eventSender, True, True, True, True)
             eventArgs.Handled = True
         End If
