@@ -274,7 +274,7 @@ Friend Class K_syusei
             Select Case i
                 Case 3
                     ' A hyphen at position 7 means a six-digit area code with no middle part, as
-                    ' saved at 708. For "03-1234-5678" the hyphens are at 3 and 8, giving "03",
+                    ' saved by CmdUpdate_Click. For "03-1234-5678" the hyphens are at 3 and 8, giving "03",
                     ' "1234" and "5678". The last part is always the right four characters.
                     pos1 = InStr(1, T_Kounyu.Fields(3).Value, "-")
                     If pos1 = 7 Then
@@ -296,7 +296,7 @@ Friend Class K_syusei
         Next i
         On Error GoTo 0
 
-        ' Box 0 holds the key that the group rows are saved under at 729 and 738, so it must not
+        ' Box 0 holds the key that the group rows are saved under in CmdUpdate_Click, so it must not
         ' be edited.
         TxtDetail(0).Enabled = False
 
@@ -353,7 +353,7 @@ Friend Class K_syusei
                 If (KeyAscii = Keys.Back) Or (KeyAscii = Keys.Enter) Then
                 Else
                     sLenB = VBStrings.LenB(TxtDetail(1).Text)
-                    ' The limit here is two below the Leave limit at 899. Text at 82 still accepts
+                    ' The limit here is two below the limit in TxtDetail_Leave. Text at 82 still accepts
                     ' one full-width character and reaches 84, which the message counts as 42
                     ' full-width characters.
                     If sLenB > 82 Then
