@@ -245,7 +245,7 @@ Partial Friend Class S_hyou
 	''' Compares the sort column as strings. Nothing is checked before the descending negation, so
 	''' empty cells stay last in both directions.
 	''' </summary>
-	Public Class NullComparer1
+	Public Class NullStringComparer
 		Implements IComparer
 		Private _flex As C1FlexGrid
 		Private _order As SortFlags
@@ -292,7 +292,7 @@ Partial Friend Class S_hyou
 	''' Compares the sort column as Single. The Nothing check comes before the equality test, so an
 	''' empty cell never ties with 0, and empty cells stay last in both directions.
 	''' </summary>
-	Public Class NullComparer2
+	Public Class NullNumberComparer
 		Implements IComparer
 		Private _flex As C1FlexGrid
 		Private _order As SortFlags

@@ -280,13 +280,13 @@ Partial Friend Class S_hyou
 
             Select Case e.Col
                 Case 1, 2, 7
-                    grdList.Sort(New NullComparer2(grdList, e))
+                    grdList.Sort(New NullNumberComparer(grdList, e))
 
                 Case 3, 5, 6
-                    grdList.Sort(New NullComparer1(grdList, e))
+                    grdList.Sort(New NullStringComparer(grdList, e))
 
                 Case Else
-                    grdList.Sort(New NullComparer1(grdList, e))
+                    grdList.Sort(New NullStringComparer(grdList, e))
 
             End Select
 

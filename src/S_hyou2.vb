@@ -691,9 +691,9 @@ NoAction:
         e.Cancel = True
         Select Case e.Col
             Case 1, 2
-                grdList.Sort(New NullComparer2(grdList, e))
+                grdList.Sort(New NullNumberComparer(grdList, e))
             Case Else
-                grdList.Sort(New NullComparer1(grdList, e))
+                grdList.Sort(New NullStringComparer(grdList, e))
         End Select
         grdList.ShowSortAt(e.Order, e.Col)
 
@@ -706,7 +706,7 @@ NoAction:
         End With
     End Sub
 
-    Public Class NullComparer1
+    Public Class NullStringComparer
         Implements IComparer
 
         Private _flex As C1.Win.C1FlexGrid.C1FlexGrid
@@ -744,7 +744,7 @@ NoAction:
         End Function
     End Class
 
-    Public Class NullComparer2
+    Public Class NullNumberComparer
         Implements IComparer
 
         Private _flex As C1.Win.C1FlexGrid.C1FlexGrid
