@@ -225,7 +225,7 @@ Partial Friend Class S_hyou
 
 	End Sub
 
-	Private Sub grdList_BeforeRowColChange1(ByVal sender As Object, ByVal eventArgs As RangeEventArgs) Handles grdList.BeforeRowColChange
+	Private Sub grdList_BeforeRowColChange(ByVal sender As Object, ByVal eventArgs As RangeEventArgs) Handles grdList.BeforeRowColChange
 
 		Dim R As CellRange = eventArgs.NewRange
 		Dim colNew As Integer = R.c1
