@@ -227,8 +227,7 @@ Partial Friend Class S_hyou
 
 	Private Sub grdList_BeforeRowColChange(ByVal sender As Object, ByVal eventArgs As RangeEventArgs) Handles grdList.BeforeRowColChange
 
-		Dim R As CellRange = eventArgs.NewRange
-		Dim colNew As Integer = R.c1
+		Dim colNew As Integer = eventArgs.NewRange.c1
 
 		' Entering column 4 jumps to column 7, skipping columns 4 to 6, which are filled from the
 		' database.
