@@ -25,9 +25,9 @@ Partial Friend Class S_hyou
 
         '一括入力処理
 
-        Dim msgAnswer1 As MsgBoxResult
-        msgAnswer1 = MsgBox("一括入力の画面へ移る前に現在の内容を保存します。" & ControlChars.Lf & "よろしいですか？" & ControlChars.Lf & "保存して移動する場合は【はい】" & ControlChars.Lf & "移動しない場合は【いいえ】" & ControlChars.Lf & "をクリックしてください。", MsgBoxStyle.YesNo, "入力データの保存の確認")
-        Select Case msgAnswer1
+        Dim msgAnswer As MsgBoxResult
+        msgAnswer = MsgBox("一括入力の画面へ移る前に現在の内容を保存します。" & ControlChars.Lf & "よろしいですか？" & ControlChars.Lf & "保存して移動する場合は【はい】" & ControlChars.Lf & "移動しない場合は【いいえ】" & ControlChars.Lf & "をクリックしてください。", MsgBoxStyle.YesNo, "入力データの保存の確認")
+        Select Case msgAnswer
             Case MsgBoxResult.Yes
                 '-------------------------------------
                 'データの保存
@@ -150,10 +150,10 @@ Partial Friend Class S_hyou
         Dim tourokuKensuu As Short
 
 
-        Dim msgHozonKakunin As MsgBoxResult
-        msgHozonKakunin = MsgBox("選択されたデータを削除してもよろしいですか？", MsgBoxStyle.YesNo, "データの削除")
+        Dim msgSakujoKakunin As MsgBoxResult
+        msgSakujoKakunin = MsgBox("選択されたデータを削除してもよろしいですか？", MsgBoxStyle.YesNo, "データの削除")
 
-        Select Case msgHozonKakunin
+        Select Case msgSakujoKakunin
 
             Case MsgBoxResult.Yes
                 '行削除処理
