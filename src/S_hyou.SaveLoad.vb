@@ -12,7 +12,7 @@ Partial Friend Class S_hyou
         With Me.grdList
             '印刷時にコピーするためテーブルをクリアしておく
             Dim i As Short
-            Dim max As Short
+            Dim j As Short
 
             For i = 1 To .Rows.Count - 1
                 ' A row counts as blank only when the date, number and litres cells are empty and
@@ -21,32 +21,32 @@ Partial Friend Class S_hyou
                 If IsNothing(grdList.Item(i, 1)) And IsNothing(grdList.Item(i, 2)) And (IsNothing(grdList.Item(i, 3)) Or grdList.Item(i, 3) = "") And (IsNothing(grdList.Item(i, 4)) Or grdList.Item(i, 4) = "") And (IsNothing(grdList.Item(i, 5)) Or grdList.Item(i, 5) = "") And (IsNothing(grdList.Item(i, 6)) Or grdList.Item(i, 6) = "") And (IsNothing(grdList.Item(i, 7))) Then
                 Else
 
-                    For max = 1 To .Cols.Count - 1
-                        Select Case max
+                    For j = 1 To .Cols.Count - 1
+                        Select Case j
                             ' Date, buyer number and litres must be present and non-zero. The
                             ' offending cell is selected and opened for editing, and nothing is
                             ' saved.
                             Case Is = 1, Is = 2, Is = 7
-                                If IsNothing(grdList.Item(i, max)) Then
-                                    .Select(i, max)
+                                If IsNothing(grdList.Item(i, j)) Then
+                                    .Select(i, j)
                                     MsgBox("未入力の個所があります。" & vbLf & "入力をしてください。", vbOKOnly, "未入力データの確認")
                                     .StartEditing()
                                     Exit Sub
-                                ElseIf grdList.Item(i, max) = 0 Then
-                                    .Select(i, max)
+                                ElseIf grdList.Item(i, j) = 0 Then
+                                    .Select(i, j)
                                     MsgBox("０（ゼロ）と入力されています。ご確認ください。", vbOKOnly, "入力エラー")
                                     .StartEditing()
                                     Exit Sub
                                 End If
                             Case Is = -3
-                                If grdList.Item(i, max) = "" Then
-                                    .Select(i, max)
+                                If grdList.Item(i, j) = "" Then
+                                    .Select(i, j)
                                     MsgBox("未入力の個所があります。" & vbLf & "入力をしてください。", vbOKOnly, "未入力データの確認")
                                     .StartEditing()
                                     Exit Sub
                                 End If
                         End Select
-                    Next max
+                    Next j
                 End If
             Next
 
@@ -284,24 +284,24 @@ Partial Friend Class S_hyou
             Loop
             DB_T.Close()
 
-            Dim u As Long
-            Dim v As Short
-            u = 0 : v = 0
+            Dim goukei As Long
+            Dim tourokuKensuu As Short
+            goukei = 0 : tourokuKensuu = 0
             Dim k As Short
             ' Total litres and the count of rows with non-zero litres; an empty cell converts to
             ' 0. Example: rows of 120, 0 and 80 give 200 litres and 2 entries.
             For k = 1 To grdList.Rows.Count - 1
-                u = u + CLng(grdList.Item(k, 7))
+                goukei = goukei + CLng(grdList.Item(k, 7))
                 If Not CLng(grdList.Item(k, 7)) = 0 Then
-                    v += 1
+                    tourokuKensuu += 1
                 End If
             Next k
-            LblKei.Text = u
+            LblKei.Text = goukei
 
-            If u = 0 Then
+            If goukei = 0 Then
                 lblTourokuKensuu.Text = 0
             Else
-                lblTourokuKensuu.Text = v
+                lblTourokuKensuu.Text = tourokuKensuu
             End If
 
             'フォーカス
