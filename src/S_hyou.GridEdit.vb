@@ -164,7 +164,7 @@ Partial Friend Class S_hyou
 					Dim i As Short, sum As Long
 					Dim cnt As Short
 					Dim rng As CellRange
-					Dim stl, stl2 As CellStyle
+					Dim myStyleRed, myStyleBlack As CellStyle
 
 					'グリッドに入力について（すでに入っている行）
 					If grdList.Item(.Row, 7) = 0 Then
@@ -179,18 +179,18 @@ Partial Friend Class S_hyou
 						MsgBox("購入数量（㍑）は整数で入力してください", MsgBoxStyle.OkOnly, "入力エラー")
 						grdList.StartEditing()
 					End If
-					stl = .Styles("Red")
-					stl2 = .Styles("Black")
-					stl = .Styles.Add("Red")
-					stl.ForeColor = System.Drawing.Color.Red
-					stl2 = .Styles.Add("Black")
-					stl2.ForeColor = System.Drawing.Color.Black
+					myStyleRed = .Styles("Red")
+					myStyleBlack = .Styles("Black")
+					myStyleRed = .Styles.Add("Red")
+					myStyleRed.ForeColor = System.Drawing.Color.Red
+					myStyleBlack = .Styles.Add("Black")
+					myStyleBlack.ForeColor = System.Drawing.Color.Black
 					rng = .GetCellRange(.Row, 7)
 
 					If grdList.Item(.Row, 7) < 0 Then
-						rng.Style = stl
+						rng.Style = myStyleRed
 					Else
-						rng.Style = stl2
+						rng.Style = myStyleBlack
 					End If
 
 					'実行機能によってここの値に該当する列を変える必要がある
@@ -213,13 +213,13 @@ Partial Friend Class S_hyou
 
 		End If
 
-		Dim i_row As Short
+		Dim i_col As Short
 		' Only columns 0 to 6 are resized. Columns 2 and 3 get 20 extra width on top of the
 		' autosize.
-		For i_row = 0 To 6
-			grdList.AutoSizeCol(i_row)
-			If i_row = 2 Or i_row = 3 Then
-				grdList.Cols(i_row).Width = grdList.Cols(i_row).Width + 20
+		For i_col = 0 To 6
+			grdList.AutoSizeCol(i_col)
+			If i_col = 2 Or i_col = 3 Then
+				grdList.Cols(i_col).Width = grdList.Cols(i_col).Width + 20
 			End If
 		Next
 
