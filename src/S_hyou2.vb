@@ -97,18 +97,18 @@ Partial Friend Class S_hyou2
         End While
 		Rs.Close()
 		Rs = Nothing
-		Dim DateCount As Integer
+		Dim suuryouKei As Integer
         With grdList
-            DateCount = 0
+            suuryouKei = 0
             ' AllowAddNew is still off here, so every row is a data row and the loop runs to
             ' Rows.Count - 1.
             For i = 1 To .Rows.Count - 1
                 If IsNothing(grdList.Item(i, 2)) Then GoTo Nothing1
-                DateCount = DateCount + grdList.Item(i, 2)
+                suuryouKei = suuryouKei + grdList.Item(i, 2)
 Nothing1:
             Next
             ' With this format 12345 shows as "12,345 " and a total of zero shows no digits.
-            LblKei.[Text] = VB6.Format(DateCount, "#,###,### ")
+            LblKei.[Text] = VB6.Format(suuryouKei, "#,###,### ")
             .AllowAddNew = True '追加可能行の設定にする
         End With
     End Sub
