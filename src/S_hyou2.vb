@@ -119,7 +119,7 @@ Nothing1:
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		' Enter is turned into Tab so it moves focus to the next control. Setting Handled stops
 		' the key from reaching the combo box.
-		If KeyAscii = 13 Then
+		If KeyAscii = Keys.Enter Then
 			System.Windows.Forms.SendKeys.Send("{TAB}")
 			KeyAscii = 0
 		End If
@@ -605,7 +605,7 @@ Nothing2:
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         Select Case grdList.Col
             Case 1, 2
-                If Not (Asc(eventArgs.KeyChar) = 8) And Not (Asc(eventArgs.KeyChar) = 13) AndAlso InStr("-0123456789", eventArgs.KeyChar) = 0 Then
+                If Not (Asc(eventArgs.KeyChar) = Keys.Back) And Not (Asc(eventArgs.KeyChar) = Keys.Enter) AndAlso InStr("-0123456789", eventArgs.KeyChar) = 0 Then
                     eventArgs.Handled = True
                     GoTo NoAction
                 End If
@@ -613,7 +613,7 @@ Nothing2:
 
         Dim myRow, myCol As Short
         With grdList
-            If KeyAscii = 13 Then
+            If KeyAscii = Keys.Enter Then
                 myRow = .Row
                 myCol = .Col
                 ' Enter in the quantity column moves to the day column of the next row. In any
