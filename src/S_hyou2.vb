@@ -129,7 +129,7 @@ Nothing1:
 	End Sub
 
     Private Sub CmbSinki_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmbSinki.Click
-        Dim max_col, max_row As Integer
+        Dim myCol, myRow As Integer
         Dim Rs As DAO.Recordset
         Dim response As Object
         '保存するかの問い合わせをする
@@ -149,33 +149,33 @@ Nothing1:
         If response = MsgBoxResult.No Then GoTo Nothing1
         'はいが押された時の処理
         'すべてのロー
-        For max_row = 1 To grdList.Rows.Count - 1
+        For myRow = 1 To grdList.Rows.Count - 1
             ' A row with both day and quantity empty skips the required-field check and is later
             ' not written.
-            If IsNothing(grdList.Item(max_row, 1)) And IsNothing(grdList.Item(max_row, 2)) Then GoTo Nothing3
+            If IsNothing(grdList.Item(myRow, 1)) And IsNothing(grdList.Item(myRow, 2)) Then GoTo Nothing3
             'すべてのカラム
-            For max_col = 1 To grdList.Cols.Count - 1
-                If IsNothing(grdList.Item(max_row, max_col)) Then
-                    grdList.Select(max_row, max_col)
+            For myCol = 1 To grdList.Cols.Count - 1
+                If IsNothing(grdList.Item(myRow, myCol)) Then
+                    grdList.Select(myRow, myCol)
                     MsgBox("未入力の個所があります。" & Chr(10) & "入力をしてください。", MsgBoxStyle.OkOnly, "未入力データの確認")
                     grdList.StartEditing()
                     GoTo NoAction
                 End If
             Next
 Nothing3:
-            If Not (IsNothing(grdList.Item(max_row, 1))) And Not (IsNumeric(grdList.Item(max_row, 1))) Then
+            If Not (IsNothing(grdList.Item(myRow, 1))) And Not (IsNumeric(grdList.Item(myRow, 1))) Then
                 MsgBox("日付の欄に文字が混在しています。ご確認ください。", , "入力エラー")
                 grdList.StartEditing()
                 GoTo NoAction
             End If
 
-            If Not (IsNothing(grdList.Item(max_row, 2))) And Not (IsNumeric(grdList.Item(max_row, 2))) Then
+            If Not (IsNothing(grdList.Item(myRow, 2))) And Not (IsNumeric(grdList.Item(myRow, 2))) Then
                 MsgBox("購入数量の欄に文字が混在しています。ご確認ください。", , "入力エラー")
                 grdList.StartEditing()
                 GoTo NoAction
             End If
             ' CInt rounds, so a quantity of 12.5 becomes 12 and is rejected as not whole.
-            If grdList.Item(max_row, 2) <> CInt(grdList.Item(max_row, 2)) Then
+            If grdList.Item(myRow, 2) <> CInt(grdList.Item(myRow, 2)) Then
                 MsgBox("購入数量は整数で入力してください。", , "購入数量エラー")
                 grdList.StartEditing()
                 GoTo NoAction
@@ -196,15 +196,15 @@ Nothing3:
             Rs.MoveNext()
         End While
 
-        For max_row = 1 To grdList.Rows.Count - 1
-            If IsNothing(grdList.Item(max_row, 1)) And IsNothing(grdList.Item(max_row, 2)) Then
+        For myRow = 1 To grdList.Rows.Count - 1
+            If IsNothing(grdList.Item(myRow, 1)) And IsNothing(grdList.Item(myRow, 2)) Then
                 GoTo Nothing2
             Else
                 Rs.AddNew()
                 ' レコードの作成
                 ' レコード内容の入力
-                Rs.Fields("日付").Value = grdList.Item(max_row, 1)
-                Rs.Fields("購入数量").Value = grdList.Item(max_row, 2)
+                Rs.Fields("日付").Value = grdList.Item(myRow, 1)
+                Rs.Fields("購入数量").Value = grdList.Item(myRow, 2)
                 Rs.Fields("SEQ_購入者").Value = Txtdetail(0).Text
                 Rs.Fields("氏名").Value = CmbKounyu.Text
                 Rs.Fields("所在地").Value = Txtdetail(2).Text
@@ -304,7 +304,7 @@ flg:
     End Sub
 
     Private Sub CmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdSave.Click
-        Dim max_row, max_col As Short
+        Dim myRow, myCol As Short
         Dim Rs As DAO.Recordset
 
         ' With no purchaser chosen (none yet, or the group changed) there is nothing to save.
@@ -315,13 +315,13 @@ flg:
         End If
 
         'グリッドの入力中データをチェック
-        For max_row = 1 To grdList.Rows.Count - 2
-            If (IsNothing(grdList.Item(max_row, 1))) And (IsNothing(grdList.Item(max_row, 2))) Then
+        For myRow = 1 To grdList.Rows.Count - 2
+            If (IsNothing(grdList.Item(myRow, 1))) And (IsNothing(grdList.Item(myRow, 2))) Then
                 GoTo Nothing3
             Else
-                For max_col = 1 To grdList.Cols.Count - 1
-                    If IsNothing(grdList.Item(max_row, max_col)) Then
-                        grdList.Select(max_row, max_col)
+                For myCol = 1 To grdList.Cols.Count - 1
+                    If IsNothing(grdList.Item(myRow, myCol)) Then
+                        grdList.Select(myRow, myCol)
                         MsgBox("未入力の個所があります。" & Chr(10) & "入力をしてください。", MsgBoxStyle.OkOnly, "未入力データの確認")
                         grdList.StartEditing()
                         GoTo Nothing1
@@ -329,17 +329,17 @@ flg:
                 Next
             End If
 Nothing3:
-            If Not (IsNothing(grdList.Item(max_row, 1))) And Not (IsNumeric(grdList.Item(max_row, 1))) Then
+            If Not (IsNothing(grdList.Item(myRow, 1))) And Not (IsNumeric(grdList.Item(myRow, 1))) Then
                 MsgBox("日付の欄に文字が混在しています。ご確認ください。", , "入力エラー")
                 grdList.StartEditing()
                 GoTo Nothing1
             End If
-            If Not (IsNothing(grdList.Item(max_row, 2))) And Not (IsNumeric(grdList.Item(max_row, 2))) Then
+            If Not (IsNothing(grdList.Item(myRow, 2))) And Not (IsNumeric(grdList.Item(myRow, 2))) Then
                 MsgBox("購入数量の欄に文字が混在しています。ご確認ください。", , "入力エラー")
                 grdList.StartEditing()
                 GoTo Nothing1
             End If
-            If grdList.Item(max_row, 2) <> CInt(grdList.Item(max_row, 2)) Then
+            If grdList.Item(myRow, 2) <> CInt(grdList.Item(myRow, 2)) Then
                 MsgBox("購入数量は整数で入力してください。", , "購入数量エラー")
                 grdList.StartEditing()
                 GoTo Nothing1
@@ -359,15 +359,15 @@ Nothing3:
 
         'インサート
         With grdList
-            For max_row = 1 To .Rows.Count - 2
-                If IsNothing(grdList.Item(max_row, 1)) And IsNothing(grdList.Item(max_row, 2)) Then
+            For myRow = 1 To .Rows.Count - 2
+                If IsNothing(grdList.Item(myRow, 1)) And IsNothing(grdList.Item(myRow, 2)) Then
                     GoTo Nothing2
                 Else
                     Rs.AddNew()
                     ' レコードの作成
                     ' レコード内容の入力
-                    Rs.Fields("日付").Value = grdList.Item(max_row, 1)
-                    Rs.Fields("購入数量").Value = grdList.Item(max_row, 2)
+                    Rs.Fields("日付").Value = grdList.Item(myRow, 1)
+                    Rs.Fields("購入数量").Value = grdList.Item(myRow, 2)
                     Rs.Fields("SEQ_購入者").Value = Txtdetail(0).Text
                     Rs.Fields("氏名").Value = CmbKounyu.Text
                     Rs.Fields("所在地").Value = Txtdetail(2).Text
@@ -376,7 +376,7 @@ Nothing3:
                     Rs.Update()
                 End If
 Nothing2:
-            Next max_row
+            Next myRow
             Rs.Close()
             Rs = Nothing
         End With
