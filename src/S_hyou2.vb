@@ -97,18 +97,18 @@ Partial Friend Class S_hyou2
         End While
 		Rs.Close()
 		Rs = Nothing
-		Dim DateCount As Integer
+		Dim suuryouKei As Integer
         With grdList
-            DateCount = 0
+            suuryouKei = 0
             ' AllowAddNew is still off here, so every row is a data row and the loop runs to
             ' Rows.Count - 1.
             For i = 1 To .Rows.Count - 1
                 If IsNothing(grdList.Item(i, 2)) Then GoTo Nothing1
-                DateCount = DateCount + grdList.Item(i, 2)
+                suuryouKei = suuryouKei + grdList.Item(i, 2)
 Nothing1:
             Next
             ' With this format 12345 shows as "12,345 " and a total of zero shows no digits.
-            LblKei.[Text] = VB6.Format(DateCount, "#,###,### ")
+            LblKei.[Text] = VB6.Format(suuryouKei, "#,###,### ")
             .AllowAddNew = True '追加可能行の設定にする
         End With
     End Sub
@@ -119,7 +119,7 @@ Nothing1:
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		' Enter is turned into Tab so it moves focus to the next control. Setting Handled stops
 		' the key from reaching the combo box.
-		If KeyAscii = 13 Then
+		If KeyAscii = Keys.Enter Then
 			System.Windows.Forms.SendKeys.Send("{TAB}")
 			KeyAscii = 0
 		End If
@@ -129,7 +129,7 @@ Nothing1:
 	End Sub
 
     Private Sub CmbSinki_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmbSinki.Click
-        Dim max_col, max_row As Integer
+        Dim myCol, myRow As Integer
         Dim Rs As DAO.Recordset
         Dim response As Object
         '保存するかの問い合わせをする
@@ -149,33 +149,33 @@ Nothing1:
         If response = MsgBoxResult.No Then GoTo Nothing1
         'はいが押された時の処理
         'すべてのロー
-        For max_row = 1 To grdList.Rows.Count - 1
+        For myRow = 1 To grdList.Rows.Count - 1
             ' A row with both day and quantity empty skips the required-field check and is later
             ' not written.
-            If IsNothing(grdList.Item(max_row, 1)) And IsNothing(grdList.Item(max_row, 2)) Then GoTo Nothing3
+            If IsNothing(grdList.Item(myRow, 1)) And IsNothing(grdList.Item(myRow, 2)) Then GoTo Nothing3
             'すべてのカラム
-            For max_col = 1 To grdList.Cols.Count - 1
-                If IsNothing(grdList.Item(max_row, max_col)) Then
-                    grdList.Select(max_row, max_col)
+            For myCol = 1 To grdList.Cols.Count - 1
+                If IsNothing(grdList.Item(myRow, myCol)) Then
+                    grdList.Select(myRow, myCol)
                     MsgBox("未入力の個所があります。" & Chr(10) & "入力をしてください。", MsgBoxStyle.OkOnly, "未入力データの確認")
                     grdList.StartEditing()
                     GoTo NoAction
                 End If
             Next
 Nothing3:
-            If Not (IsNothing(grdList.Item(max_row, 1))) And Not (IsNumeric(grdList.Item(max_row, 1))) Then
+            If Not (IsNothing(grdList.Item(myRow, 1))) And Not (IsNumeric(grdList.Item(myRow, 1))) Then
                 MsgBox("日付の欄に文字が混在しています。ご確認ください。", , "入力エラー")
                 grdList.StartEditing()
                 GoTo NoAction
             End If
 
-            If Not (IsNothing(grdList.Item(max_row, 2))) And Not (IsNumeric(grdList.Item(max_row, 2))) Then
+            If Not (IsNothing(grdList.Item(myRow, 2))) And Not (IsNumeric(grdList.Item(myRow, 2))) Then
                 MsgBox("購入数量の欄に文字が混在しています。ご確認ください。", , "入力エラー")
                 grdList.StartEditing()
                 GoTo NoAction
             End If
             ' CInt rounds, so a quantity of 12.5 becomes 12 and is rejected as not whole.
-            If grdList.Item(max_row, 2) <> CInt(grdList.Item(max_row, 2)) Then
+            If grdList.Item(myRow, 2) <> CInt(grdList.Item(myRow, 2)) Then
                 MsgBox("購入数量は整数で入力してください。", , "購入数量エラー")
                 grdList.StartEditing()
                 GoTo NoAction
@@ -196,15 +196,15 @@ Nothing3:
             Rs.MoveNext()
         End While
 
-        For max_row = 1 To grdList.Rows.Count - 1
-            If IsNothing(grdList.Item(max_row, 1)) And IsNothing(grdList.Item(max_row, 2)) Then
+        For myRow = 1 To grdList.Rows.Count - 1
+            If IsNothing(grdList.Item(myRow, 1)) And IsNothing(grdList.Item(myRow, 2)) Then
                 GoTo Nothing2
             Else
                 Rs.AddNew()
                 ' レコードの作成
                 ' レコード内容の入力
-                Rs.Fields("日付").Value = grdList.Item(max_row, 1)
-                Rs.Fields("購入数量").Value = grdList.Item(max_row, 2)
+                Rs.Fields("日付").Value = grdList.Item(myRow, 1)
+                Rs.Fields("購入数量").Value = grdList.Item(myRow, 2)
                 Rs.Fields("SEQ_購入者").Value = Txtdetail(0).Text
                 Rs.Fields("氏名").Value = CmbKounyu.Text
                 Rs.Fields("所在地").Value = Txtdetail(2).Text
@@ -304,7 +304,7 @@ flg:
     End Sub
 
     Private Sub CmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdSave.Click
-        Dim max_row, max_col As Short
+        Dim myRow, myCol As Short
         Dim Rs As DAO.Recordset
 
         ' With no purchaser chosen (none yet, or the group changed) there is nothing to save.
@@ -315,13 +315,13 @@ flg:
         End If
 
         'グリッドの入力中データをチェック
-        For max_row = 1 To grdList.Rows.Count - 2
-            If (IsNothing(grdList.Item(max_row, 1))) And (IsNothing(grdList.Item(max_row, 2))) Then
+        For myRow = 1 To grdList.Rows.Count - 2
+            If (IsNothing(grdList.Item(myRow, 1))) And (IsNothing(grdList.Item(myRow, 2))) Then
                 GoTo Nothing3
             Else
-                For max_col = 1 To grdList.Cols.Count - 1
-                    If IsNothing(grdList.Item(max_row, max_col)) Then
-                        grdList.Select(max_row, max_col)
+                For myCol = 1 To grdList.Cols.Count - 1
+                    If IsNothing(grdList.Item(myRow, myCol)) Then
+                        grdList.Select(myRow, myCol)
                         MsgBox("未入力の個所があります。" & Chr(10) & "入力をしてください。", MsgBoxStyle.OkOnly, "未入力データの確認")
                         grdList.StartEditing()
                         GoTo Nothing1
@@ -329,17 +329,17 @@ flg:
                 Next
             End If
 Nothing3:
-            If Not (IsNothing(grdList.Item(max_row, 1))) And Not (IsNumeric(grdList.Item(max_row, 1))) Then
+            If Not (IsNothing(grdList.Item(myRow, 1))) And Not (IsNumeric(grdList.Item(myRow, 1))) Then
                 MsgBox("日付の欄に文字が混在しています。ご確認ください。", , "入力エラー")
                 grdList.StartEditing()
                 GoTo Nothing1
             End If
-            If Not (IsNothing(grdList.Item(max_row, 2))) And Not (IsNumeric(grdList.Item(max_row, 2))) Then
+            If Not (IsNothing(grdList.Item(myRow, 2))) And Not (IsNumeric(grdList.Item(myRow, 2))) Then
                 MsgBox("購入数量の欄に文字が混在しています。ご確認ください。", , "入力エラー")
                 grdList.StartEditing()
                 GoTo Nothing1
             End If
-            If grdList.Item(max_row, 2) <> CInt(grdList.Item(max_row, 2)) Then
+            If grdList.Item(myRow, 2) <> CInt(grdList.Item(myRow, 2)) Then
                 MsgBox("購入数量は整数で入力してください。", , "購入数量エラー")
                 grdList.StartEditing()
                 GoTo Nothing1
@@ -359,15 +359,15 @@ Nothing3:
 
         'インサート
         With grdList
-            For max_row = 1 To .Rows.Count - 2
-                If IsNothing(grdList.Item(max_row, 1)) And IsNothing(grdList.Item(max_row, 2)) Then
+            For myRow = 1 To .Rows.Count - 2
+                If IsNothing(grdList.Item(myRow, 1)) And IsNothing(grdList.Item(myRow, 2)) Then
                     GoTo Nothing2
                 Else
                     Rs.AddNew()
                     ' レコードの作成
                     ' レコード内容の入力
-                    Rs.Fields("日付").Value = grdList.Item(max_row, 1)
-                    Rs.Fields("購入数量").Value = grdList.Item(max_row, 2)
+                    Rs.Fields("日付").Value = grdList.Item(myRow, 1)
+                    Rs.Fields("購入数量").Value = grdList.Item(myRow, 2)
                     Rs.Fields("SEQ_購入者").Value = Txtdetail(0).Text
                     Rs.Fields("氏名").Value = CmbKounyu.Text
                     Rs.Fields("所在地").Value = Txtdetail(2).Text
@@ -376,7 +376,7 @@ Nothing3:
                     Rs.Update()
                 End If
 Nothing2:
-            Next max_row
+            Next myRow
             Rs.Close()
             Rs = Nothing
         End With
@@ -605,7 +605,7 @@ Nothing2:
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         Select Case grdList.Col
             Case 1, 2
-                If Not (Asc(eventArgs.KeyChar) = 8) And Not (Asc(eventArgs.KeyChar) = 13) AndAlso InStr("-0123456789", eventArgs.KeyChar) = 0 Then
+                If Not (Asc(eventArgs.KeyChar) = Keys.Back) And Not (Asc(eventArgs.KeyChar) = Keys.Enter) AndAlso InStr("-0123456789", eventArgs.KeyChar) = 0 Then
                     eventArgs.Handled = True
                     GoTo NoAction
                 End If
@@ -613,7 +613,7 @@ Nothing2:
 
         Dim myRow, myCol As Short
         With grdList
-            If KeyAscii = 13 Then
+            If KeyAscii = Keys.Enter Then
                 myRow = .Row
                 myCol = .Col
                 ' Enter in the quantity column moves to the day column of the next row. In any
@@ -691,9 +691,9 @@ NoAction:
         e.Cancel = True
         Select Case e.Col
             Case 1, 2
-                grdList.Sort(New NullComparer2(grdList, e))
+                grdList.Sort(New NullNumberComparer(grdList, e))
             Case Else
-                grdList.Sort(New NullComparer1(grdList, e))
+                grdList.Sort(New NullStringComparer(grdList, e))
         End Select
         grdList.ShowSortAt(e.Order, e.Col)
 
@@ -706,7 +706,7 @@ NoAction:
         End With
     End Sub
 
-    Public Class NullComparer1
+    Public Class NullStringComparer
         Implements IComparer
 
         Private _flex As C1.Win.C1FlexGrid.C1FlexGrid
@@ -744,7 +744,7 @@ NoAction:
         End Function
     End Class
 
-    Public Class NullComparer2
+    Public Class NullNumberComparer
         Implements IComparer
 
         Private _flex As C1.Win.C1FlexGrid.C1FlexGrid
