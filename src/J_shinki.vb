@@ -907,7 +907,7 @@ EventExitSub:
 
     End Sub
 
-    Private Sub RadioButton3_CheckedChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
+    Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
         '四者を選択した場合
         If RadioButton3.Checked = True Then
             TxtDetail(6).Enabled = True
