@@ -453,7 +453,7 @@ EventExitSub:
 
         ' Holds the tier codes already used under this base number at indices 1 to 26; index 0 is
         ' unused. This gives room for at most 26 existing rows.
-        Dim MaxRiregnum(26) As String
+        Dim TourokuNisya(26) As String
         Dim FindMotouri As String
 
         Dim L As Short
@@ -517,7 +517,7 @@ EventExitSub:
                 L = 0
                 Do Until rec1.EOF
                     L = L + 1
-                    MaxRiregnum(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
+                    TourokuNisya(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
                     rec1.MoveNext()
                 Loop
 
@@ -536,7 +536,7 @@ EventExitSub:
                     Findnisya = 0
                     For x = 1 To L
 
-                        If MaxRiregnum(x) = rec2.Fields(0).Value Then
+                        If TourokuNisya(x) = rec2.Fields(0).Value Then
 
                             Findnisya = 1
 
@@ -616,7 +616,7 @@ EventExitSub:
     Private Sub _TxtDetail_7_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _TxtDetail_7.LostFocus
 
 
-        Dim MaxRiregnum(26) As String
+        Dim TourokuNisya(26) As String
         Dim FindMotouri As String
         Dim L As Short
         Dim RecItem As Short
@@ -666,7 +666,7 @@ EventExitSub:
                 L = 0
                 Do Until rec1.EOF
                     L = L + 1
-                    MaxRiregnum(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
+                    TourokuNisya(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
                     rec1.MoveNext()
                 Loop
 
@@ -683,7 +683,7 @@ EventExitSub:
                     Findnisya = 0
                     For x = 1 To L
 
-                        If MaxRiregnum(x) = rec2.Fields(0).Value Then
+                        If TourokuNisya(x) = rec2.Fields(0).Value Then
 
                             Findnisya = 1
 
@@ -762,7 +762,7 @@ EventExitSub:
     Private Sub CmbMotouri_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbMotouri.LostFocus
 
 
-        Dim MaxRiregnum(26) As String
+        Dim TourokuNisya(26) As String
         Dim FindMotouri As String
 
         Dim L As Short
@@ -814,7 +814,7 @@ EventExitSub:
                 L = 0
                 Do Until rec1.EOF
                     L = L + 1
-                    MaxRiregnum(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
+                    TourokuNisya(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
                     rec1.MoveNext()
                 Loop
 
@@ -831,7 +831,7 @@ EventExitSub:
                     Findnisya = 0
                     For x = 1 To L
 
-                        If MaxRiregnum(x) = rec2.Fields(0).Value Then
+                        If TourokuNisya(x) = rec2.Fields(0).Value Then
 
                             Findnisya = 1
 
