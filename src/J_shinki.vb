@@ -33,20 +33,20 @@ Friend Class J_shinki
     Private Sub CmbMotouri_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmbMotouri.SelectedIndexChanged
 
         '元売コード　選択後の動作
-        Dim RecOto As DAO.Recordset
+        Dim RecMotouri As DAO.Recordset
         'データベースオープン
-        RecOto = DB.OpenRecordset("t_元売M")
+        RecMotouri = DB.OpenRecordset("t_元売M")
         ' If no master row matches, TxtDetail(5) keeps its previous text.
-        Do Until RecOto.EOF
+        Do Until RecMotouri.EOF
             '元売コードマスタのデータと合っていればテキストボックス５に元売名を表示
-            If RecOto.Fields(0).Value = CmbMotouri.Text Then
-                TxtDetail(5).Text = RecOto.Fields(1).Value
+            If RecMotouri.Fields(0).Value = CmbMotouri.Text Then
+                TxtDetail(5).Text = RecMotouri.Fields(1).Value
                 Exit Do
             End If
-            RecOto.MoveNext()
+            RecMotouri.MoveNext()
         Loop
-        RecOto.Close()
-        RecOto = Nothing
+        RecMotouri.Close()
+        RecMotouri = Nothing
     End Sub
 
     Private Sub CmbMotouri_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles CmbMotouri.KeyPress
@@ -280,13 +280,13 @@ Friend Class J_shinki
         On Error GoTo 0
 
         '元売コードマスタ読込でコンボボックスに値をセット
-        Dim RecOto As DAO.Recordset
-        RecOto = DB.OpenRecordset("t_元売M")
-        Do Until RecOto.EOF
-            CmbMotouri.Items.Add(RecOto.Fields(0).Value)
-            RecOto.MoveNext()
+        Dim RecMotouri As DAO.Recordset
+        RecMotouri = DB.OpenRecordset("t_元売M")
+        Do Until RecMotouri.EOF
+            CmbMotouri.Items.Add(RecMotouri.Fields(0).Value)
+            RecMotouri.MoveNext()
         Loop
-        RecOto.Close()
+        RecMotouri.Close()
     End Sub
 
     Private Sub J_shinki_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
