@@ -64,7 +64,6 @@ Friend Class J_shinki
     Private Sub CmdNew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdNew.Click
         '新規の登録番号を登録する
         Dim i As Short
-        Dim FindMotouri As Object
         Dim MojiList As Object
 
 
@@ -177,8 +176,7 @@ Friend Class J_shinki
         'すでに登録されていないかどうかをチェック
         rec = DB.OpenRecordset("t_登録番号一覧")
         Do Until rec.EOF
-            FindMotouri = rec.Fields("登録番号").Value
-            If FindMotouri = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00")) & "-" & cmbNisya.Text Then
+            If rec.Fields("登録番号").Value = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00")) & "-" & cmbNisya.Text Then
                 MsgBox("登録番号『" & rec.Fields("登録番号").Value & "』は既に登録がされています。", 0 + 0, "登録エラー")
                 TxtDetail(1).Focus()
                 rec.Close()
