@@ -452,7 +452,7 @@ EventExitSub:
         ' Holds the tier codes already used under this base number at indices 1 to 26; index 0 is
         ' unused. This gives room for at most 26 existing rows.
         Dim TourokuNisya(26) As String
-        Dim FindMotouri As String
+        Dim FindBangou As String
 
         Dim L As Short
         Dim RecItem As Short
@@ -476,9 +476,9 @@ EventExitSub:
             ' and joined by dashes, e.g. 3, 12 and 5 give "03-0012-05". The full number adds "-"
             ' and a one-character tier code at position 12, which is what Mid(...,1,10) and
             ' Mid(...,12,1) rely on.
-            FindMotouri = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
+            FindBangou = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
 
-            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindMotouri, "'", "''") & "'" & ");")
+            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindBangou, "'", "''") & "'" & ");")
 
             If Not rec1.RecordCount <= 0 Then
 
@@ -615,7 +615,7 @@ EventExitSub:
 
 
         Dim TourokuNisya(26) As String
-        Dim FindMotouri As String
+        Dim FindBangou As String
         Dim L As Short
         Dim RecItem As Short
         Dim x As Short
@@ -633,9 +633,9 @@ EventExitSub:
 
         If Not _TxtDetail_1.Text = "" And Not _TxtDetail_7.Text = "" And Not CmbMotouri.Text = "" Then
 
-            FindMotouri = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
+            FindBangou = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
 
-            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindMotouri, "'", "''") & "'" & ");")
+            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindBangou, "'", "''") & "'" & ");")
 
             If Not rec1.EOF Then
 
@@ -761,7 +761,7 @@ EventExitSub:
 
 
         Dim TourokuNisya(26) As String
-        Dim FindMotouri As String
+        Dim FindBangou As String
 
         Dim L As Short
         Dim RecItem As Short
@@ -781,9 +781,9 @@ EventExitSub:
         myUpmae(3) = ""
         If Not _TxtDetail_1.Text = "" And Not _TxtDetail_7.Text = "" And Not CmbMotouri.Text = "" Then
 
-            FindMotouri = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
+            FindBangou = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
 
-            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindMotouri, "'", "''") & "'" & ");")
+            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindBangou, "'", "''") & "'" & ");")
 
             If Not rec1.EOF Then
 
