@@ -124,14 +124,14 @@ Friend Class J_syusei
         Dim rdoT_Tourokubangou As DAO.Recordset
         Dim strWK_Tel As String
         Dim strTourokuNo As String
-        Dim groupheader As Object
+        Dim MojiList As Object
 
         If MsgBox("表示されている登録番号の内容を修正します。" & vbLf & "よろしいですか？", MsgBoxStyle.YesNo, "登録番号の内容の修正") = MsgBoxResult.No Then
             Exit Sub
         End If
 
-        ' Entries are indexed like TxtDetail, so groupheader(i) names the box that failed.
-        groupheader = New Object() {"", _
+        ' Entries are indexed like TxtDetail, so MojiList(i) names the box that failed.
+        MojiList = New Object() {"", _
                                     "登録番号（県コード）", _
                                     "名称", _
                                     "所在地", _
@@ -151,12 +151,12 @@ Friend Class J_syusei
                     Exit Sub
                 End If
                 If Not RadioButton1.Checked AndAlso _TxtDetail_6.Text = "" Then
-                    MsgBox(groupheader(Kaisoi) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
+                    MsgBox(MojiList(Kaisoi) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
                     TxtDetail.Item(Kaisoi).Focus()
                     Exit Sub
                 End If
             ElseIf TxtDetail.Item(Kaisoi).Text = "" Then
-                MsgBox(groupheader(Kaisoi) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
+                MsgBox(MojiList(Kaisoi) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
                 TxtDetail.Item(Kaisoi).Focus()
                 Exit Sub
             End If
