@@ -120,7 +120,7 @@ Friend Class J_syusei
     End Sub
 
     Private Sub CmdUpdate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdUpdate.Click
-        Dim Kaisoi As Short
+        Dim i As Short
         Dim rdoT_Tourokubangou As DAO.Recordset
         Dim strWK_Tel As String
         Dim strTourokuNo As String
@@ -142,22 +142,22 @@ Friend Class J_syusei
                                     "登録番号（元売コード）"}
 
         '入力チェック
-        For Kaisoi = 1 To 8
+        For i = 1 To 8
             ' Index 6, the nearest supplier, is required only for 三者 and 四者.
-            If Kaisoi = 6 Then
+            If i = 6 Then
                 If Not RadioButton1.Checked And Not RadioButton2.Checked And Not RadioButton3.Checked Then
                     MsgBox("二者三者四者の別が選択されていません。" & vbLf & "二者・三者・四者のいずれかを必ず選択してください。", , "入力エラー")
                     RadioButton1.Focus()
                     Exit Sub
                 End If
                 If Not RadioButton1.Checked AndAlso _TxtDetail_6.Text = "" Then
-                    MsgBox(MojiList(Kaisoi) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
-                    TxtDetail.Item(Kaisoi).Focus()
+                    MsgBox(MojiList(i) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
+                    TxtDetail.Item(i).Focus()
                     Exit Sub
                 End If
-            ElseIf TxtDetail.Item(Kaisoi).Text = "" Then
-                MsgBox(MojiList(Kaisoi) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
-                TxtDetail.Item(Kaisoi).Focus()
+            ElseIf TxtDetail.Item(i).Text = "" Then
+                MsgBox(MojiList(i) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
+                TxtDetail.Item(i).Focus()
                 Exit Sub
             End If
         Next
@@ -199,17 +199,17 @@ Friend Class J_syusei
                 ' Fields are addressed by position, so the table's columns 2 to 5 must stay 名称,
                 ' 所在地, 電話番号 and 系列名 in that order to match the TxtDetail indices. Column 6 is
                 ' 直近供給先.
-                For Kaisoi = 2 To 5
+                For i = 2 To 5
                     'ループの４回目は電話番号（TxtDetail.Item(4)+TxtDetail.Item(9)+TxtDetail.Item(10)）
-                    If Kaisoi = 4 Then
+                    If i = 4 Then
                         If Len(TxtDetail.Item(4).Text) <> 6 Then
                             strWK_Tel = TxtDetail.Item(4).Text & "-" & TxtDetail.Item(9).Text & "-" & TxtDetail.Item(10).Text
                         Else
                             strWK_Tel = TxtDetail.Item(4).Text & "-" & TxtDetail.Item(10).Text
                         End If
-                        rdoT_Tourokubangou.Fields(Kaisoi).Value = strWK_Tel
+                        rdoT_Tourokubangou.Fields(i).Value = strWK_Tel
                     Else
-                        rdoT_Tourokubangou.Fields(Kaisoi).Value = TxtDetail.Item(Kaisoi).Text
+                        rdoT_Tourokubangou.Fields(i).Value = TxtDetail.Item(i).Text
                     End If
                 Next
 
