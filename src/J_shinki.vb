@@ -52,7 +52,7 @@ Friend Class J_shinki
     Private Sub CmbMotouri_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles CmbMotouri.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         ' Enter is turned into Tab so that Enter moves focus, and the key itself is swallowed.
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             SendKeys.Send("{TAB}")
             KeyAscii = 0
         End If
@@ -231,8 +231,7 @@ Friend Class J_shinki
             ' rule used when saving, so equal numbers compare equal.
             If (myUpmae(1) <> TxtDetail(2).Text) Or (myUpmae(2) <> TxtDetail(3).Text) Or (myUpmae(3) <> UpmaeDenname) Then
 
-                ' Style 4 shows Yes and No buttons; a result of 6 means Yes.
-                If MsgBox("名称、所在地、電話番号について登録済みのものと異なります。" & Chr(13) & "登録済みのデータについても更新しますか？", 4) = 6 Then
+                If MsgBox("名称、所在地、電話番号について登録済みのものと異なります。" & Chr(13) & "登録済みのデータについても更新しますか？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
                     UpmaeBusyo = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
 
@@ -304,7 +303,7 @@ Friend Class J_shinki
             ' Only digits, Backspace (8) and Enter (13) are accepted in the number and phone
             ' boxes.
             Case 1, 4, 7, 8, 9, 10 '登録番号イ,ロ,ハ・電話番号
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     If InStr("0123456789", Chr(KeyAscii)) = 0 Then
                         KeyAscii = 0
                         GoTo EventExitSub
@@ -314,7 +313,7 @@ Friend Class J_shinki
 
         Select Case Index
             Case 1 '登録番号イ
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     ' Blocks a further digit once the box already holds two; for index 7 the limit
                     ' is four.
                     If Len(TxtDetail(1).Text) > 1 Then
@@ -324,7 +323,7 @@ Friend Class J_shinki
                 End If
 
             Case 7 '登録番号ハ
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     If Len(TxtDetail(7).Text) > 3 Then
                         KeyAscii = 0
                         GoTo EventExitSub
@@ -332,7 +331,7 @@ Friend Class J_shinki
                 End If
 
             Case 2 '名称
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     ' The key filter stops at 58 so that a two-unit character can still be typed
                     ' up to 60. Leave re-checks the limit, since pasted text bypasses this event.
                     varBytes = VBStrings.LenB(TxtDetail(2).Text)
@@ -343,7 +342,7 @@ Friend Class J_shinki
 
                 End If
             Case 3 '所在地
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     varBytes = VBStrings.LenB(TxtDetail(3).Text)
                     If varBytes > 86 Then
                         KeyAscii = 0
@@ -354,7 +353,7 @@ Friend Class J_shinki
 
 
             Case 6 '業者名
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     varBytes = VBStrings.LenB(TxtDetail(6).Text)
                     If varBytes > 46 Then
                         KeyAscii = 0
@@ -365,7 +364,7 @@ Friend Class J_shinki
         End Select
 
         ' Enter moves focus to the next control, like Tab.
-        If eventArgs.KeyChar = Chr(13) Then
+        If eventArgs.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(eventSender, True, True, True, True)
             eventArgs.Handled = True
         End If

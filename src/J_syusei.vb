@@ -381,14 +381,14 @@ Friend Class J_syusei
             ' Numeric fields take digits only. Backspace (8) and Enter (13) always pass.
             Case 1, 4, 7, 8, 9, 10
                 '入力が0～9以外なら、キー入力を無効にする
-                If KeyAscii <> 8 And KeyAscii <> 13 AndAlso InStr("0123456789", Chr(KeyAscii)) = 0 Then
+                If KeyAscii <> Keys.Back And KeyAscii <> Keys.Return AndAlso InStr("0123456789", Chr(KeyAscii)) = 0 Then
                     KeyAscii = 0
                     GoTo EventExitSub
                 End If
         End Select
         Select Case intIndex
             Case 2 '名称
-                If KeyAscii <> 8 And KeyAscii <> 13 Then
+                If KeyAscii <> Keys.Back And KeyAscii <> Keys.Return Then
                     ByteCount = VBStrings.LenB(TxtDetail.Item(2).Text)
                     ' The length is tested before the new key is added. Pasted text bypasses this
                     ' check, and TxtDetail_Leave re-checks it against a slightly higher limit.
@@ -398,7 +398,7 @@ Friend Class J_syusei
                     End If
                 End If
             Case 3 '所在地
-                If KeyAscii <> 8 And KeyAscii <> 13 Then
+                If KeyAscii <> Keys.Back And KeyAscii <> Keys.Return Then
                     ByteCount = VBStrings.LenB(TxtDetail.Item(3).Text)
                     If ByteCount > 86 Then
                         KeyAscii = 0
@@ -406,7 +406,7 @@ Friend Class J_syusei
                     End If
                 End If
             Case 6 '直近供給先
-                If KeyAscii <> 8 And KeyAscii <> 13 Then
+                If KeyAscii <> Keys.Back And KeyAscii <> Keys.Return Then
                     ByteCount = VBStrings.LenB(TxtDetail.Item(6).Text)
                     If ByteCount > 46 Then
                         KeyAscii = 0
@@ -415,7 +415,7 @@ Friend Class J_syusei
                 End If
         End Select
         ' Enter moves focus to the next control instead of being typed.
-        If eventArgs.KeyChar = Chr(13) Then
+        If eventArgs.KeyChar = ControlChars.Cr Then
             SelectNextControl(eventSender, True, True, True, True)
             eventArgs.Handled = True
         End If
