@@ -81,7 +81,7 @@ Friend Class J_List
 						wTab.Fields(c + 1).Value = grdList.Item(r, c)
 				End Select
 			Next 
-			wTab.Update(1, False)
+			wTab.Update(DAO.UpdateTypeEnum.dbUpdateRegular, False)
 		Next 
 		wTab.Close()
 
