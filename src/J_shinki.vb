@@ -33,26 +33,26 @@ Friend Class J_shinki
     Private Sub CmbMotouri_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmbMotouri.SelectedIndexChanged
 
         '元売コード　選択後の動作
-        Dim RecOto As DAO.Recordset
+        Dim RecMotouri As DAO.Recordset
         'データベースオープン
-        RecOto = DB.OpenRecordset("t_元売M")
+        RecMotouri = DB.OpenRecordset("t_元売M")
         ' If no master row matches, TxtDetail(5) keeps its previous text.
-        Do Until RecOto.EOF
+        Do Until RecMotouri.EOF
             '元売コードマスタのデータと合っていればテキストボックス５に元売名を表示
-            If RecOto.Fields(0).Value = CmbMotouri.Text Then
-                TxtDetail(5).Text = RecOto.Fields(1).Value
+            If RecMotouri.Fields(0).Value = CmbMotouri.Text Then
+                TxtDetail(5).Text = RecMotouri.Fields(1).Value
                 Exit Do
             End If
-            RecOto.MoveNext()
+            RecMotouri.MoveNext()
         Loop
-        RecOto.Close()
-        RecOto = Nothing
+        RecMotouri.Close()
+        RecMotouri = Nothing
     End Sub
 
     Private Sub CmbMotouri_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles CmbMotouri.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         ' Enter is turned into Tab so that Enter moves focus, and the key itself is swallowed.
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             SendKeys.Send("{TAB}")
             KeyAscii = 0
         End If
@@ -64,7 +64,6 @@ Friend Class J_shinki
     Private Sub CmdNew_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdNew.Click
         '新規の登録番号を登録する
         Dim i As Short
-        Dim FindMotouri As Object
         Dim MojiList As Object
 
 
@@ -177,8 +176,7 @@ Friend Class J_shinki
         'すでに登録されていないかどうかをチェック
         rec = DB.OpenRecordset("t_登録番号一覧")
         Do Until rec.EOF
-            FindMotouri = rec.Fields("登録番号").Value
-            If FindMotouri = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00")) & "-" & cmbNisya.Text Then
+            If rec.Fields("登録番号").Value = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00")) & "-" & cmbNisya.Text Then
                 MsgBox("登録番号『" & rec.Fields("登録番号").Value & "』は既に登録がされています。", 0 + 0, "登録エラー")
                 TxtDetail(1).Focus()
                 rec.Close()
@@ -233,8 +231,7 @@ Friend Class J_shinki
             ' rule used when saving, so equal numbers compare equal.
             If (myUpmae(1) <> TxtDetail(2).Text) Or (myUpmae(2) <> TxtDetail(3).Text) Or (myUpmae(3) <> UpmaeDenname) Then
 
-                ' Style 4 shows Yes and No buttons; a result of 6 means Yes.
-                If MsgBox("名称、所在地、電話番号について登録済みのものと異なります。" & Chr(13) & "登録済みのデータについても更新しますか？", 4) = 6 Then
+                If MsgBox("名称、所在地、電話番号について登録済みのものと異なります。" & Chr(13) & "登録済みのデータについても更新しますか？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
                     UpmaeBusyo = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
 
@@ -280,13 +277,13 @@ Friend Class J_shinki
         On Error GoTo 0
 
         '元売コードマスタ読込でコンボボックスに値をセット
-        Dim RecOto As DAO.Recordset
-        RecOto = DB.OpenRecordset("t_元売M")
-        Do Until RecOto.EOF
-            CmbMotouri.Items.Add(RecOto.Fields(0).Value)
-            RecOto.MoveNext()
+        Dim RecMotouri As DAO.Recordset
+        RecMotouri = DB.OpenRecordset("t_元売M")
+        Do Until RecMotouri.EOF
+            CmbMotouri.Items.Add(RecMotouri.Fields(0).Value)
+            RecMotouri.MoveNext()
         Loop
-        RecOto.Close()
+        RecMotouri.Close()
     End Sub
 
     Private Sub J_shinki_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
@@ -306,7 +303,7 @@ Friend Class J_shinki
             ' Only digits, Backspace (8) and Enter (13) are accepted in the number and phone
             ' boxes.
             Case 1, 4, 7, 8, 9, 10 '登録番号イ,ロ,ハ・電話番号
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     If InStr("0123456789", Chr(KeyAscii)) = 0 Then
                         KeyAscii = 0
                         GoTo EventExitSub
@@ -316,7 +313,7 @@ Friend Class J_shinki
 
         Select Case Index
             Case 1 '登録番号イ
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     ' Blocks a further digit once the box already holds two; for index 7 the limit
                     ' is four.
                     If Len(TxtDetail(1).Text) > 1 Then
@@ -326,7 +323,7 @@ Friend Class J_shinki
                 End If
 
             Case 7 '登録番号ハ
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     If Len(TxtDetail(7).Text) > 3 Then
                         KeyAscii = 0
                         GoTo EventExitSub
@@ -334,7 +331,7 @@ Friend Class J_shinki
                 End If
 
             Case 2 '名称
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     ' The key filter stops at 58 so that a two-unit character can still be typed
                     ' up to 60. Leave re-checks the limit, since pasted text bypasses this event.
                     varBytes = VBStrings.LenB(TxtDetail(2).Text)
@@ -345,7 +342,7 @@ Friend Class J_shinki
 
                 End If
             Case 3 '所在地
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     varBytes = VBStrings.LenB(TxtDetail(3).Text)
                     If varBytes > 86 Then
                         KeyAscii = 0
@@ -356,7 +353,7 @@ Friend Class J_shinki
 
 
             Case 6 '業者名
-                If Not KeyAscii = 8 And Not KeyAscii = 13 Then
+                If Not KeyAscii = Keys.Back And Not KeyAscii = Keys.Return Then
                     varBytes = VBStrings.LenB(TxtDetail(6).Text)
                     If varBytes > 46 Then
                         KeyAscii = 0
@@ -367,7 +364,7 @@ Friend Class J_shinki
         End Select
 
         ' Enter moves focus to the next control, like Tab.
-        If eventArgs.KeyChar = Chr(13) Then
+        If eventArgs.KeyChar = ControlChars.Cr Then
             Me.SelectNextControl(eventSender, True, True, True, True)
             eventArgs.Handled = True
         End If
@@ -453,8 +450,8 @@ EventExitSub:
 
         ' Holds the tier codes already used under this base number at indices 1 to 26; index 0 is
         ' unused. This gives room for at most 26 existing rows.
-        Dim MaxRiregnum(26) As String
-        Dim FindMotouri As String
+        Dim TourokuNisya(26) As String
+        Dim FindBangou As String
 
         Dim L As Short
         Dim RecItem As Short
@@ -478,9 +475,9 @@ EventExitSub:
             ' and joined by dashes, e.g. 3, 12 and 5 give "03-0012-05". The full number adds "-"
             ' and a one-character tier code at position 12, which is what Mid(...,1,10) and
             ' Mid(...,12,1) rely on.
-            FindMotouri = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
+            FindBangou = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
 
-            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindMotouri, "'", "''") & "'" & ");")
+            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindBangou, "'", "''") & "'" & ");")
 
             If Not rec1.RecordCount <= 0 Then
 
@@ -517,7 +514,7 @@ EventExitSub:
                 L = 0
                 Do Until rec1.EOF
                     L = L + 1
-                    MaxRiregnum(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
+                    TourokuNisya(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
                     rec1.MoveNext()
                 Loop
 
@@ -536,7 +533,7 @@ EventExitSub:
                     Findnisya = 0
                     For x = 1 To L
 
-                        If MaxRiregnum(x) = rec2.Fields(0).Value Then
+                        If TourokuNisya(x) = rec2.Fields(0).Value Then
 
                             Findnisya = 1
 
@@ -616,8 +613,8 @@ EventExitSub:
     Private Sub _TxtDetail_7_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _TxtDetail_7.LostFocus
 
 
-        Dim MaxRiregnum(26) As String
-        Dim FindMotouri As String
+        Dim TourokuNisya(26) As String
+        Dim FindBangou As String
         Dim L As Short
         Dim RecItem As Short
         Dim x As Short
@@ -635,9 +632,9 @@ EventExitSub:
 
         If Not _TxtDetail_1.Text = "" And Not _TxtDetail_7.Text = "" And Not CmbMotouri.Text = "" Then
 
-            FindMotouri = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
+            FindBangou = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
 
-            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindMotouri, "'", "''") & "'" & ");")
+            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindBangou, "'", "''") & "'" & ");")
 
             If Not rec1.EOF Then
 
@@ -666,7 +663,7 @@ EventExitSub:
                 L = 0
                 Do Until rec1.EOF
                     L = L + 1
-                    MaxRiregnum(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
+                    TourokuNisya(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
                     rec1.MoveNext()
                 Loop
 
@@ -683,7 +680,7 @@ EventExitSub:
                     Findnisya = 0
                     For x = 1 To L
 
-                        If MaxRiregnum(x) = rec2.Fields(0).Value Then
+                        If TourokuNisya(x) = rec2.Fields(0).Value Then
 
                             Findnisya = 1
 
@@ -762,8 +759,8 @@ EventExitSub:
     Private Sub CmbMotouri_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbMotouri.LostFocus
 
 
-        Dim MaxRiregnum(26) As String
-        Dim FindMotouri As String
+        Dim TourokuNisya(26) As String
+        Dim FindBangou As String
 
         Dim L As Short
         Dim RecItem As Short
@@ -783,9 +780,9 @@ EventExitSub:
         myUpmae(3) = ""
         If Not _TxtDetail_1.Text = "" And Not _TxtDetail_7.Text = "" And Not CmbMotouri.Text = "" Then
 
-            FindMotouri = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
+            FindBangou = VB6.Format(TxtDetail(1).Text, ("00")) & "-" & VB6.Format(TxtDetail(7).Text, ("0000")) & "-" & VB6.Format(CmbMotouri.Text, ("00"))
 
-            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindMotouri, "'", "''") & "'" & ");")
+            rec1 = DB.OpenRecordset("SELECT t_登録番号一覧.* FROM t_登録番号一覧 WHERE (Mid([t_登録番号一覧]![登録番号],1,10)=" & "'" & Replace(FindBangou, "'", "''") & "'" & ");")
 
             If Not rec1.EOF Then
 
@@ -814,7 +811,7 @@ EventExitSub:
                 L = 0
                 Do Until rec1.EOF
                     L = L + 1
-                    MaxRiregnum(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
+                    TourokuNisya(L) = Mid(rec1.Fields("登録番号").Value, 12, 1)
                     rec1.MoveNext()
                 Loop
 
@@ -831,7 +828,7 @@ EventExitSub:
                     Findnisya = 0
                     For x = 1 To L
 
-                        If MaxRiregnum(x) = rec2.Fields(0).Value Then
+                        If TourokuNisya(x) = rec2.Fields(0).Value Then
 
                             Findnisya = 1
 
@@ -907,7 +904,7 @@ EventExitSub:
 
     End Sub
 
-    Private Sub RadioButton3_CheckedChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
+    Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.CheckedChanged
         '四者を選択した場合
         If RadioButton3.Checked = True Then
             TxtDetail(6).Enabled = True

@@ -120,18 +120,18 @@ Friend Class J_syusei
     End Sub
 
     Private Sub CmdUpdate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdUpdate.Click
-        Dim Kaisoi As Short
+        Dim i As Short
         Dim rdoT_Tourokubangou As DAO.Recordset
         Dim strWK_Tel As String
         Dim strTourokuNo As String
-        Dim groupheader As Object
+        Dim MojiList As Object
 
         If MsgBox("表示されている登録番号の内容を修正します。" & vbLf & "よろしいですか？", MsgBoxStyle.YesNo, "登録番号の内容の修正") = MsgBoxResult.No Then
             Exit Sub
         End If
 
-        ' Entries are indexed like TxtDetail, so groupheader(i) names the box that failed.
-        groupheader = New Object() {"", _
+        ' Entries are indexed like TxtDetail, so MojiList(i) names the box that failed.
+        MojiList = New Object() {"", _
                                     "登録番号（県コード）", _
                                     "名称", _
                                     "所在地", _
@@ -142,22 +142,22 @@ Friend Class J_syusei
                                     "登録番号（元売コード）"}
 
         '入力チェック
-        For Kaisoi = 1 To 8
+        For i = 1 To 8
             ' Index 6, the nearest supplier, is required only for 三者 and 四者.
-            If Kaisoi = 6 Then
+            If i = 6 Then
                 If Not RadioButton1.Checked And Not RadioButton2.Checked And Not RadioButton3.Checked Then
                     MsgBox("二者三者四者の別が選択されていません。" & vbLf & "二者・三者・四者のいずれかを必ず選択してください。", , "入力エラー")
                     RadioButton1.Focus()
                     Exit Sub
                 End If
                 If Not RadioButton1.Checked AndAlso _TxtDetail_6.Text = "" Then
-                    MsgBox(groupheader(Kaisoi) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
-                    TxtDetail.Item(Kaisoi).Focus()
+                    MsgBox(MojiList(i) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
+                    TxtDetail.Item(i).Focus()
                     Exit Sub
                 End If
-            ElseIf TxtDetail.Item(Kaisoi).Text = "" Then
-                MsgBox(groupheader(Kaisoi) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
-                TxtDetail.Item(Kaisoi).Focus()
+            ElseIf TxtDetail.Item(i).Text = "" Then
+                MsgBox(MojiList(i) & "が入力されていません。" & vbLf & "登録番号情報については全て入力してください。", , "入力エラー")
+                TxtDetail.Item(i).Focus()
                 Exit Sub
             End If
         Next
@@ -199,17 +199,17 @@ Friend Class J_syusei
                 ' Fields are addressed by position, so the table's columns 2 to 5 must stay 名称,
                 ' 所在地, 電話番号 and 系列名 in that order to match the TxtDetail indices. Column 6 is
                 ' 直近供給先.
-                For Kaisoi = 2 To 5
+                For i = 2 To 5
                     'ループの４回目は電話番号（TxtDetail.Item(4)+TxtDetail.Item(9)+TxtDetail.Item(10)）
-                    If Kaisoi = 4 Then
+                    If i = 4 Then
                         If Len(TxtDetail.Item(4).Text) <> 6 Then
                             strWK_Tel = TxtDetail.Item(4).Text & "-" & TxtDetail.Item(9).Text & "-" & TxtDetail.Item(10).Text
                         Else
                             strWK_Tel = TxtDetail.Item(4).Text & "-" & TxtDetail.Item(10).Text
                         End If
-                        rdoT_Tourokubangou.Fields(Kaisoi).Value = strWK_Tel
+                        rdoT_Tourokubangou.Fields(i).Value = strWK_Tel
                     Else
-                        rdoT_Tourokubangou.Fields(Kaisoi).Value = TxtDetail.Item(Kaisoi).Text
+                        rdoT_Tourokubangou.Fields(i).Value = TxtDetail.Item(i).Text
                     End If
                 Next
 
@@ -381,14 +381,14 @@ Friend Class J_syusei
             ' Numeric fields take digits only. Backspace (8) and Enter (13) always pass.
             Case 1, 4, 7, 8, 9, 10
                 '入力が0～9以外なら、キー入力を無効にする
-                If KeyAscii <> 8 And KeyAscii <> 13 AndAlso InStr("0123456789", Chr(KeyAscii)) = 0 Then
+                If KeyAscii <> Keys.Back And KeyAscii <> Keys.Return AndAlso InStr("0123456789", Chr(KeyAscii)) = 0 Then
                     KeyAscii = 0
                     GoTo EventExitSub
                 End If
         End Select
         Select Case intIndex
             Case 2 '名称
-                If KeyAscii <> 8 And KeyAscii <> 13 Then
+                If KeyAscii <> Keys.Back And KeyAscii <> Keys.Return Then
                     ByteCount = VBStrings.LenB(TxtDetail.Item(2).Text)
                     ' The length is tested before the new key is added. Pasted text bypasses this
                     ' check, and TxtDetail_Leave re-checks it against a slightly higher limit.
@@ -398,7 +398,7 @@ Friend Class J_syusei
                     End If
                 End If
             Case 3 '所在地
-                If KeyAscii <> 8 And KeyAscii <> 13 Then
+                If KeyAscii <> Keys.Back And KeyAscii <> Keys.Return Then
                     ByteCount = VBStrings.LenB(TxtDetail.Item(3).Text)
                     If ByteCount > 86 Then
                         KeyAscii = 0
@@ -406,7 +406,7 @@ Friend Class J_syusei
                     End If
                 End If
             Case 6 '直近供給先
-                If KeyAscii <> 8 And KeyAscii <> 13 Then
+                If KeyAscii <> Keys.Back And KeyAscii <> Keys.Return Then
                     ByteCount = VBStrings.LenB(TxtDetail.Item(6).Text)
                     If ByteCount > 46 Then
                         KeyAscii = 0
@@ -415,7 +415,7 @@ Friend Class J_syusei
                 End If
         End Select
         ' Enter moves focus to the next control instead of being typed.
-        If eventArgs.KeyChar = Chr(13) Then
+        If eventArgs.KeyChar = ControlChars.Cr Then
             SelectNextControl(eventSender, True, True, True, True)
             eventArgs.Handled = True
         End If
