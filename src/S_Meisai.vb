@@ -1042,11 +1042,11 @@ Exit_Sub:
         e.Cancel = True
         Select Case e.Col
             Case 2, 6
-                Me.grdList.Sort(New NullComparer2(grdList, e))
+                Me.grdList.Sort(New NullNumberComparer(grdList, e))
             Case 3, 5
-                Me.grdList.Sort(New NullComparer1(grdList, e))
+                Me.grdList.Sort(New NullStringComparer(grdList, e))
             Case Else
-                Me.grdList.Sort(New NullComparer1(grdList, e))
+                Me.grdList.Sort(New NullStringComparer(grdList, e))
         End Select
         grdList.ShowSortAt(e.Order, e.Col)
         Dim i As Short
@@ -1054,7 +1054,7 @@ Exit_Sub:
             grdList.Item(i, 0) = i
         Next
     End Sub
-    Public Class NullComparer1
+    Public Class NullStringComparer
         Implements IComparer
         Private _flex As C1.Win.C1FlexGrid.C1FlexGrid
         Private _order As C1.Win.C1FlexGrid.SortFlags
@@ -1086,7 +1086,7 @@ Exit_Sub:
 
         End Function
     End Class
-    Public Class NullComparer2
+    Public Class NullNumberComparer
         Implements IComparer
         Private _flex As C1.Win.C1FlexGrid.C1FlexGrid
         Private _order As C1.Win.C1FlexGrid.SortFlags
