@@ -49,8 +49,8 @@ Friend Class S_Meisai
         Dim Response As Object
         Dim row, col As Short
         Dim newtable As DAO.Recordset
-        Dim end_row As Long
-        Dim ll As Long
+        Dim tourokuKensuu As Long
+        Dim goukei As Long
         Dim sqlstr As String
         Dim FILD As DAO.TableDef
         Dim newform As S_Meisai2
@@ -235,26 +235,26 @@ Next_row2:
             Next
             grdList.AllowAddNew = True
 
-			ll = 0
-			end_row = 0
+			goukei = 0
+			tourokuKensuu = 0
 			
             ' Here col walks the rows. It sums column 6 into the total and counts rows with a
             ' non-zero quantity.
             For col = 1 To grdList.Rows.Count - 1
-                ll = ll + grdList.Item(col, 6)
-                If grdList.Item(col, 6) <> 0 Then end_row = end_row + 1
+                goukei = goukei + grdList.Item(col, 6)
+                If grdList.Item(col, 6) <> 0 Then tourokuKensuu = tourokuKensuu + 1
             Next
-			LblKei.Text = CStr(ll)
-            lblTourokuKensuu.Text = CStr(end_row)
+			LblKei.Text = CStr(goukei)
+            lblTourokuKensuu.Text = CStr(tourokuKensuu)
 		End If
 Exit_Sub: 
 	End Sub
 	
 	Private Sub CmdDelete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdDelete.Click
         Dim Response As Short
-        Dim ll As Long
-        Dim xx As Short
-        Dim end_row As Long
+        Dim goukei As Long
+        Dim row As Short
+        Dim tourokuKensuu As Long
         Dim start_row As Short
 		
         Response = MsgBox("選択されたデータを削除してもよろしいですか？", MsgBoxStyle.YesNo, "データの削除")
@@ -275,19 +275,19 @@ Exit_Sub:
 Chk_end2:
 		With grdList
             ' Renumbers column 0 after removal. The bottom add-new row is left unnumbered.
-            For xx = 1 To .Rows.Count - 2
-                grdList.Item(xx, 0) = xx
+            For row = 1 To .Rows.Count - 2
+                grdList.Item(row, 0) = row
             Next
 		End With
 		
-		ll = 0
-		end_row = 0
-        For xx = 1 To grdList.Rows.Count - 1
-            ll = ll + grdList.Item(xx, 6)
-            If grdList.Item(xx, 6) <> 0 Then end_row = end_row + 1
+		goukei = 0
+		tourokuKensuu = 0
+        For row = 1 To grdList.Rows.Count - 1
+            goukei = goukei + grdList.Item(row, 6)
+            If grdList.Item(row, 6) <> 0 Then tourokuKensuu = tourokuKensuu + 1
         Next
-		LblKei.Text = CStr(ll)
-        lblTourokuKensuu.Text = CStr(end_row)
+		LblKei.Text = CStr(goukei)
+        lblTourokuKensuu.Text = CStr(tourokuKensuu)
 		
 Exit_Sub: 
 	End Sub
@@ -573,7 +573,7 @@ Chk_end10:
         Else
             tboxAddr.Text = tmp_hyou.grdList.Item(myR, 11)
         End If
-        Dim ll, end_row As Long
+        Dim goukei, tourokuKensuu As Long
 
 
         With grdList
@@ -689,14 +689,14 @@ Chk_end10:
         End While
         tmpGroup.Close()
 
-        ll = 0
-        end_row = 0
+        goukei = 0
+        tourokuKensuu = 0
         For row = 1 To grdList.Rows.Count - 1
-            ll = ll + grdList.Item(row, 6)
-            If grdList.Item(row, 6) <> 0 Then end_row = end_row + 1
+            goukei = goukei + grdList.Item(row, 6)
+            If grdList.Item(row, 6) <> 0 Then tourokuKensuu = tourokuKensuu + 1
         Next
-        LblKei.Text = CStr(ll)
-        lblTourokuKensuu.Text = CStr(end_row)
+        LblKei.Text = CStr(goukei)
+        lblTourokuKensuu.Text = CStr(tourokuKensuu)
     End Sub
 	
 	Private Sub grdList_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdList.AfterEdit
@@ -804,18 +804,18 @@ Chk_end10:
                         End If
 
                         ' ｎ行目の数量を加算する
-                        Dim ll As Long
-                        Dim end_row As Long
-                        ll = 0
-                        end_row = 0
+                        Dim goukei As Long
+                        Dim tourokuKensuu As Long
+                        goukei = 0
+                        tourokuKensuu = 0
                         ' Recomputes the total and the count of rows with a non-zero quantity
                         ' after every quantity edit.
                         For i = 1 To .Rows.Count - 1
-                            ll = ll + CLng(grdList.Item(i, 6))
-                            If CLng(grdList.Item(i, 6)) <> 0 Then end_row = end_row + 1
+                            goukei = goukei + CLng(grdList.Item(i, 6))
+                            If CLng(grdList.Item(i, 6)) <> 0 Then tourokuKensuu = tourokuKensuu + 1
                         Next
-                        LblKei.Text = CStr(ll)
-                        lblTourokuKensuu.Text = CStr(end_row)
+                        LblKei.Text = CStr(goukei)
+                        lblTourokuKensuu.Text = CStr(tourokuKensuu)
                     End If
                 End With
         End Select
