@@ -379,7 +379,7 @@ Exit_Sub:
         Dim i As Short
         Dim newtable As DAO.Recordset
         Dim epusilon As DAO.TableDef
-        Dim end_row, end_Fla As Short
+        Dim row, input_flg As Short
 
         Response = MsgBox("明細を保存してもよろしいですか？", MsgBoxStyle.YesNo, "明細の保存の確認")
         If Response = MsgBoxResult.No Then GoTo Exit_Sub
@@ -388,20 +388,20 @@ Exit_Sub:
 
         'データチェック
         With grdList
-            end_Fla = 0
-            For end_row = 1 To .Rows.Count - 1
+            input_flg = 0
+            For row = 1 To .Rows.Count - 1
                 '行の入力項目が空だった場合は未入力項目と見なす
-                If (IsNothing(grdList.Item(end_row, 1)) = True And IsNothing(grdList.Item(end_row, 2)) = True And (IsNothing(grdList.Item(end_row, 3)) = True Or grdList.Item(end_row, 3) = "") And (IsNothing(grdList.Item(end_row, 4)) = True Or grdList.Item(end_row, 4) = "") And (IsNothing(grdList.Item(end_row, 5)) = True Or grdList.Item(end_row, 5) = "") And IsNothing(grdList.Item(end_row, 6)) = True) Then
+                If (IsNothing(grdList.Item(row, 1)) = True And IsNothing(grdList.Item(row, 2)) = True And (IsNothing(grdList.Item(row, 3)) = True Or grdList.Item(row, 3) = "") And (IsNothing(grdList.Item(row, 4)) = True Or grdList.Item(row, 4) = "") And (IsNothing(grdList.Item(row, 5)) = True Or grdList.Item(row, 5) = "") And IsNothing(grdList.Item(row, 6)) = True) Then
                     GoTo Next_row
                 End If
                 ' Marks that at least one non-blank row exists. If it stays 0, the save is refused
                 ' below.
-                end_Fla = 999
+                input_flg = 999
                 For i = 1 To .Cols.Count - 1
                     Select Case i
                         Case Is = 1
-                            If IsNothing(grdList.Item(end_row, i)) = True Then
-                                .Select(end_row, i)
+                            If IsNothing(grdList.Item(row, i)) = True Then
+                                .Select(row, i)
                                 MsgBox("日付が未入力です。" & vbLf & "入力をしてください。", MsgBoxStyle.OkOnly, "未入力データの確認")
                                 .Focus()
                                 GoTo Exit_Sub
@@ -409,20 +409,20 @@ Exit_Sub:
                         Case 2, 6 '番号と購入数量データが未入力だったらエラー
                             ' A zero in the number or quantity column is treated the same as no
                             ' entry.
-                            If grdList.Item(end_row, i) = 0 Then
-                                .Select(end_row, i)
+                            If grdList.Item(row, i) = 0 Then
+                                .Select(row, i)
                                 MsgBox("未入力の個所があります。" & vbLf & "入力をしてください。", MsgBoxStyle.OkOnly, "未入力データの確認")
                                 .Focus()
                                 GoTo Exit_Sub
-                            ElseIf (IsNumeric(grdList.Item(end_row, i)) = False) Then
+                            ElseIf (IsNumeric(grdList.Item(row, i)) = False) Then
                                 MsgBox("文字が混在しています。ご確認ください。", MsgBoxStyle.OkOnly, "入力エラー")
-                                grdList.Item(end_row, i) = ""
+                                grdList.Item(row, i) = ""
                                 .StartEditing()
                                 GoTo Exit_Sub
                             End If
                         Case 3, 4, 5 '氏名、所在地、電話番号データが未入力だったらエラー
-                            If grdList.Item(end_row, i) = "" Then
-                                .Select(end_row, i)
+                            If grdList.Item(row, i) = "" Then
+                                .Select(row, i)
                                 MsgBox("未入力の個所があります。" & vbLf & "入力をしてください。", MsgBoxStyle.OkOnly, "未入力データの確認")
                                 .StartEditing()
                                 GoTo Exit_Sub
@@ -433,7 +433,7 @@ Next_row:
             Next
         End With
 
-        If end_Fla = 0 Then
+        If input_flg = 0 Then
             'データチェック
             MsgBox("データが入力されていません。" + Chr(13) + "処理を中止します。", MsgBoxStyle.Critical, "データエラー")
             GoTo Exit_Sub
@@ -820,10 +820,10 @@ Chk_end10:
                 End With
         End Select
         With grdList
-            Dim row As Short
-            For row = 0 To 6
-                grdList.AutoSizeCol(row)
-                If row = 1 Or row = 2 Or row = 3 Then grdList.Cols(row).Width = grdList.Cols(row).Width + 20
+            Dim col As Short
+            For col = 0 To 6
+                grdList.AutoSizeCol(col)
+                If col = 1 Or col = 2 Or col = 3 Then grdList.Cols(col).Width = grdList.Cols(col).Width + 20
             Next
         End With
 Exit_Sub:
