@@ -52,7 +52,7 @@ Friend Class S_Meisai
         Dim tourokuKensuu As Long
         Dim goukei As Long
         Dim sqlstr As String
-        Dim FILD As DAO.TableDef
+        Dim myTableDef As DAO.TableDef
         Dim newform As S_Meisai2
 		
         Response = MsgBox("一括入力の画面へ移る前に現在の内容を保存します。" & vbLf & "よろしいですか？" & vbLf & "保存して移動する場合は【はい】" & vbLf & "移動しない場合は【いいえ】" & vbLf & "をクリックしてください。", MsgBoxStyle.YesNo, "入力データの保存の確認")
@@ -130,8 +130,8 @@ Next_row:
                 ' is built, so each new table gets the next number.
                 myTable2 = "ts_" & VB6.Format(myYear, "00") & VB6.Format(myMonth, "00") & "_" & LblTouroku.Text & "_" & VB6.Format(myMeisai, "000")
 				' テーブル定義の作成
-                FILD = DB.CreateTableDef(myTable2)
-                With FILD
+                myTableDef = DB.CreateTableDef(myTable2)
+                With myTableDef
                     ' フィールドを追加
                     .Fields.Append(.CreateField("日付", DAO.DataTypeEnum.dbText, 255))
                     .Fields.Append(.CreateField("SEQ_購入者", DAO.DataTypeEnum.dbLong))
@@ -140,7 +140,7 @@ Next_row:
                     .Fields.Append(.CreateField("電話番号", DAO.DataTypeEnum.dbText, 20))
                     .Fields.Append(.CreateField("購入数量", DAO.DataTypeEnum.dbInteger))
                 End With
-                DB.TableDefs.Append(FILD)
+                DB.TableDefs.Append(myTableDef)
 				lblTable.Text = myTable2
 			End If
 			
@@ -378,7 +378,7 @@ Exit_Sub:
         Dim Response As Short
         Dim i As Short
         Dim newtable As DAO.Recordset
-        Dim epusilon As DAO.TableDef
+        Dim myTableDef As DAO.TableDef
         Dim row, input_flg As Short
 
         Response = MsgBox("明細を保存してもよろしいですか？", MsgBoxStyle.YesNo, "明細の保存の確認")
@@ -466,8 +466,8 @@ Next_row:
             ' number.
             myTable2 = "ts_" & VB6.Format(myYear, "00") & VB6.Format(myMonth, "00") & "_" & LblTouroku.Text & "_" & VB6.Format(myMeisai, "000")
             ' テーブル定義の作成
-            epusilon = DB.CreateTableDef(myTable2)
-            With epusilon
+            myTableDef = DB.CreateTableDef(myTable2)
+            With myTableDef
                 ' フィールドを追加
                 .Fields.Append(.CreateField("日付", DAO.DataTypeEnum.dbText, 255))
                 .Fields.Append(.CreateField("SEQ_購入者", DAO.DataTypeEnum.dbLong))
@@ -478,7 +478,7 @@ Next_row:
             End With
 
             ' 定義をデータベースに適用
-            DB.TableDefs.Append(epusilon)
+            DB.TableDefs.Append(myTableDef)
 
             lblTable.Text = myTable2
         End If
@@ -998,7 +998,7 @@ Exit_Sub:
         'グループ一括登録処理
         'グリッドに景気されている購入者を新規グループに登録する処理
         Dim row As Short
-        Dim stmt2 As DAO.Recordset
+        Dim tmpGroup As DAO.Recordset
         ' Set to 1 when any row has a buyer number. Group registration needs at least one.
         Dim tmp_flg As Short
         With grdList
@@ -1024,13 +1024,13 @@ Next_row:
         ' After the group dialog closes, the list is reloaded so a newly added group can be
         ' picked. The leading empty entry means no group.
         CmbGroup.Items.Clear()
-        stmt2 = DB.OpenRecordset("t_グループ一覧")
+        tmpGroup = DB.OpenRecordset("t_グループ一覧")
         CmbGroup.Items.Add("")
-        While stmt2.EOF = False
-            CmbGroup.Items.Add(stmt2.Fields(1).Value)
-            stmt2.MoveNext()
+        While tmpGroup.EOF = False
+            CmbGroup.Items.Add(tmpGroup.Fields(1).Value)
+            tmpGroup.MoveNext()
         End While
-        stmt2.Close()
+        tmpGroup.Close()
 
 
 Exit_Sub:
