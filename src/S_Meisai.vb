@@ -849,7 +849,7 @@ Exit_Sub:
                     '取込データ
                     '入力規則設定
                     '13 CR 8 BS    -(数字入力)
-                    If (Asc(eventArgs.KeyChar) <> 8) And (Asc(eventArgs.KeyChar) <> 13) Then
+                    If (Asc(eventArgs.KeyChar) <> Keys.Back) And (Asc(eventArgs.KeyChar) <> Keys.Return) Then
                         If InStr("0123456789", eventArgs.KeyChar) = 0 Then
                             eventArgs.Handled = True
                             GoTo Exit_Sub
@@ -858,7 +858,7 @@ Exit_Sub:
                 Case 4, 5 '所在地、電話番号のチェック
                     ' Enter in the address or phone column sends one TAB for each column up to
                     ' column 6, so input resumes at the quantity.
-                    If key = 13 Then
+                    If key = Keys.Return Then
                         Dim i As Short
                         For i = 1 To 6 - grdList.Col
                             SendKeys.Send("{TAB}")
@@ -868,7 +868,7 @@ Exit_Sub:
                     eventArgs.Handled = False
                     GoTo Exit_Sub
             End Select
-            If key = 13 Then
+            If key = Keys.Return Then
                 '改行・タブ行移動設定
                 If grdList.Col = 3 Then
                     grdList.Col = 6

@@ -466,7 +466,7 @@ Friend Class S_Meisai2
             ' Backspace (8) and Enter (13) are always let through in the date and quantity
             ' columns.
             Case 1 To 2
-                If Not (Asc(eventArgs.KeyChar) = 8) And Not (Asc(eventArgs.KeyChar) = 13) Then
+                If Not (Asc(eventArgs.KeyChar) = Keys.Back) And Not (Asc(eventArgs.KeyChar) = Keys.Return) Then
                     If InStr("-0123456789", eventArgs.KeyChar) = 0 Then
                         eventArgs.Handled = True
                         Exit Sub
