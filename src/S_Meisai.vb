@@ -1160,11 +1160,9 @@ Exit_Sub:
 
 
     Private Sub tboxGyousya_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tboxGyousya.Leave
-        Dim strlen As Integer
         ' LenB counts bytes, so the 84-byte limit is 42 full-width characters at 2 bytes each. On
         ' overflow, focus returns to the box.
-        strlen = VBStrings.LenB(tboxGyousya.Text)
-        If (strlen > 84) Then
+        If (VBStrings.LenB(tboxGyousya.Text) > 84) Then
             MsgBox("制限文字数を超えています。" + Chr(10) + "全角４２文字以内で入力してください。", MsgBoxStyle.OkOnly, "文字数オーバー")
             tboxGyousya.Focus()
         End If
@@ -1183,10 +1181,8 @@ Exit_Sub:
     End Sub
 
     Private Sub tboxAddr_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tboxAddr.Leave
-        Dim strlen As Integer
         ' The limit is 88 bytes, which is 44 full-width characters at 2 bytes each.
-        strlen = VBStrings.LenB(tboxAddr.Text)
-        If (strlen > 88) Then
+        If (VBStrings.LenB(tboxAddr.Text) > 88) Then
             MsgBox("制限文字数を超えています。" + Chr(10) + "全角４４文字以内で入力してください。", MsgBoxStyle.OkOnly, "文字数オーバー")
             tboxAddr.Focus()
         End If
