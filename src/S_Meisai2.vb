@@ -418,23 +418,23 @@ Friend Class S_Meisai2
                         Exit Sub '一端戻す
                     End If
                     '3.色字
-                    Dim temp As C1.Win.C1FlexGrid.CellStyle
-                    Dim temp2 As C1.Win.C1FlexGrid.CellStyle
-                    temp = .Styles("Red")
-                    temp2 = .Styles("Black")
-                    temp = .Styles.Add("Red")        'add a new style
-                    temp.ForeColor = Color.Red    'red font
-                    temp2 = .Styles.Add("Black")        'add a new style
-                    temp2.ForeColor = Color.Black    'black font
+                    Dim vsRed As C1.Win.C1FlexGrid.CellStyle
+                    Dim vsBlack As C1.Win.C1FlexGrid.CellStyle
+                    vsRed = .Styles("Red")
+                    vsBlack = .Styles("Black")
+                    vsRed = .Styles.Add("Red")        'add a new style
+                    vsRed.ForeColor = Color.Red    'red font
+                    vsBlack = .Styles.Add("Black")        'add a new style
+                    vsBlack.ForeColor = Color.Black    'black font
                     Dim r As C1.Win.C1FlexGrid.CellRange
                     r = .GetCellRange(.Row, 2)
 
                     ' Negative quantities are allowed and shown in red; zero and positive ones are
                     ' shown in black.
                     If grdList.Item(.Row, 2) < 0 Then
-                        r.Style = temp
+                        r.Style = vsRed
                     Else
-                        r.Style = temp2
+                        r.Style = vsBlack
                     End If
 
                     '集計して数量の所に
