@@ -247,9 +247,9 @@ Friend Class S_Meisai2
             myTable2 = "ts_" & VB6.Format(myYear, "00") & _
               VB6.Format(myMonth, "00") & "_" & myTouroku & _
               "_" & VB6.Format(myMeisai, "000")
-            Dim myDef2TableDef As DAO.TableDef
-            myDef2TableDef = DB.CreateTableDef(myTable2)
-            With myDef2TableDef
+            Dim myTableDef As DAO.TableDef
+            myTableDef = DB.CreateTableDef(myTable2)
+            With myTableDef
                 .Fields.Append(.CreateField("日付", DAO.DataTypeEnum.dbText, 255))
                 .Fields.Append(.CreateField("SEQ_購入者", DAO.DataTypeEnum.dbInteger))
                 .Fields.Append(.CreateField("氏名", DAO.DataTypeEnum.dbText, 255))
@@ -257,7 +257,7 @@ Friend Class S_Meisai2
                 .Fields.Append(.CreateField("電話番号", DAO.DataTypeEnum.dbText, 20))
                 .Fields.Append(.CreateField("購入数量", DAO.DataTypeEnum.dbLong))
             End With
-            DB.TableDefs.Append(myDef2TableDef)
+            DB.TableDefs.Append(myTableDef)
         End If
 
         Dim myrs As DAO.Recordset
@@ -491,7 +491,7 @@ Friend Class S_Meisai2
     End Sub
 
     Private Sub CmbGroup_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbGroup.SelectedIndexChanged
-        Dim mydef2Tbl As DAO.Recordset
+        Dim myrs As DAO.Recordset
         Dim s As String
         Dim i As Short
         Dim mysql As String
@@ -500,7 +500,7 @@ Friend Class S_Meisai2
 
         '検索されたグループをもとに購入者一覧をフィルターする
         If s = "" Then
-            mydef2Tbl = DB.OpenRecordset("t_購入者一覧")
+            myrs = DB.OpenRecordset("t_購入者一覧")
         Else
             'SQL文の決定 for S_総括表
             mysql = ""
@@ -517,14 +517,14 @@ Friend Class S_Meisai2
             mysql = mysql & "ORDER BY t_購入者一覧.SEQ_購入者"
             mysql = mysql & ";"
 
-            mydef2Tbl = DB.OpenRecordset(mysql)
+            myrs = DB.OpenRecordset(mysql)
         End If
         CmbKounyu.Items.Clear()
-        Do Until mydef2Tbl.EOF()
-            CmbKounyu.Items.Add(mydef2Tbl.Fields(1).Value)
-            mydef2Tbl.MoveNext()
+        Do Until myrs.EOF()
+            CmbKounyu.Items.Add(myrs.Fields(1).Value)
+            myrs.MoveNext()
         Loop
-        mydef2Tbl.Close()
+        myrs.Close()
 
         ' Only the address, phone and union boxes are cleared, because the buyer list has just
         ' been rebuilt. Box 0 keeps its SEQ.
