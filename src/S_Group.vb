@@ -25,16 +25,16 @@ Public Class S_Group
 
     Private Sub S_Group_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim flexS As C1.Win.C1FlexGrid.C1FlexGrid
-        Dim buysby As S_hyou
+        Dim tmp_hyou As S_hyou
 
         ' Opener must be the S_hyou that owns grdList; any other form makes this cast throw.
-        buysby = CType(Opener, S_hyou)
-        flexS = buysby.grdList
+        tmp_hyou = CType(Opener, S_hyou)
+        flexS = tmp_hyou.grdList
 
         ' Slots 1 to ws_Id hold distinct purchasers, column 1 the number and column 2 the name;
         ' index 0 of each dimension is never used. Grid row 0 is skipped, so at most Rows.Count -
         ' 1 entries are needed.
-        Dim buysers_id(flexS.Rows.Count, 2) As Object
+        Dim buyers_id(flexS.Rows.Count, 2) As Object
         Dim ws_Id As Integer = 0
 
         Dim i, j As Short
@@ -46,31 +46,31 @@ Public Class S_Group
                     For j = 1 To ws_Id
                         ' Purchasers are matched by grid column 2 only; a later row with the same
                         ' number but another name keeps the first name.
-                        If buysers_id(j, 1) = flexS(i, 2) Then
+                        If buyers_id(j, 1) = flexS(i, 2) Then
                             GoTo NextLoop
                         End If
                     Next j
 
                     ws_Id += 1
-                    buysers_id(ws_Id, 1) = flexS(i, 2)
-                    buysers_id(ws_Id, 2) = flexS(i, 3)
+                    buyers_id(ws_Id, 1) = flexS(i, 2)
+                    buyers_id(ws_Id, 2) = flexS(i, 3)
                 End If
             Else
                 ws_Id += 1
                 ' The first grid row starts the list with no duplicate check, since there is
                 ' nothing yet to compare against.
-                buysers_id(1, 1) = flexS(i, 2)
-                buysers_id(1, 2) = flexS(i, 3)
+                buyers_id(1, 1) = flexS(i, 2)
+                buyers_id(1, 2) = flexS(i, 3)
             End If
 NextLoop:
         Next i
 
         For i = 1 To ws_Id
 
-            ListView1.Items.Add(buysers_id(i, 1))
+            ListView1.Items.Add(buyers_id(i, 1))
             ' Items are zero-based while the array starts at 1, so array slot i is list item i -
             ' 1; this holds because items are only appended here, before any sort.
-            ListView1.Items.Item(i - 1).SubItems.Add(buysers_id(i, 2))
+            ListView1.Items.Item(i - 1).SubItems.Add(buyers_id(i, 2))
 
         Next i
 
