@@ -217,34 +217,34 @@ NextLoop1:
     ''' saving.
     ''' </summary>
     Private Sub tboxGroup_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tboxGroup.LostFocus
-        Dim test1 As DAO.Recordset
+        Dim rs As DAO.Recordset
 
         If Me.tboxGroup.Text = "" Then
             Exit Sub
         End If
 
         '総括表作成支援確定処理
-        test1 = DB.OpenRecordset("t_グループ一覧")
+        rs = DB.OpenRecordset("t_グループ一覧")
 
-        Do Until test1.EOF
-            If test1.Fields("グループ名").Value = Me.tboxGroup.Text Then
+        Do Until rs.EOF
+            If rs.Fields("グループ名").Value = Me.tboxGroup.Text Then
                 MsgBox("このグループ名は、既に登録してあります。" & Chr(13) & _
                        "名前を変更してください。", MsgBoxStyle.OkOnly, "グループ名の重複")
                 Me.tboxGroup.Clear()
-                test1.Close()
+                rs.Close()
                 Exit Sub
             End If
-            test1.MoveNext()
+            rs.MoveNext()
         Loop
 
-        test1.Close()
-        test1 = Nothing
+        rs.Close()
+        rs = Nothing
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim gp_no As Short
         Dim i As Short
-        Dim test1 As DAO.Recordset
+        Dim rs As DAO.Recordset
 
         If Me.tboxGroup.Text = "" Then
             MsgBox("新規グループ名が入力されていません。" & Chr(13) & _
@@ -253,20 +253,20 @@ NextLoop1:
         End If
 
         '総括表作成支援確定処理
-        test1 = DB.OpenRecordset("t_グループ一覧")
+        rs = DB.OpenRecordset("t_グループ一覧")
 
-        Do Until test1.EOF
-            If test1.Fields("グループ名").Value = Me.tboxGroup.Text Then
+        Do Until rs.EOF
+            If rs.Fields("グループ名").Value = Me.tboxGroup.Text Then
                 MsgBox("このグループ名は、既に登録してあります。" & Chr(13) & _
                        "名前を変更してください。", MsgBoxStyle.OkOnly, "グループ名の重複")
-                test1.Close()
+                rs.Close()
                 Exit Sub
             End If
-            test1.MoveNext()
+            rs.MoveNext()
         Loop
 
-        test1.Close()
-        test1 = Nothing
+        rs.Close()
+        rs = Nothing
 
         ' Jumps to the save step if at least one buyer is checked. Otherwise the message is shown
         ' and nothing is written.
@@ -282,33 +282,33 @@ NextLoop1:
         Exit Sub
 
 NextWork1:
-        test1 = DB.OpenRecordset("t_グループ一覧")
+        rs = DB.OpenRecordset("t_グループ一覧")
         ' Only the name and 旧グループ番号 are written. 旧グループ番号 is 0 for a group created here, and the
         ' database assigns グループ番号.
-        test1.AddNew()
-        test1.Fields("グループ名").Value = Me.tboxGroup.Text
-        test1.Fields("旧グループ番号").Value = 0
-        test1.Update()
-        test1.Close()
-        test1 = Nothing
+        rs.AddNew()
+        rs.Fields("グループ名").Value = Me.tboxGroup.Text
+        rs.Fields("旧グループ番号").Value = 0
+        rs.Update()
+        rs.Close()
+        rs = Nothing
         ' The new group's number is not set here, so it is read back by name. This finds the row
         ' only because the loop above rejected a duplicate name. Quotes are doubled so a name
         ' containing ' stays inside the SQL literal.
-        test1 = DB.OpenRecordset("SELECT t_グループ一覧.* FROM(t_グループ一覧) WHERE (((t_グループ一覧.グループ名)='" & Replace(Me.tboxGroup.Text, "'", "''") & "'));")
-        gp_no = test1.Fields("グループ番号").Value
-        test1.Close()
-        test1 = Nothing
+        rs = DB.OpenRecordset("SELECT t_グループ一覧.* FROM(t_グループ一覧) WHERE (((t_グループ一覧.グループ名)='" & Replace(Me.tboxGroup.Text, "'", "''") & "'));")
+        gp_no = rs.Fields("グループ番号").Value
+        rs.Close()
+        rs = Nothing
         ' One row per checked buyer, all with the group number read above.
-        test1 = DB.OpenRecordset("t_グループ登録リスト")
+        rs = DB.OpenRecordset("t_グループ登録リスト")
 
         For i = 0 To Me.ListView1.Items.Count - 1
             If Me.ListView1.Items(i).Checked = True Then
-                test1.AddNew()
+                rs.AddNew()
                 ' SubItems(0) is the item's own text, which is the buyer number from grid column
                 ' 2.
-                test1.Fields("SEQ_購入者").Value = Me.ListView1.Items(i).SubItems(0).Text
-                test1.Fields("グループ番号").Value = gp_no
-                test1.Update()
+                rs.Fields("SEQ_購入者").Value = Me.ListView1.Items(i).SubItems(0).Text
+                rs.Fields("グループ番号").Value = gp_no
+                rs.Update()
             End If
         Next i
 
