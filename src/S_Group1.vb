@@ -178,7 +178,7 @@ Public Class S_Group1
                 If Not IsNothing(s.grdList.Item(i, 2)) Then
                     For j = 1 To Cntr
                         If moto(j, 1) = s.grdList.Item(i, 2) Then
-                            GoTo NextLoop1
+                            GoTo NextLoop
                         End If
                     Next j
 
@@ -191,7 +191,7 @@ Public Class S_Group1
                 moto(1, 1) = s.grdList.Item(i, 2)
                 moto(1, 2) = s.grdList.Item(i, 3)
             End If
-NextLoop1:
+NextLoop:
         Next i
 
         ' With no buyers in the grid, the dialog closes before it is ever used.
@@ -272,7 +272,7 @@ NextLoop1:
         ' and nothing is written.
         For i = 0 To Me.ListView1.Items.Count - 1
             If Me.ListView1.Items(i).Checked = True Then
-                GoTo NextWork1
+                GoTo NextWork
             End If
         Next i
 
@@ -281,7 +281,7 @@ NextLoop1:
 
         Exit Sub
 
-NextWork1:
+NextWork:
         rs = DB.OpenRecordset("t_グループ一覧")
         ' Only the name and 旧グループ番号 are written. 旧グループ番号 is 0 for a group created here, and the
         ' database assigns グループ番号.
