@@ -159,37 +159,37 @@ Public Class S_Group1
     End Sub
 
     Private Sub S_Group1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim s As S_Meisai
+        Dim tmp_meisai As S_Meisai
         ' Opener must be set to an S_Meisai before the form is shown, because Load reads its
         ' grdList.
-        s = Me.Opener
+        tmp_meisai = Me.Opener
         Dim i As Short
         Dim j As Short
         ' This is indexed from 1 to match grid rows, which start at 1 after the header row. Row 0
         ' of moto is unused. Rows.Count bounds Cntr, because each grid row adds at most one buyer.
-        Dim moto(s.grdList.Rows.Count, 2) As Object
+        Dim moto(tmp_meisai.grdList.Rows.Count, 2) As Object
         Dim Cntr As Integer
 
         Cntr = 0.0#
-        For i = 1 To s.grdList.Rows.Count - 1
+        For i = 1 To tmp_meisai.grdList.Rows.Count - 1
             ' Buyers are made distinct by column 2, so the first row with a given number supplies
             ' the name from column 3. Rows with no number in column 2 are skipped.
             If Cntr <> 0.0# Then
-                If Not IsNothing(s.grdList.Item(i, 2)) Then
+                If Not IsNothing(tmp_meisai.grdList.Item(i, 2)) Then
                     For j = 1 To Cntr
-                        If moto(j, 1) = s.grdList.Item(i, 2) Then
+                        If moto(j, 1) = tmp_meisai.grdList.Item(i, 2) Then
                             GoTo NextLoop
                         End If
                     Next j
 
                     Cntr += 1
-                    moto(Cntr, 1) = s.grdList.Item(i, 2)
-                    moto(Cntr, 2) = s.grdList.Item(i, 3)
+                    moto(Cntr, 1) = tmp_meisai.grdList.Item(i, 2)
+                    moto(Cntr, 2) = tmp_meisai.grdList.Item(i, 3)
                 End If
-            ElseIf Not IsNothing(s.grdList.Item(i, 2)) Then
+            ElseIf Not IsNothing(tmp_meisai.grdList.Item(i, 2)) Then
                 Cntr += 1
-                moto(1, 1) = s.grdList.Item(i, 2)
-                moto(1, 2) = s.grdList.Item(i, 3)
+                moto(1, 1) = tmp_meisai.grdList.Item(i, 2)
+                moto(1, 2) = tmp_meisai.grdList.Item(i, 3)
             End If
 NextLoop:
         Next i
