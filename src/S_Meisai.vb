@@ -49,10 +49,10 @@ Friend Class S_Meisai
         Dim Response As Object
         Dim row, col As Short
         Dim newtable As DAO.Recordset
-        Dim end_row As Long
-        Dim ll As Long
+        Dim tourokuKensuu As Long
+        Dim goukei As Long
         Dim sqlstr As String
-        Dim FILD As DAO.TableDef
+        Dim myTableDef As DAO.TableDef
         Dim newform As S_Meisai2
 		
         Response = MsgBox("一括入力の画面へ移る前に現在の内容を保存します。" & vbLf & "よろしいですか？" & vbLf & "保存して移動する場合は【はい】" & vbLf & "移動しない場合は【いいえ】" & vbLf & "をクリックしてください。", MsgBoxStyle.YesNo, "入力データの保存の確認")
@@ -130,8 +130,8 @@ Next_row:
                 ' is built, so each new table gets the next number.
                 myTable2 = "ts_" & VB6.Format(myYear, "00") & VB6.Format(myMonth, "00") & "_" & LblTouroku.Text & "_" & VB6.Format(myMeisai, "000")
 				' テーブル定義の作成
-                FILD = DB.CreateTableDef(myTable2)
-                With FILD
+                myTableDef = DB.CreateTableDef(myTable2)
+                With myTableDef
                     ' フィールドを追加
                     .Fields.Append(.CreateField("日付", DAO.DataTypeEnum.dbText, 255))
                     .Fields.Append(.CreateField("SEQ_購入者", DAO.DataTypeEnum.dbLong))
@@ -140,7 +140,7 @@ Next_row:
                     .Fields.Append(.CreateField("電話番号", DAO.DataTypeEnum.dbText, 20))
                     .Fields.Append(.CreateField("購入数量", DAO.DataTypeEnum.dbInteger))
                 End With
-                DB.TableDefs.Append(FILD)
+                DB.TableDefs.Append(myTableDef)
 				lblTable.Text = myTable2
 			End If
 			
@@ -235,26 +235,26 @@ Next_row2:
             Next
             grdList.AllowAddNew = True
 
-			ll = 0
-			end_row = 0
+			goukei = 0
+			tourokuKensuu = 0
 			
             ' Here col walks the rows. It sums column 6 into the total and counts rows with a
             ' non-zero quantity.
             For col = 1 To grdList.Rows.Count - 1
-                ll = ll + grdList.Item(col, 6)
-                If grdList.Item(col, 6) <> 0 Then end_row = end_row + 1
+                goukei = goukei + grdList.Item(col, 6)
+                If grdList.Item(col, 6) <> 0 Then tourokuKensuu = tourokuKensuu + 1
             Next
-			LblKei.Text = CStr(ll)
-            lblTourokuKensuu.Text = CStr(end_row)
+			LblKei.Text = CStr(goukei)
+            lblTourokuKensuu.Text = CStr(tourokuKensuu)
 		End If
 Exit_Sub: 
 	End Sub
 	
 	Private Sub CmdDelete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdDelete.Click
         Dim Response As Short
-        Dim ll As Long
-        Dim xx As Short
-        Dim end_row As Long
+        Dim goukei As Long
+        Dim row As Short
+        Dim tourokuKensuu As Long
         Dim start_row As Short
 		
         Response = MsgBox("選択されたデータを削除してもよろしいですか？", MsgBoxStyle.YesNo, "データの削除")
@@ -275,19 +275,19 @@ Exit_Sub:
 Chk_end2:
 		With grdList
             ' Renumbers column 0 after removal. The bottom add-new row is left unnumbered.
-            For xx = 1 To .Rows.Count - 2
-                grdList.Item(xx, 0) = xx
+            For row = 1 To .Rows.Count - 2
+                grdList.Item(row, 0) = row
             Next
 		End With
 		
-		ll = 0
-		end_row = 0
-        For xx = 1 To grdList.Rows.Count - 1
-            ll = ll + grdList.Item(xx, 6)
-            If grdList.Item(xx, 6) <> 0 Then end_row = end_row + 1
+		goukei = 0
+		tourokuKensuu = 0
+        For row = 1 To grdList.Rows.Count - 1
+            goukei = goukei + grdList.Item(row, 6)
+            If grdList.Item(row, 6) <> 0 Then tourokuKensuu = tourokuKensuu + 1
         Next
-		LblKei.Text = CStr(ll)
-        lblTourokuKensuu.Text = CStr(end_row)
+		LblKei.Text = CStr(goukei)
+        lblTourokuKensuu.Text = CStr(tourokuKensuu)
 		
 Exit_Sub: 
 	End Sub
@@ -378,8 +378,8 @@ Exit_Sub:
         Dim Response As Short
         Dim i As Short
         Dim newtable As DAO.Recordset
-        Dim epusilon As DAO.TableDef
-        Dim end_row, end_Fla As Short
+        Dim myTableDef As DAO.TableDef
+        Dim row, input_flg As Short
 
         Response = MsgBox("明細を保存してもよろしいですか？", MsgBoxStyle.YesNo, "明細の保存の確認")
         If Response = MsgBoxResult.No Then GoTo Exit_Sub
@@ -388,20 +388,20 @@ Exit_Sub:
 
         'データチェック
         With grdList
-            end_Fla = 0
-            For end_row = 1 To .Rows.Count - 1
+            input_flg = 0
+            For row = 1 To .Rows.Count - 1
                 '行の入力項目が空だった場合は未入力項目と見なす
-                If (IsNothing(grdList.Item(end_row, 1)) = True And IsNothing(grdList.Item(end_row, 2)) = True And (IsNothing(grdList.Item(end_row, 3)) = True Or grdList.Item(end_row, 3) = "") And (IsNothing(grdList.Item(end_row, 4)) = True Or grdList.Item(end_row, 4) = "") And (IsNothing(grdList.Item(end_row, 5)) = True Or grdList.Item(end_row, 5) = "") And IsNothing(grdList.Item(end_row, 6)) = True) Then
+                If (IsNothing(grdList.Item(row, 1)) = True And IsNothing(grdList.Item(row, 2)) = True And (IsNothing(grdList.Item(row, 3)) = True Or grdList.Item(row, 3) = "") And (IsNothing(grdList.Item(row, 4)) = True Or grdList.Item(row, 4) = "") And (IsNothing(grdList.Item(row, 5)) = True Or grdList.Item(row, 5) = "") And IsNothing(grdList.Item(row, 6)) = True) Then
                     GoTo Next_row
                 End If
                 ' Marks that at least one non-blank row exists. If it stays 0, the save is refused
                 ' below.
-                end_Fla = 999
+                input_flg = 999
                 For i = 1 To .Cols.Count - 1
                     Select Case i
                         Case Is = 1
-                            If IsNothing(grdList.Item(end_row, i)) = True Then
-                                .Select(end_row, i)
+                            If IsNothing(grdList.Item(row, i)) = True Then
+                                .Select(row, i)
                                 MsgBox("日付が未入力です。" & vbLf & "入力をしてください。", MsgBoxStyle.OkOnly, "未入力データの確認")
                                 .Focus()
                                 GoTo Exit_Sub
@@ -409,20 +409,20 @@ Exit_Sub:
                         Case 2, 6 '番号と購入数量データが未入力だったらエラー
                             ' A zero in the number or quantity column is treated the same as no
                             ' entry.
-                            If grdList.Item(end_row, i) = 0 Then
-                                .Select(end_row, i)
+                            If grdList.Item(row, i) = 0 Then
+                                .Select(row, i)
                                 MsgBox("未入力の個所があります。" & vbLf & "入力をしてください。", MsgBoxStyle.OkOnly, "未入力データの確認")
                                 .Focus()
                                 GoTo Exit_Sub
-                            ElseIf (IsNumeric(grdList.Item(end_row, i)) = False) Then
+                            ElseIf (IsNumeric(grdList.Item(row, i)) = False) Then
                                 MsgBox("文字が混在しています。ご確認ください。", MsgBoxStyle.OkOnly, "入力エラー")
-                                grdList.Item(end_row, i) = ""
+                                grdList.Item(row, i) = ""
                                 .StartEditing()
                                 GoTo Exit_Sub
                             End If
                         Case 3, 4, 5 '氏名、所在地、電話番号データが未入力だったらエラー
-                            If grdList.Item(end_row, i) = "" Then
-                                .Select(end_row, i)
+                            If grdList.Item(row, i) = "" Then
+                                .Select(row, i)
                                 MsgBox("未入力の個所があります。" & vbLf & "入力をしてください。", MsgBoxStyle.OkOnly, "未入力データの確認")
                                 .StartEditing()
                                 GoTo Exit_Sub
@@ -433,7 +433,7 @@ Next_row:
             Next
         End With
 
-        If end_Fla = 0 Then
+        If input_flg = 0 Then
             'データチェック
             MsgBox("データが入力されていません。" + Chr(13) + "処理を中止します。", MsgBoxStyle.Critical, "データエラー")
             GoTo Exit_Sub
@@ -466,8 +466,8 @@ Next_row:
             ' number.
             myTable2 = "ts_" & VB6.Format(myYear, "00") & VB6.Format(myMonth, "00") & "_" & LblTouroku.Text & "_" & VB6.Format(myMeisai, "000")
             ' テーブル定義の作成
-            epusilon = DB.CreateTableDef(myTable2)
-            With epusilon
+            myTableDef = DB.CreateTableDef(myTable2)
+            With myTableDef
                 ' フィールドを追加
                 .Fields.Append(.CreateField("日付", DAO.DataTypeEnum.dbText, 255))
                 .Fields.Append(.CreateField("SEQ_購入者", DAO.DataTypeEnum.dbLong))
@@ -478,7 +478,7 @@ Next_row:
             End With
 
             ' 定義をデータベースに適用
-            DB.TableDefs.Append(epusilon)
+            DB.TableDefs.Append(myTableDef)
 
             lblTable.Text = myTable2
         End If
@@ -573,7 +573,7 @@ Chk_end10:
         Else
             tboxAddr.Text = tmp_hyou.grdList.Item(myR, 11)
         End If
-        Dim ll, end_row As Long
+        Dim goukei, tourokuKensuu As Long
 
 
         With grdList
@@ -689,14 +689,14 @@ Chk_end10:
         End While
         tmpGroup.Close()
 
-        ll = 0
-        end_row = 0
+        goukei = 0
+        tourokuKensuu = 0
         For row = 1 To grdList.Rows.Count - 1
-            ll = ll + grdList.Item(row, 6)
-            If grdList.Item(row, 6) <> 0 Then end_row = end_row + 1
+            goukei = goukei + grdList.Item(row, 6)
+            If grdList.Item(row, 6) <> 0 Then tourokuKensuu = tourokuKensuu + 1
         Next
-        LblKei.Text = CStr(ll)
-        lblTourokuKensuu.Text = CStr(end_row)
+        LblKei.Text = CStr(goukei)
+        lblTourokuKensuu.Text = CStr(tourokuKensuu)
     End Sub
 	
 	Private Sub grdList_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles grdList.AfterEdit
@@ -804,26 +804,26 @@ Chk_end10:
                         End If
 
                         ' ｎ行目の数量を加算する
-                        Dim ll As Long
-                        Dim end_row As Long
-                        ll = 0
-                        end_row = 0
+                        Dim goukei As Long
+                        Dim tourokuKensuu As Long
+                        goukei = 0
+                        tourokuKensuu = 0
                         ' Recomputes the total and the count of rows with a non-zero quantity
                         ' after every quantity edit.
                         For i = 1 To .Rows.Count - 1
-                            ll = ll + CLng(grdList.Item(i, 6))
-                            If CLng(grdList.Item(i, 6)) <> 0 Then end_row = end_row + 1
+                            goukei = goukei + CLng(grdList.Item(i, 6))
+                            If CLng(grdList.Item(i, 6)) <> 0 Then tourokuKensuu = tourokuKensuu + 1
                         Next
-                        LblKei.Text = CStr(ll)
-                        lblTourokuKensuu.Text = CStr(end_row)
+                        LblKei.Text = CStr(goukei)
+                        lblTourokuKensuu.Text = CStr(tourokuKensuu)
                     End If
                 End With
         End Select
         With grdList
-            Dim row As Short
-            For row = 0 To 6
-                grdList.AutoSizeCol(row)
-                If row = 1 Or row = 2 Or row = 3 Then grdList.Cols(row).Width = grdList.Cols(row).Width + 20
+            Dim col As Short
+            For col = 0 To 6
+                grdList.AutoSizeCol(col)
+                If col = 1 Or col = 2 Or col = 3 Then grdList.Cols(col).Width = grdList.Cols(col).Width + 20
             Next
         End With
 Exit_Sub:
@@ -849,7 +849,7 @@ Exit_Sub:
                     '取込データ
                     '入力規則設定
                     '13 CR 8 BS    -(数字入力)
-                    If (Asc(eventArgs.KeyChar) <> 8) And (Asc(eventArgs.KeyChar) <> 13) Then
+                    If (Asc(eventArgs.KeyChar) <> Keys.Back) And (Asc(eventArgs.KeyChar) <> Keys.Return) Then
                         If InStr("0123456789", eventArgs.KeyChar) = 0 Then
                             eventArgs.Handled = True
                             GoTo Exit_Sub
@@ -858,7 +858,7 @@ Exit_Sub:
                 Case 4, 5 '所在地、電話番号のチェック
                     ' Enter in the address or phone column sends one TAB for each column up to
                     ' column 6, so input resumes at the quantity.
-                    If key = 13 Then
+                    If key = Keys.Return Then
                         Dim i As Short
                         For i = 1 To 6 - grdList.Col
                             SendKeys.Send("{TAB}")
@@ -868,7 +868,7 @@ Exit_Sub:
                     eventArgs.Handled = False
                     GoTo Exit_Sub
             End Select
-            If key = 13 Then
+            If key = Keys.Return Then
                 '改行・タブ行移動設定
                 If grdList.Col = 3 Then
                     grdList.Col = 6
@@ -998,7 +998,7 @@ Exit_Sub:
         'グループ一括登録処理
         'グリッドに景気されている購入者を新規グループに登録する処理
         Dim row As Short
-        Dim stmt2 As DAO.Recordset
+        Dim tmpGroup As DAO.Recordset
         ' Set to 1 when any row has a buyer number. Group registration needs at least one.
         Dim tmp_flg As Short
         With grdList
@@ -1024,13 +1024,13 @@ Next_row:
         ' After the group dialog closes, the list is reloaded so a newly added group can be
         ' picked. The leading empty entry means no group.
         CmbGroup.Items.Clear()
-        stmt2 = DB.OpenRecordset("t_グループ一覧")
+        tmpGroup = DB.OpenRecordset("t_グループ一覧")
         CmbGroup.Items.Add("")
-        While stmt2.EOF = False
-            CmbGroup.Items.Add(stmt2.Fields(1).Value)
-            stmt2.MoveNext()
+        While tmpGroup.EOF = False
+            CmbGroup.Items.Add(tmpGroup.Fields(1).Value)
+            tmpGroup.MoveNext()
         End While
-        stmt2.Close()
+        tmpGroup.Close()
 
 
 Exit_Sub:
@@ -1042,11 +1042,11 @@ Exit_Sub:
         e.Cancel = True
         Select Case e.Col
             Case 2, 6
-                Me.grdList.Sort(New NullComparer2(grdList, e))
+                Me.grdList.Sort(New NullNumberComparer(grdList, e))
             Case 3, 5
-                Me.grdList.Sort(New NullComparer1(grdList, e))
+                Me.grdList.Sort(New NullStringComparer(grdList, e))
             Case Else
-                Me.grdList.Sort(New NullComparer1(grdList, e))
+                Me.grdList.Sort(New NullStringComparer(grdList, e))
         End Select
         grdList.ShowSortAt(e.Order, e.Col)
         Dim i As Short
@@ -1054,7 +1054,7 @@ Exit_Sub:
             grdList.Item(i, 0) = i
         Next
     End Sub
-    Public Class NullComparer1
+    Public Class NullStringComparer
         Implements IComparer
         Private _flex As C1.Win.C1FlexGrid.C1FlexGrid
         Private _order As C1.Win.C1FlexGrid.SortFlags
@@ -1086,7 +1086,7 @@ Exit_Sub:
 
         End Function
     End Class
-    Public Class NullComparer2
+    Public Class NullNumberComparer
         Implements IComparer
         Private _flex As C1.Win.C1FlexGrid.C1FlexGrid
         Private _order As C1.Win.C1FlexGrid.SortFlags
@@ -1160,11 +1160,9 @@ Exit_Sub:
 
 
     Private Sub tboxGyousya_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tboxGyousya.Leave
-        Dim strlen As Integer
         ' LenB counts bytes, so the 84-byte limit is 42 full-width characters at 2 bytes each. On
         ' overflow, focus returns to the box.
-        strlen = VBStrings.LenB(tboxGyousya.Text)
-        If (strlen > 84) Then
+        If (VBStrings.LenB(tboxGyousya.Text) > 84) Then
             MsgBox("制限文字数を超えています。" + Chr(10) + "全角４２文字以内で入力してください。", MsgBoxStyle.OkOnly, "文字数オーバー")
             tboxGyousya.Focus()
         End If
@@ -1183,10 +1181,8 @@ Exit_Sub:
     End Sub
 
     Private Sub tboxAddr_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tboxAddr.Leave
-        Dim strlen As Integer
         ' The limit is 88 bytes, which is 44 full-width characters at 2 bytes each.
-        strlen = VBStrings.LenB(tboxAddr.Text)
-        If (strlen > 88) Then
+        If (VBStrings.LenB(tboxAddr.Text) > 88) Then
             MsgBox("制限文字数を超えています。" + Chr(10) + "全角４４文字以内で入力してください。", MsgBoxStyle.OkOnly, "文字数オーバー")
             tboxAddr.Focus()
         End If

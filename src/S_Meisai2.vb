@@ -247,9 +247,9 @@ Friend Class S_Meisai2
             myTable2 = "ts_" & VB6.Format(myYear, "00") & _
               VB6.Format(myMonth, "00") & "_" & myTouroku & _
               "_" & VB6.Format(myMeisai, "000")
-            Dim myDef2TableDef As DAO.TableDef
-            myDef2TableDef = DB.CreateTableDef(myTable2)
-            With myDef2TableDef
+            Dim myTableDef As DAO.TableDef
+            myTableDef = DB.CreateTableDef(myTable2)
+            With myTableDef
                 .Fields.Append(.CreateField("日付", DAO.DataTypeEnum.dbText, 255))
                 .Fields.Append(.CreateField("SEQ_購入者", DAO.DataTypeEnum.dbInteger))
                 .Fields.Append(.CreateField("氏名", DAO.DataTypeEnum.dbText, 255))
@@ -257,7 +257,7 @@ Friend Class S_Meisai2
                 .Fields.Append(.CreateField("電話番号", DAO.DataTypeEnum.dbText, 20))
                 .Fields.Append(.CreateField("購入数量", DAO.DataTypeEnum.dbLong))
             End With
-            DB.TableDefs.Append(myDef2TableDef)
+            DB.TableDefs.Append(myTableDef)
         End If
 
         Dim myrs As DAO.Recordset
@@ -418,23 +418,23 @@ Friend Class S_Meisai2
                         Exit Sub '一端戻す
                     End If
                     '3.色字
-                    Dim temp As C1.Win.C1FlexGrid.CellStyle
-                    Dim temp2 As C1.Win.C1FlexGrid.CellStyle
-                    temp = .Styles("Red")
-                    temp2 = .Styles("Black")
-                    temp = .Styles.Add("Red")        'add a new style
-                    temp.ForeColor = Color.Red    'red font
-                    temp2 = .Styles.Add("Black")        'add a new style
-                    temp2.ForeColor = Color.Black    'black font
+                    Dim vsRed As C1.Win.C1FlexGrid.CellStyle
+                    Dim vsBlack As C1.Win.C1FlexGrid.CellStyle
+                    vsRed = .Styles("Red")
+                    vsBlack = .Styles("Black")
+                    vsRed = .Styles.Add("Red")        'add a new style
+                    vsRed.ForeColor = Color.Red    'red font
+                    vsBlack = .Styles.Add("Black")        'add a new style
+                    vsBlack.ForeColor = Color.Black    'black font
                     Dim r As C1.Win.C1FlexGrid.CellRange
                     r = .GetCellRange(.Row, 2)
 
                     ' Negative quantities are allowed and shown in red; zero and positive ones are
                     ' shown in black.
                     If grdList.Item(.Row, 2) < 0 Then
-                        r.Style = temp
+                        r.Style = vsRed
                     Else
-                        r.Style = temp2
+                        r.Style = vsBlack
                     End If
 
                     '集計して数量の所に
@@ -466,7 +466,7 @@ Friend Class S_Meisai2
             ' Backspace (8) and Enter (13) are always let through in the date and quantity
             ' columns.
             Case 1 To 2
-                If Not (Asc(eventArgs.KeyChar) = 8) And Not (Asc(eventArgs.KeyChar) = 13) Then
+                If Not (Asc(eventArgs.KeyChar) = Keys.Back) And Not (Asc(eventArgs.KeyChar) = Keys.Return) Then
                     If InStr("-0123456789", eventArgs.KeyChar) = 0 Then
                         eventArgs.Handled = True
                         Exit Sub
@@ -491,7 +491,7 @@ Friend Class S_Meisai2
     End Sub
 
     Private Sub CmbGroup_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbGroup.SelectedIndexChanged
-        Dim mydef2Tbl As DAO.Recordset
+        Dim myrs As DAO.Recordset
         Dim s As String
         Dim i As Short
         Dim mysql As String
@@ -500,7 +500,7 @@ Friend Class S_Meisai2
 
         '検索されたグループをもとに購入者一覧をフィルターする
         If s = "" Then
-            mydef2Tbl = DB.OpenRecordset("t_購入者一覧")
+            myrs = DB.OpenRecordset("t_購入者一覧")
         Else
             'SQL文の決定 for S_総括表
             mysql = ""
@@ -517,14 +517,14 @@ Friend Class S_Meisai2
             mysql = mysql & "ORDER BY t_購入者一覧.SEQ_購入者"
             mysql = mysql & ";"
 
-            mydef2Tbl = DB.OpenRecordset(mysql)
+            myrs = DB.OpenRecordset(mysql)
         End If
         CmbKounyu.Items.Clear()
-        Do Until mydef2Tbl.EOF()
-            CmbKounyu.Items.Add(mydef2Tbl.Fields(1).Value)
-            mydef2Tbl.MoveNext()
+        Do Until myrs.EOF()
+            CmbKounyu.Items.Add(myrs.Fields(1).Value)
+            myrs.MoveNext()
         Loop
-        mydef2Tbl.Close()
+        myrs.Close()
 
         ' Only the address, phone and union boxes are cleared, because the buyer list has just
         ' been rebuilt. Box 0 keeps its SEQ.
